@@ -121,7 +121,7 @@ Public Class Support
       End If
       If _fixRegistry Then lArguments += " /fixregistry"
 
-      Dim lProcess As New Process
+      Dim lProcess As New Diagnostics.Process
 
       lProcess.StartInfo.FileName = Application.ExecutablePath
       lProcess.StartInfo.Arguments = lArguments
@@ -158,9 +158,9 @@ Public Class Support
       Dim lInfo As New ProcessStartInfo()
       lInfo.WorkingDirectory = IO.Path.Combine(lFolder.mGetSupport(), "Application")
       lInfo.FileName = loExeFull
-      lInfo.Arguments = String.Format("/update /wait:{0} /root:{1}", Process.GetCurrentProcess().Id, lFolder.mGetBright())
+      lInfo.Arguments = String.Format("/update /wait:{0} /root:{1}", Diagnostics.Process.GetCurrentProcess().Id, lFolder.mGetBright())
       lInfo.UseShellExecute = True
-      Process.Start(lInfo)
+      Diagnostics.Process.Start(lInfo)
       Me.Close()
     Catch lException As Exception
       Log.mWrite(PC.EState.Failure, lException)

@@ -1,7 +1,7 @@
 Namespace NUserControls
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class About
-    Inherits FenvaLio.BaseControl
+    Inherits FenvaLio.NUserControls.BaseControl
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

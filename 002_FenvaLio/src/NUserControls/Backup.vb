@@ -37,7 +37,7 @@ Public Class Backup
     End Class
 
     Private WithEvents _form As Support
-    Private WithEvents _ftp As Ftp
+    Private WithEvents _ftp As BRIGHT_Framework_Lib_Ftp.Ftp
 
     ''' <summary>
     ''' Runs only while the upload button is disabled, so events from a download on the shared Ftp
@@ -76,7 +76,7 @@ Public Class Backup
             Dim lFile As New NLibrary.NControllers.File(pForm)
             Dim lFolder As New NLibrary.NControllers.Folder(pForm)
             Dim lBackupFolderPath As String = lFolder.mGetBackup()
-            Dim lFtp As Ftp = mGetFtp()
+            Dim lFtp As BRIGHT_Framework_Lib_Ftp.Ftp = mGetFtp()
             Dim lInputFileInfoList As IList(Of IO.FileInfo) = New List(Of IO.FileInfo)
             Dim lOutputFileInfoList As IList(Of IO.FileInfo) = New List(Of IO.FileInfo)
 
@@ -194,7 +194,7 @@ Public Class Backup
             End If
 
             Dim lList As IList(Of SBackup) = New List(Of SBackup)
-            Dim lFtp As Ftp = mGetFtp()
+            Dim lFtp As BRIGHT_Framework_Lib_Ftp.Ftp = mGetFtp()
 
             For Each lItem As ListItem In lFtp.mGetFiles("/In/", False)
                 If lItem.pType = EListItemType.File AndAlso lItem.pName.ToLower.EndsWith(".7z") Then
@@ -256,7 +256,7 @@ Public Class Backup
             End If
 
             Dim lBackup As SBackup = CType(wCbbBackupDownloadFileValue.SelectedItem, SBackup)
-            Dim lFtp As Ftp = mGetFtp()
+            Dim lFtp As BRIGHT_Framework_Lib_Ftp.Ftp = mGetFtp()
             Dim lArchivePath As String = IO.Path.Combine(wTxtBackupDownloadFolderValue.Text, lBackup.pItem.pName)
 
             lFtp.mDownload(lBackup.pItem.pPath, lArchivePath)
@@ -289,9 +289,9 @@ Public Class Backup
     ''' Creates one Ftp on first use, shared by upload, refresh and download. Assigning the
     ''' WithEvents field is what connects the two state-change handlers.
     ''' </summary>
-    Private Function mGetFtp() As Ftp
+    Private Function mGetFtp() As BRIGHT_Framework_Lib_Ftp.Ftp
         If _ftp Is Nothing Then
-            _ftp = New Ftp("ftp://files.vendor.example/", "files.vendor.example|UPLOAD", "<FTP_PASSWORD>", True, False, False)
+            _ftp = New BRIGHT_Framework_Lib_Ftp.Ftp("ftp://files.vendor.example/", "files.vendor.example|UPLOAD", "<FTP_PASSWORD>", True, False, False)
         End If
         Return _ftp
     End Function

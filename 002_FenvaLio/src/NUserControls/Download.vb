@@ -109,7 +109,7 @@ Public Class Download
         iPnlMain.Height = 60
         Dim iLblTitle As New Label
         iLblTitle.Dock = DockStyle.Top
-        iLblTitle.Font = New Font(iLblTitle.Font, FontStyle.Bold)
+        iLblTitle.Font = New Drawing.Font(iLblTitle.Font, FontStyle.Bold)
         iLblTitle.Text = String.Format("{0} - {1:G}", iFInfo.Name, DateTime.Now)
         iLblTitle.Height = 20
         Dim iPgbState As New ProgressBar

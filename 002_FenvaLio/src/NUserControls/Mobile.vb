@@ -543,7 +543,7 @@ Public Class Mobile
         Try
             Dim lService2003 As NLibrary.NModels.Service = _controllerService.mGet("WcesComm")
             Dim lServiceOther As NLibrary.NModels.Service = _controllerService.mGet("RapiMgr")
-            Dim lAccountSystem As New User With {.pDomain = ".", .pUsername = "LocalSystem", .pPassword = ""}
+            Dim lAccountSystem As New NLibrary.NModels.User With {.pDomain = ".", .pUsername = "LocalSystem", .pPassword = ""}
 
             Dim lCountKeep As Integer = 0
             Dim lCountChange As Integer = 0

@@ -15,7 +15,7 @@ Public Class Port
     ''' WithEvents is needed for the Handles _server.* clauses below.
     ''' </summary>
     Private WithEvents _server As PortServer
-    Private _support As Support
+    Private _support As NLibrary.NControllers.Support
 #End Region
 
 
@@ -29,7 +29,7 @@ Public Class Port
 
         'Init controllers
         _server = New PortServer(Me.pForm)
-        _support = New Support(Me.pForm)
+        _support = New NLibrary.NControllers.Support(Me.pForm)
 
 
         'Init

@@ -96,7 +96,7 @@ Public Class Device
 
         ' CodeBase is a file URI rather than a plain path, so the folder goes through
         ' Uri.LocalPath to become a local path.
-        lPathName = [Assembly].GetExecutingAssembly.GetName.CodeBase
+        lPathName = New Uri([Assembly].GetExecutingAssembly.GetName.CodeBase).LocalPath
         lDirName = System.IO.Path.GetDirectoryName(lPathName)
         lUncPath = New Uri(lDirName)
 

@@ -121,20 +121,15 @@ Namespace NLibrary.NControllers
 
         Private Function mGetInstance(iType As String) As Object
             Dim fResult As Object = Nothing
-            Dim fTypeEntity As Type = Nothing
 
             Select Case iType
                 Case "INetFwMgr"
-                    fTypeEntity = Type.GetTypeFromCLSID(New Guid("{304CE942-6E39-40D8-943A-B913C40C9CD4}"))
+                    fResult = CreateObject("HNetCfg.FwMgr")
                 Case "INetAuthApp"
-                    fTypeEntity = Type.GetTypeFromCLSID(New Guid("{EC9846B3-2762-4A6B-A214-6ACB603462D2}"))
+                    fResult = CreateObject("HNetCfg.FwAuthorizedApplication")
                 Case "INetOpenPort"
-                    fTypeEntity = Type.GetTypeFromCLSID(New Guid("{0CA545C6-37AD-4A6C-BF92-9F7610067EF5}"))
+                    fResult = CreateObject("HNetCfg.FWOpenPort")
             End Select
-
-            If fTypeEntity IsNot Nothing Then
-                fResult = Activator.CreateInstance(fTypeEntity)
-            End If
 
             Return fResult
         End Function

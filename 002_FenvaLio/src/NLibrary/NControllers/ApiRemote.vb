@@ -19,6 +19,7 @@ Namespace NLibrary.NControllers
     Public Sub New(ByVal iForm As Form)
       MyBase.new(iForm)
       _thread = New System.Threading.Thread(AddressOf mMonitor)
+      _thread.IsBackground = True
       _thread.Start()
     End Sub
 

@@ -179,7 +179,7 @@ Namespace NLibrary.NControllers
       mDestination = IO.Path.Combine(mDestination, iFile.Name)
 
       ' File.Move throws if the destination exists, which aborts the remaining archive steps.
-      File.Move(mSource, mDestination)
+      IO.File.Move(mSource, mDestination)
 
     End Sub
 

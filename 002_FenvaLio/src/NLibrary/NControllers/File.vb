@@ -68,7 +68,7 @@ Namespace NLibrary.NControllers
                                 .FileName = fTool.mGetPath(NLibrary.NEnums.ETool.DESKTOP_7ZA),
                                 .Arguments = $"x -aoa {If(iPassword IsNot Nothing, mQuoteArgument($"-p{iPassword}"), "")} ""{iSource}"" -o""{iDestination}"""
                             }
-            Dim fProcess = Process.Start(fStartInfo)
+            Dim fProcess = Diagnostics.Process.Start(fStartInfo)
             fProcess.WaitForExit()
         End Sub
 
@@ -80,7 +80,7 @@ Namespace NLibrary.NControllers
                                 .FileName = fTool.mGetPath(NLibrary.NEnums.ETool.DESKTOP_7ZA),
                                 .Arguments = $"a -mx4 -t7z {If(iPassword IsNot Nothing, mQuoteArgument($"-p{iPassword}"), "")} ""{iDestination}"" ""{iSource}"""
                             }
-            Dim fProcess = Process.Start(fStartInfo)
+            Dim fProcess = Diagnostics.Process.Start(fStartInfo)
             fProcess.WaitForExit()
         End Sub
 

@@ -40,7 +40,7 @@ Namespace NLibrary.NControllers
             Dim PFC As New PrivateFontCollection()
             PFC.AddFontFile(iFile)
             Dim fFontFamily = PFC.Families(0)
-            Dim l_oRegKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts", True)
+            Dim l_oRegKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts", True)
             l_oRegKey.SetValue(fFontFamily.Name, IO.Path.GetFileName(iFile))
         End Sub
 
@@ -62,7 +62,7 @@ Namespace NLibrary.NControllers
                 fTool = fToolPath.mGetPath(NLibrary.NEnums.ETool.DESKTOP_FONTREG_X86)
             End If
 
-            Dim fProcess = Process.Start(New ProcessStartInfo(
+            Dim fProcess = Diagnostics.Process.Start(New ProcessStartInfo(
                 ) With {
                     .WorkingDirectory = IO.Path.GetDirectoryName(iFile),
                     .FileName = fTool,

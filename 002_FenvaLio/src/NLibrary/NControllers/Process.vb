@@ -66,7 +66,7 @@ Namespace NLibrary.NControllers
                 End If
             Next
         Catch vException As Exception
-            Log.mWrite(NEnums.EState.ERROR, vException)
+            Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, vException)
         End Try
 
         Return vResult
@@ -139,7 +139,7 @@ Namespace NLibrary.NControllers
                 .pCommandLine = iPath & If(iArguments IsNot Nothing, " " & iArguments, "")
             }
         Catch vException As Win32Exception
-            Log.mWrite(NEnums.EState.ERROR, vException)
+            Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, vException)
 
             ' 1223 is the Win32 code returned when the user declines the elevation prompt; the
             ' retry passes False, so it runs at most once and without elevation.
@@ -149,7 +149,7 @@ Namespace NLibrary.NControllers
                 End If
             End If
         Catch vException As Exception
-            Log.mWrite(NEnums.EState.ERROR, vException)
+            Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, vException)
         End Try
 
         Return vResult
@@ -165,7 +165,7 @@ Namespace NLibrary.NControllers
             iProcess.pName = vSystemProcess.ProcessName
             iProcess.pUser = mGetUser(CInt(iProcess.pId))
         Catch vException As Exception
-            Log.mWrite(NEnums.EState.ERROR, vException)
+            Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, vException)
         End Try
     End Sub
 
@@ -173,7 +173,7 @@ Namespace NLibrary.NControllers
         Try
             System.Diagnostics.Process.GetProcessById(CInt(iProcess.pId)).Kill()
         Catch vException As Exception
-            Log.mWrite(NEnums.EState.ERROR, vException)
+            Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, vException)
         End Try
     End Sub
 
@@ -191,7 +191,7 @@ Namespace NLibrary.NControllers
 
             SetForegroundWindow(vHandleWindow)
         Catch vException As Exception
-            Log.mWrite(NEnums.EState.ERROR, vException)
+            Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, vException)
         End Try
     End Sub
 
@@ -206,7 +206,7 @@ Namespace NLibrary.NControllers
             Dim vManagmentObject As ManagementObject = CType(vManagementObjectSearcher.Get().Cast(Of Object)().Select(Function(p) p).FirstOrDefault(), ManagementObject)
             vResult = mGetUser(vManagmentObject)
         Catch vException As Exception
-            Log.mWrite(NEnums.EState.ERROR, vException)
+            Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, vException)
         End Try
 
         Return vResult
@@ -222,7 +222,7 @@ Namespace NLibrary.NControllers
             vResult.pDomain = vArgs(1)
             vResult.pUsername = vArgs(0)
         Catch vException As Exception
-            Log.mWrite(NEnums.EState.ERROR, vException)
+            Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, vException)
         End Try
 
         ' On failure an empty User is returned, never Nothing.

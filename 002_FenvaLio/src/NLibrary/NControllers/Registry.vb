@@ -25,8 +25,8 @@ Namespace NLibrary.NControllers
         ''' Ensures a registry key exists, optionally writes the database locking values into it,
         ''' and makes sure Everyone holds an inheritable Full Control allow rule on it. iArgument
         ''' starts with the full hive name: "HKEY_CURRENT_USER\Software\App" gives root
-        ''' "HKEY_CURRENT_USER" and subkey "Software\App". Returns Verified when anything was
-        ''' written, Exists when nothing needed changing, Unavailable when the key is missing in
+        ''' "HKEY_CURRENT_USER" and subkey "Software\App". Returns REGISTERED when anything was
+        ''' written, EXISTSALREADY when nothing needed changing, Unavailable when the key is missing in
         ''' read-only mode, and Failed on any exception.
         ''' </summary>
         Public Function mRegister(ByVal iArgument As String,
@@ -111,7 +111,7 @@ Namespace NLibrary.NControllers
                         lIsChanged = True
                     End If
                 End Using
-                lResult = If(lIsChanged, ERegisteryResult.Verified, ERegisteryResult.Exists)
+                lResult = If(lIsChanged, ERegisteryResult.REGISTERED, ERegisteryResult.EXISTSALREADY)
             Catch ex As Exception
                 Log.mWrite(EState.Exception,
                            ex)
@@ -180,7 +180,7 @@ Namespace NLibrary.NControllers
                             lIsChanged = True
                         End If
                     End Using
-                    lResults.Add(If(lIsChanged, ERegisteryResult.Verified, ERegisteryResult.Exists))
+                    lResults.Add(If(lIsChanged, ERegisteryResult.REGISTERED, ERegisteryResult.EXISTSALREADY))
                 Next
             Catch ex As System.Security.SecurityException
                 Log.mWrite(EState.Error,

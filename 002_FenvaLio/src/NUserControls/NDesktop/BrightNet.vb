@@ -36,7 +36,7 @@ Public Class BrightNet
 
             ' Starts the same agent executable as the Agent button, with "/monitor" as its
             ' argument.
-            Call Process.Start(Path, "/monitor")
+            Call Diagnostics.Process.Start(Path, "/monitor")
         Catch Exception As Win32Exception
             Call Log.mWrite(NEnums.EState.CRITICAL, Exception)
 
@@ -62,7 +62,7 @@ Public Class BrightNet
             Dim Path As String = System.IO.Path.Combine(Folder.mGetBright(), "BRIGHT-Net")
             Path = System.IO.Path.Combine(Path, "Agent\BRIGHT-Net-Server-Agent.exe")
 
-            Call Process.Start(Path)
+            Call Diagnostics.Process.Start(Path)
         Catch Exception As Win32Exception
             Call Log.mWrite(NEnums.EState.CRITICAL, Exception)
 
@@ -129,7 +129,7 @@ Public Class BrightNet
         Try
             Call mSetLabel(wLblSystemBrightNetServiceValue, "Loading..")
 
-            Dim Service As Service = New Service(pForm)
+            Dim Service As NLibrary.NControllers.Service = New NLibrary.NControllers.Service(pForm)
             Dim BrightNetService As NLibrary.NModels.Service = Service.mGet("BRIGHT-Net")
 
             ' Nothing from mGet means no service by that name is registered.

@@ -8,7 +8,7 @@ Namespace NUserControls.NDesktop
 ''' </summary>
 Public Class Requirement
 #Region "Members"
-    Private _controllerSupport As Support
+    Private _controllerSupport As NLibrary.NControllers.Support
 #End Region
 
 #Region "Methods"
@@ -20,7 +20,7 @@ Public Class Requirement
 
         ' Created after the design-mode return so the designer never builds it; the service check
         ' reads it.
-        _controllerSupport = New Support(pForm)
+        _controllerSupport = New NLibrary.NControllers.Support(pForm)
 
         ' Update informations
         mUpdate()

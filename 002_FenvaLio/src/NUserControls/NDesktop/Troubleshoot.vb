@@ -158,10 +158,10 @@ New RegistrySetting("HKEY_LOCAL_MACHINE\SOFTWARE\Classes\CLSID\{D3E34B21-9D75-10
             Dim lODBC64Path As String = Path.Combine(lWindir, "SysWOW64\odbcad32.exe")
             ' SysWOW64 exists only on 64-bit Windows and holds the 32-bit ODBC manager there, so
             ' that one wins when present. 32-bit Windows falls back to System32.
-            If File.Exists(lODBC64Path) Then
-                Process.Start(lODBC64Path)
+            If IO.File.Exists(lODBC64Path) Then
+                Diagnostics.Process.Start(lODBC64Path)
             Else
-                Process.Start(lODBC32Path)
+                Diagnostics.Process.Start(lODBC32Path)
             End If
         Catch iException As Exception
             Log.mWrite(NEnums.EState.FAILED, iException)
@@ -178,13 +178,13 @@ New RegistrySetting("HKEY_LOCAL_MACHINE\SOFTWARE\Classes\CLSID\{D3E34B21-9D75-10
             ' The ms-settings URI is only handled from Windows 10 on; older systems start
             ' wuapp.exe with /detectnow instead.
             If lController.mIsWindows10OrGreater Then
-                Process.Start("ms-settings:windowsupdate-action")
+                Diagnostics.Process.Start("ms-settings:windowsupdate-action")
             Else
                 Dim lWindir As String = Environment.GetEnvironmentVariable("windir")
                 If String.IsNullOrEmpty(lWindir) Then
                     lWindir = Environment.GetEnvironmentVariable("SystemRoot")
                 End If
-                Process.Start(Path.Combine(lWindir, "System32\wuapp.exe"), "/detectnow")
+                Diagnostics.Process.Start(Path.Combine(lWindir, "System32\wuapp.exe"), "/detectnow")
             End If
         Catch iException As Exception
             Log.mWrite(NEnums.EState.FAILED, iException)

@@ -1,0 +1,19 @@
+#!/usr/bin/env bash
+# Builds everything and runs the tests under Mono (under Xvfb when no display is set).
+# Ends with the line "N passed, N failed"; exits non-zero when a test fails.
+set -euo pipefail
+cd "$(dirname "$0")"
+source stubs/env.sh
+dotnet build BRIGHT-Support.slnx -nologo -clp:ErrorsOnly
+packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+result=$(mktemp --suffix=.xml)
+run=(mono "$runner" tests/FenvaLio.Tests/bin/Debug/net48/FenvaLio.Tests.dll -noshadow -xml "$result" "$@")
+set +e
+if [ -z "${DISPLAY:-}" ]; then xvfb-run -a "${run[@]}"; else "${run[@]}"; fi
+status=$?
+set -e
+passed=$(grep -o '<assembly [^>]*' "$result" | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*' || echo 0)
+failed=$(grep -o '<assembly [^>]*' "$result" | grep -o ' failed="[0-9]*"' | grep -o '[0-9]*' || echo 0)
+echo "${passed:-0} passed, ${failed:-0} failed"
+[ "$status" -eq 0 ] && [ "${failed:-0}" -eq 0 ] && [ "${passed:-0}" -gt 0 ]

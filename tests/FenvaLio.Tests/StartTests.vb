@@ -1,0 +1,59 @@
+Imports System.IO
+Imports System.Threading
+
+''' <summary>J1 and J6: the main form as a guest, and the command-line arguments that size and place it.</summary>
+Public Class StartTests
+
+  <Fact>
+  Public Sub GuestSeesRemoteAndLoginWithVersion()
+    Using lForm As New Support()
+      lForm.Show()
+      Application.DoEvents()
+      Dim lTitles = lForm.wTbcDefault.TabPages.Cast(Of TabPage)().Select(Function(q) q.Text).ToArray()
+      Assert.Equal({"Remote", "Login"}, lTitles)
+      Assert.False(lForm.pLoggedOn)
+      Dim lVersion = FileVersionInfo.GetVersionInfo(GetType(Support).Assembly.Location).FileVersion
+      Assert.Equal("v" & lVersion, lForm.wLblVersionValue.Text)
+      lForm.Close()
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub LogonKeyOfNowLogsOn()
+    Using lForm As New Support()
+      Dim lKey = lForm.mGetLogonKey(DateTime.Now)
+      Assert.Matches("^[0-9a-f]{32}$", lKey)
+      Assert.NotEqual(lKey, lForm.mGetLogonKey(DateTime.Now.AddSeconds(-101)))
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub ArgumentsSizeAndPlaceTheWindow()
+    Dim lExe = GetType(Support).Assembly.Location
+    Dim lInfo As New ProcessStartInfo("mono", $"""{lExe}"" /width:700 /height:500 /left:30 /top:40 /tab:login") With {.UseShellExecute = False}
+    Using lProcess = Diagnostics.Process.Start(lInfo)
+      Try
+        Dim lGeometry As String = Nothing
+        For lTry = 1 To 60
+          lGeometry = mRun("xdotool", "search --name ""^BRIGHT-Support$"" getwindowgeometry")
+          If lGeometry.Contains("Geometry: 700x500") Then Exit For
+          Thread.Sleep(500)
+        Next
+        Assert.Contains("Geometry: 700x500", lGeometry)
+        Assert.Contains("Position: 30,40", lGeometry)
+      Finally
+        If Not lProcess.HasExited Then lProcess.Kill()
+      End Try
+    End Using
+  End Sub
+
+  Private Shared Function mRun(iFile As String, iArguments As String) As String
+    Dim lInfo As New ProcessStartInfo(iFile, iArguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+    Using lProcess = Diagnostics.Process.Start(lInfo)
+      Dim lOutput = lProcess.StandardOutput.ReadToEnd()
+      lProcess.WaitForExit()
+      Return lOutput
+    End Using
+  End Function
+
+End Class
