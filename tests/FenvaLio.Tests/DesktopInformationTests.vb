@@ -115,7 +115,8 @@ Public Class DesktopInformationTests
     Using lForm As New Form()
       lForm.Controls.Add(New NUserControls.NDesktop.Requirement())
       lForm.Show()
-      mWaitFor(Function() mIsLoaded(lForm, "wLblSystemRequirementResolutionValue"))
+      ' Both rows are awaited, so that no thread of the panel outlives the form.
+      mWaitFor(Function() mIsLoaded(lForm, "wLblSystemRequirementResolutionValue", "wLblSystemRequirementSupportServiceValue"))
       Dim lOk As Integer = Screen.AllScreens.Count(Function(s) s.Bounds.Width >= 1280 AndAlso s.Bounds.Height >= 1024)
       Dim lLabel As Control = lForm.Controls.Find("wLblSystemRequirementResolutionValue", True).Single()
       Assert.Equal(lOk & "/" & Screen.AllScreens.Length & " screens", lLabel.Text)

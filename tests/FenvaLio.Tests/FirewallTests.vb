@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Reflection
-Imports FenvaLio.NLibrary.NControllers
+Imports ApiFirewall = FenvaLio.NLibrary.NControllers.ApiFirewall
 
 ''' <summary>
 ''' The Firewall panel (J15) and ApiFirewall's counting over the Windows Firewall profiles, through the
@@ -50,7 +50,7 @@ Public Class FirewallTests
         Assert.Equal("Portnumber has a invalid value.", mClick(lForm, "wBtnSystemPortCheck"))
         lNumber.Text = "4711"
         Assert.Equal("Name and number fields are required.", mClick(lForm, "wBtnSystemPortOpen"))
-        Assert.Equal("Port '4711' is configured but not enabled for all Windows Firewall Profiles.", mClick(lForm, "wBtnSystemPortCheck"))
+        Assert.Equal("Port '4711' is not configured in the Windows Firewall.", mClick(lForm, "wBtnSystemPortCheck"))
         lName.Text = "Web"
         Assert.Equal("Port '4711' is add to the Windows Firewall with name 'BRIGHT-Web'", mClick(lForm, "wBtnSystemPortOpen"))
         Assert.Equal("Port '4711' is open at the Windows Firewall with name 'BRIGHT-Web'", mClick(lForm, "wBtnSystemPortCheck"))
@@ -71,7 +71,7 @@ Public Class FirewallTests
         Assert.True(lFirewall.mIsEnabled())
         ' Not open anywhere: the firewall answers FileNotFoundException in every profile.
         Dim lPort = lFirewall.mGet(4711)
-        Assert.Equal({4711, 3, 0}, {lPort.pNumber, lPort.pCountAvailable, lPort.pCountEnabled})
+        Assert.Equal({4711, 0, 0}, {lPort.pNumber, lPort.pCountAvailable, lPort.pCountEnabled})
         Assert.Null(lPort.pName)
         ' Added to the current profile (standard) only, so it counts for standard and current.
         lPort = lFirewall.mAdd("BRIGHT-Web", 4711)

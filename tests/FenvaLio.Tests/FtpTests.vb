@@ -108,3 +108,153 @@ Public Class FtpTests
         Assert.Equal(FtpStatusCode.NotLoggedIn, CType(CType(lWrong.pLastException, WebException).Response, FtpWebResponse).StatusCode)
     End Sub
 End Class
+
+''' <summary>
+''' J38-J40 (Ftp tab) and J31-J33 (Backup tab) against the stand-in on port 21 (root only), reached
+''' through download.vendor.example and files.vendor.example, which the hosts file points at 127.0.0.1.
+''' </summary>
+Public Class FtpTabTests
+    Implements IClassFixture(Of FtpTabTests.SServer), IClassFixture(Of SupportStandIn), IDisposable
+
+    Public Class SServer
+        Inherits FtpStandIn
+        Public Sub New()
+            MyBase.New(21, "download.vendor.example|tester:secret", "files.vendor.example|UPLOAD:<FTP_PASSWORD>")
+            File.WriteAllText(Path.Combine(pFolder, "readme.txt"), "read me")
+        End Sub
+    End Class
+
+    Private ReadOnly _server As SServer
+    Private ReadOnly _support As SupportStandIn
+    Private ReadOnly _local As String = Path.Combine(Path.GetTempPath(), "ftp-local-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New(iServer As SServer, iSupport As SupportStandIn)
+        _server = iServer
+        _support = iSupport
+        Directory.CreateDirectory(_local)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(_local, True)
+    End Sub
+
+    ''' <summary>Runs iAction and answers every message box it shows with iAnswer (and the password dialog with the valid password); returns the messages.</summary>
+    Private Function mRun(iAction As Action, Optional iAnswer As DialogResult = DialogResult.Yes) As List(Of String)
+        Dim lTexts As New List(Of String)
+        Using lTimer As New Timer With {.Interval = 100}
+            AddHandler lTimer.Tick, Sub()
+                                        For Each lOpen As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                            If lOpen.GetType().Name = "MessageBoxForm" Then
+                                                lTexts.Add(CStr(lOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(lOpen)))
+                                                lOpen.DialogResult = iAnswer
+                                            ElseIf TypeOf lOpen Is Password AndAlso lOpen.Visible Then
+                                                CType(lOpen, Password).wTxtPassword.Text = _support.pPassword
+                                                CType(lOpen, Password).wBtnContinue.PerformClick()
+                                            End If
+                                        Next
+                                    End Sub
+            lTimer.Start()
+            iAction()
+        End Using
+        Return lTexts
+    End Function
+
+    <Fact>
+    Public Sub J38_J39_J40_FtpTabBrowsesUploadsDownloads()
+        Using lForm As New Form(), lTab As New FenvaLio.NUserControls.Ftp()
+            lForm.Controls.Add(lTab)
+            lForm.Show()
+            lTab.wCbbFtpAccountUrlValue.SelectedItem = "download.vendor.example"
+            lTab.wTxtFtpAccountUsernameValue.Text = "tester"
+            lTab.wTxtFtpAccountPasswordValue.Text = "wrong"
+            Assert.Equal({"Failed connecting to FTP."}, mRun(AddressOf lTab.wBtnFtpAccountLogin.PerformClick))
+            lTab.wTxtFtpAccountPasswordValue.Text = "secret"
+            Assert.Empty(mRun(AddressOf lTab.wBtnFtpAccountLogin.PerformClick))
+            Assert.Equal({"In", "readme.txt"}, lTab.wTrvFtpFolders.Nodes.Cast(Of TreeNode)().Select(Function(q) q.Text))
+            Dim lIn As TreeNode = lTab.wTrvFtpFolders.Nodes(0)
+            lIn.Expand()
+            Assert.Equal({"a.txt"}, lIn.Nodes.Cast(Of TreeNode)().Select(Function(q) q.Text))
+
+            ' J39: upload into the selected folder.
+            lTab.wTrvFtpFolders.SelectedNode = lIn
+            Dim lUpload As String = Path.Combine(_local, "up.txt")
+            File.WriteAllText(lUpload, "uploaded")
+            lTab.wTxtFtpUploadPathValue.Text = lUpload
+            Assert.Equal({"File upload is completed."}, mRun(AddressOf lTab.wBtnFtpUploadExecute.PerformClick))
+            Assert.Equal("uploaded", File.ReadAllText(Path.Combine(_server.pFolder, "In", "up.txt")))
+            Assert.Equal(100, lTab.wPgbFtpUploadState.Value)
+
+            ' J40: queue by double click and Add, Delete takes one off, the queue empties on download.
+            lTab.wTrvFtpFolders.SelectedNode = lTab.wTrvFtpFolders.Nodes(1)
+            Assert.Equal({"Are you sure?"}, mRun(Sub() lTab.GetType().GetMethod("hOnFtpFolderDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lTab, Nothing)))
+            lTab.wTrvFtpFolders.SelectedNode = lIn.Nodes(0)
+            lTab.wBtnFtpDownloadAdd.PerformClick()
+            lTab.wBtnFtpDownloadAdd.PerformClick()
+            lTab.wLstFtpDownloadItems.SelectedIndex = 2
+            mRun(AddressOf lTab.wBtnFtpDownloadDelete.PerformClick)
+            Assert.Equal({"/readme.txt", "/In/a.txt"}, lTab.wLstFtpDownloadItems.Items.Cast(Of Object)().Select(Function(q) q.ToString()))
+            lTab.wTxtFtpDownloadToValue.Text = Path.Combine(_local, "To")
+            Assert.Equal({"File download is completed."}, mRun(AddressOf lTab.wBtnFtpDownloadExecute.PerformClick))
+            Assert.Empty(lTab.wLstFtpDownloadItems.Items)
+            Assert.Equal("read me", File.ReadAllText(Path.Combine(_local, "To", "readme.txt")))
+            Assert.Equal("hello a", File.ReadAllText(Path.Combine(_local, "To", "a.txt")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J31_J32_J33_BackupTabUploadsListsDownloads()
+        Dim lFolder As New FenvaLio.NLibrary.NControllers.Folder(Nothing)
+        lFolder.mSetBright(Path.Combine(_local, "Bright"))
+        Try
+            Using lForm As New Form(), lTab As New FenvaLio.NUserControls.Backup()
+                lForm.Controls.Add(lTab)
+                lForm.Show()
+                ' J31: files -> stamped folder -> 7z -> /In/, then the clean-up question.
+                Dim lUpload As Action = AddressOf lTab.wBtnBackupUploadExecute.PerformClick
+                Assert.Equal({"At least one file is required."}, mRun(lUpload))
+                lTab.wTxtBackupUploadFileValue.Text = Path.Combine(_local, "none.txt")
+                Assert.Equal({"File '" & Path.Combine(_local, "none.txt") & "' not found."}, mRun(lUpload))
+                File.WriteAllText(Path.Combine(_local, "b1.txt"), "backup one")
+                File.WriteAllText(Path.Combine(_local, "b2.txt"), "backup two")
+                lTab.wTxtBackupUploadFileValue.Text = Path.Combine(_local, "b1.txt") & ";" & Path.Combine(_local, "b2.txt")
+                lTab.wTxtBackupUploadNameValue.Text = "Klant"
+                Dim lTexts As List(Of String) = mRun(lUpload)
+                Assert.Equal({"Wilt u de backup bestanden uit '" & lFolder.mGetBackup() & "' opschonen?", "File upload is completed."}, lTexts)
+                Dim lArchive As String = Directory.GetFiles(Path.Combine(_server.pFolder, "In"), "*.7z").Single()
+                Assert.Matches("^[0-9]{8}-[0-9]{6} - Klant\.7z$", Path.GetFileName(lArchive))
+                Assert.Empty(Directory.GetFileSystemEntries(lFolder.mGetBackup()))
+
+                ' J32: the server's backups by name and date, after the password dialog.
+                File.Copy(lArchive, Path.Combine(_server.pFolder, "In", "20200101-080000 - Klant.7z"))
+                File.Copy(lArchive, Path.Combine(_server.pFolder, "In", "20210101-080000 - Andere.7z"))
+                Assert.Empty(mRun(AddressOf lTab.wBtnBackupDownloadFileRefresh.PerformClick))
+                Dim lItems As String() = lTab.wCbbBackupDownloadFileValue.Items.Cast(Of Object)().Select(Function(q) q.ToString()).ToArray()
+                Assert.Equal(3, lItems.Length)
+                Assert.Equal({"Andere (01-01-2021 08:00:00)", "Klant (01-01-2020 08:00:00)"}, lItems.Take(2))
+
+                ' J33: download, extract beside the archive, delete it.
+                Dim lDownload As Action = AddressOf lTab.wBtnBackupDownloadExecute.PerformClick
+                Assert.Equal({"No backup file selected"}, mRun(lDownload))
+                lTab.wCbbBackupDownloadFileValue.SelectedIndex = 0
+                lTab.wTxtBackupDownloadFolderValue.Text = Path.Combine(_local, "Missing")
+                Assert.Equal({"Folder doesn`t exist"}, mRun(lDownload))
+                lTab.wTxtBackupDownloadFolderValue.Text = _local
+                ' Process.Start(folder) runs xdg-open: a recording one comes first on PATH here.
+                File.WriteAllText(Path.Combine(_local, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & Path.Combine(_local, "opened") & """" & vbLf)
+                Process.Start("chmod", "+x """ & Path.Combine(_local, "xdg-open") & """").WaitForExit()
+                Dim lPath As String = Environment.GetEnvironmentVariable("PATH")
+                Environment.SetEnvironmentVariable("PATH", _local & Path.PathSeparator & lPath)
+                Try
+                    Assert.Equal({"File Download is completed."}, mRun(lDownload))
+                Finally
+                    Environment.SetEnvironmentVariable("PATH", lPath)
+                End Try
+                Assert.Equal(Path.Combine(_local, "20210101-080000 - Andere"), File.ReadAllText(Path.Combine(_local, "opened")).Trim())
+                Assert.Equal("backup two", File.ReadAllText(Path.Combine(_local, "20210101-080000 - Andere", "b2.txt")))
+                Assert.False(File.Exists(Path.Combine(_local, "20210101-080000 - Andere.7z")))
+            End Using
+        Finally
+            lFolder.mSetBright(Nothing)
+        End Try
+    End Sub
+End Class

@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Reflection
+Imports Microsoft.Win32
 
 ''' <summary>
 ''' The Mobile tab (J17-J24) against the device stand-in: a folder named by RAPI_DEVICE with device.ini,
@@ -74,13 +75,14 @@ Public Class MobileTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
       _timer.Dispose()
-      _form.Dispose()
+      ' Hidden, not disposed: the tab's device monitor (ApiRemote) outlives it and still updates its labels.
+      _form.Hide()
       If Directory.Exists(pFolder) Then Directory.Delete(pFolder, True)
     End Sub
   End Class
 
   Private Shared Function mConnected(ByVal iHost As Host) As Boolean
-    Return iHost.mWait(Function() iHost.mText("wLblDeviceInfoFrameworkValue") <> "-" AndAlso iHost.mText("wTxtDeviceInstallationFolderValue") <> "\BRIGHT\Download")
+    Return iHost.mWait(Function() iHost.mText("wLblDeviceInfoFrameworkValue") <> "-" AndAlso iHost.mText("wTxtDeviceInstallationFolderValue") = "\Application\BRIGHT\Download")
   End Function
 
   <Fact>
@@ -98,7 +100,6 @@ Public Class MobileTests
       Assert.Equal("MOTOROLA_MC70", lTypes.SelectedItem.ToString())
       Assert.Equal("MOTOROLA_MT2000", lTypes.Items(5).ToString())
       Assert.StartsWith("***", lTypes.Items(6).ToString())
-      Assert.Equal("\Application\BRIGHT\Download", lHost.mText("wTxtDeviceInstallationFolderValue"))
 
       Directory.Delete(lHost.pFolder, True)
       Assert.True(lHost.mWait(Function() lHost.mText("wLblDeviceInfoStateValue") = "Disconnected", 1000))
@@ -159,5 +160,129 @@ Public Class MobileTests
       Assert.False(Directory.Exists(lHost.pFolder))
     End Using
   End Sub
+
+  ''' <summary>Runs iAction with the registry keys given created (keys that were there before stay) and removed afterwards.</summary>
+  Private Shared Sub mWithKeys(ByVal iAction As Action, ByVal ParamArray iKeys As String())
+    Dim lCreated As New List(Of String)
+    Try
+      For Each lKey As String In iKeys
+        Dim lRoot As RegistryKey = If(lKey.StartsWith("HKCU\"), Registry.CurrentUser, Registry.LocalMachine)
+        Dim lPath As String = lKey.Substring(5)
+        If lRoot.OpenSubKey(lPath) Is Nothing Then lCreated.Add(lKey)
+        lRoot.CreateSubKey(lPath).Close()
+      Next
+      iAction()
+    Finally
+      For Each lKey As String In lCreated
+        Call If(lKey.StartsWith("HKCU\"), Registry.CurrentUser, Registry.LocalMachine).DeleteSubKeyTree(lKey.Substring(5), False)
+      Next
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub J23HostInfoShowsServicesAndSplitDisable()
+    Dim lStore As String = Path.GetTempFileName()
+    File.WriteAllText(lStore, String.Join(vbLf, "[root\cimv2\Win32_Service]", "Name=WcesComm", "State=Running", "StartName=LocalSystem",
+      "[root\cimv2\Win32_Service]", "Name=RapiMgr", "State=Stopped", "StartName=NT AUTHORITY\LocalService"))
+    Environment.SetEnvironmentVariable("WMI_STORE", lStore)
+    mWithKeys(Sub()
+                Registry.LocalMachine.OpenSubKey(cRapiMgr, True).SetValue("SvcHostSplitDisable", 1, RegistryValueKind.DWord)
+                Using lHost As New Host
+                  Assert.True(lHost.mWait(Function() lHost.mText("wLblHostInfoServiceOtherValue") <> "Loading.." AndAlso lHost.mText("wLblHostInfoService2003Value") <> "Loading.."))
+                  Assert.Equal("Running (LocalSystem)", lHost.mText("wLblHostInfoService2003Value"))
+                  Assert.Equal(Color.Black, lHost.mFind(Of Label)("wLblHostInfoService2003Value").ForeColor)
+                  Assert.Equal("Stopped (NT AUTHORITY\LocalService)", lHost.mText("wLblHostInfoServiceOtherValue"))
+                  Assert.Equal(Color.DarkRed, lHost.mFind(Of Label)("wLblHostInfoServiceOtherValue").ForeColor)
+                  Assert.True(lHost.mWait(Function() lHost.mText("wLblHostInfoRegistryHostSplitDisableValue") = "1x set"))
+                End Using
+              End Sub, "HKLM\" & cRapiMgr, "HKLM\" & cWcesComm)
+    File.Delete(lStore)
+  End Sub
+
+  Private Const cRapiMgr As String = "SYSTEM\CurrentControlSet\Services\RapiMgr"
+  Private Const cWcesComm As String = "SYSTEM\CurrentControlSet\Services\WcesComm"
+  Private Const cCeServices As String = "SOFTWARE\Microsoft\Windows CE Services"
+
+  <Fact>
+  Public Sub J24RegistryTroubleshootersChangeTheirKeys()
+    mWithKeys(Sub()
+                Registry.CurrentUser.CreateSubKey(cCeServices & "\Partners\1a2b").Close()
+                Registry.CurrentUser.CreateSubKey(cCeServices & "\Partners\3c4d").Close()
+                Using lHost As New Host
+                  Assert.Equal("- There are 2 profile(s) deleted" & vbLf & "- Wmdc settings reset completed", lHost.mClick("wBtnHostTroubleshootResetWmdc").Replace(vbCr, ""))
+                  Assert.Empty(Registry.CurrentUser.OpenSubKey(cCeServices & "\Partners").GetSubKeyNames())
+                  Assert.Equal(10, Registry.LocalMachine.OpenSubKey(cCeServices).GetValue("ConnectTypesAllowed"))
+                  Assert.Equal(1, Registry.CurrentUser.OpenSubKey(cCeServices).GetValue("Sync window display mode"))
+
+                  Assert.Equal("2 registery keys changed", lHost.mClick("wBtnHostTroubleshootHostSplitDisable"))
+                  Assert.Equal(1, Registry.LocalMachine.OpenSubKey(cWcesComm).GetValue("SvcHostSplitDisable"))
+                  Assert.True(lHost.mWait(Function() lHost.mText("wLblHostInfoRegistryHostSplitDisableValue") = "2x set"))
+                  Assert.Equal("0 registery keys changed", lHost.mClick("wBtnHostTroubleshootHostSplitDisable"))
+                End Using
+              End Sub, "HKCU\" & cCeServices, "HKLM\" & cCeServices, "HKLM\" & cRapiMgr, "HKLM\" & cWcesComm)
+  End Sub
+
+  ''' <summary>A folder put first on PATH (and as windir) whose programs note their name and arguments in calls.log; restored afterwards.</summary>
+  Private Shared Sub mWithPrograms(ByVal iAction As Action(Of String), ByVal ParamArray iPrograms As String())
+    Dim lBin As String = Path.Combine(Path.GetTempPath(), "rapi-bin-" & Guid.NewGuid().ToString("N"))
+    Dim lPath As String = Environment.GetEnvironmentVariable("PATH")
+    Dim lWindir As String = Environment.GetEnvironmentVariable("windir")
+    Try
+      For Each lProgram As String In iPrograms
+        Dim lFile As String = Path.Combine(lBin, lProgram)
+        Directory.CreateDirectory(Path.GetDirectoryName(lFile))
+        File.WriteAllText(lFile, "#!/bin/sh" & vbLf & "echo ""$(basename ""$0"") $*"" >> """ & lBin & "/calls.log""" & vbLf & "[ ""$1"" = /show ] && sleep 30" & vbLf & "exit 0" & vbLf)
+        Process.Start("chmod", "+x """ & lFile & """").WaitForExit()
+      Next
+      Environment.SetEnvironmentVariable("PATH", lBin & ":" & lPath)
+      Environment.SetEnvironmentVariable("windir", lBin)
+      iAction(lBin)
+    Finally
+      Environment.SetEnvironmentVariable("PATH", lPath)
+      Environment.SetEnvironmentVariable("windir", lWindir)
+      Directory.Delete(lBin, True)
+    End Try
+  End Sub
+
+  Private Shared Function mCalls(ByVal iBin As String) As String()
+    Dim lLog As String = Path.Combine(iBin, "calls.log")
+    Return If(File.Exists(lLog), File.ReadAllLines(lLog), New String() {})
+  End Function
+
+  <Fact>
+  Public Sub J24ProgramTroubleshootersRunTheirPrograms()
+    mWithPrograms(Sub(iBin)
+                    mWithKeys(Sub()
+                                Using lHost As New Host
+                                  Assert.Equal("No process found.", lHost.mClick("wBtnHostTroubleshootKillActiveSync"))
+
+                                  Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootDisableSleepMode"))
+                                  Assert.Equal(8, mCalls(iBin).Count(Function(c) c.StartsWith("powercfg.exe -change -")))
+                                  Assert.Contains("powercfg.exe -change -hibernate-timeout-dc 0", mCalls(iBin))
+
+                                  Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootShowNonPresent"))
+                                  Assert.Equal(1, Registry.LocalMachine.OpenSubKey(cEnvironment).GetValue("DEVMGR_SHOW_NONPRESENT_DEVICES"))
+                                  Assert.True(lHost.mWait(Function() mCalls(iBin).Contains("cmd.exe /C devmgmt.msc")))
+
+                                  ' WMDC is started once with /show; while it runs a second start leaves it.
+                                  Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootStartWmdc"))
+                                  Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootStartWmdc"))
+                                  Assert.Equal({"wmdc.exe /show"}, mCalls(iBin).Where(Function(c) c.StartsWith("wmdc")).ToArray())
+                                  Dim lWmdc As NLibrary.NModels.Process = New NLibrary.NControllers.Process(Nothing).mGetByPath(Path.Combine(iBin, "WindowsMobile/wmdc.exe"))
+                                  Assert.True(lWmdc.pIsRunning)
+                                  lWmdc.pSystem.Kill()
+
+                                  ' Mono names a process after its program file only for a native one, so a copy of sleep stands for WMDC here.
+                                  File.Copy("/bin/sleep", Path.Combine(iBin, "wmdc.exe"))
+                                  Dim lRunning As Process = Process.Start(Path.Combine(iBin, "wmdc.exe"), "30")
+                                  Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootKillWmdc"))
+                                  Assert.True(lRunning.WaitForExit(2000))
+                                  Assert.Equal("No process found.", lHost.mClick("wBtnHostTroubleshootKillWmdc"))
+                                End Using
+                              End Sub, "HKLM\" & cEnvironment)
+                  End Sub, "cmd.exe", "powercfg.exe", "WindowsMobile/wmdc.exe")
+  End Sub
+
+  Private Const cEnvironment As String = "SYSTEM\CurrentControlSet\Control\Session Manager\Environment"
 
 End Class

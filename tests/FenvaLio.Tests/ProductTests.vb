@@ -17,8 +17,8 @@ Public Class ProductTests
     File.WriteAllText(Path.Combine(lRoot, "Admin1", "BRIGHT.ini"), String.Join(vbCrLf, "[App1.mde]", "AppsVersie=5.1", "DataPadNaam=" & lData1,
       "[Data1.mdb]", "DataVersie=12", "[App2.mde]", "AppsVersie=5.2", "DataPadNaam=" & lData1))
     File.WriteAllText(Path.Combine(lRoot, "Admin2", "BRIGHT.ini"), String.Join(vbCrLf, "[Data2.mdb]", "DataVersie=3", "[App3.mde]", "AppsVersie=1", "DataPadNaam=" & lData2))
+    Dim lFolder As New FenvaLio.NLibrary.NControllers.Folder(Nothing)
     Try
-      Dim lFolder As New FenvaLio.NLibrary.NControllers.Folder(Nothing)
       lFolder.mSetBright(lRoot)
       Using lForm As New Form()
         lForm.Controls.Add(New FenvaLio.NUserControls.Product())
@@ -30,6 +30,7 @@ Public Class ProductTests
           "Data2.mdb (" & lData2 & "): App3.mde (" & Path.Combine(lRoot, "Admin2", "App3.mde") & ")"}, lNodes)
       End Using
     Finally
+      lFolder.mSetBright(Nothing)
       Directory.Delete(lRoot, True)
     End Try
   End Sub

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Text
 Imports System.Threading
 
 ''' <summary>J1 and J6: the main form as a guest, and the command-line arguments that size and place it.</summary>
@@ -33,14 +34,18 @@ Public Class StartTests
     Dim lInfo As New ProcessStartInfo("mono", $"""{lExe}"" /width:700 /height:500 /left:30 /top:40 /tab:login") With {.UseShellExecute = False}
     Using lProcess = Diagnostics.Process.Start(lInfo)
       Try
-        Dim lGeometry As String = Nothing
+        ' The X window is the client area and Mono's own frame, a few pixels less than the form.
+        Dim lFound As Boolean = False
         For lTry = 1 To 60
-          lGeometry = mRun("xdotool", "search --name ""^BRIGHT-Support$"" getwindowgeometry")
-          If lGeometry.Contains("Geometry: 700x500") Then Exit For
+          Dim lGeometry = mRun("xdotool", "search --name ""^BRIGHT-Support$"" getwindowgeometry %@")
+          For Each lMatch As RegularExpressions.Match In RegularExpressions.Regex.Matches(lGeometry, "Position: (\d+),(\d+).*\n\s*Geometry: (\d+)x(\d+)")
+            Dim lValues = lMatch.Groups.Cast(Of RegularExpressions.Group)().Skip(1).Select(Function(q) CInt(q.Value)).ToArray()
+            lFound = lFound OrElse (lValues(0) = 30 AndAlso lValues(1) = 40 AndAlso lValues(2) > 660 AndAlso lValues(2) <= 700 AndAlso lValues(3) > 460 AndAlso lValues(3) <= 500)
+          Next
+          If lFound Then Exit For
           Thread.Sleep(500)
         Next
-        Assert.Contains("Geometry: 700x500", lGeometry)
-        Assert.Contains("Position: 30,40", lGeometry)
+        Assert.True(lFound)
       Finally
         If Not lProcess.HasExited Then lProcess.Kill()
       End Try

@@ -74,7 +74,7 @@ Public Class WebserviceTests
   Public Sub RegistrationplacesNeedTheRightPassword()
     Dim lService As New ref.nl.skv.gtskv.TransportWebservice With {.Url = cUrl}
     Assert.Equal({"Zwolle", "Deventer"}, lService.GetRegistrationplaces("tester", "secret", "nl").Registrationplaces.Select(Function(iPlace) iPlace.Name))
-    Assert.Throws(Of SoapException)(Function() lService.GetRegistrationplaces("tester", "wrong", "nl"))
+    Assert.ThrowsAny(Of SoapException)(Function() lService.GetRegistrationplaces("tester", "wrong", "nl"))
   End Sub
 
   <Fact>

@@ -699,13 +699,13 @@ Public Class Mobile
     Private Sub mUpdateDeviceSettings()
         ' This method rebuilds the combo box directly. When called off the UI thread, it re-enters
         ' itself through Invoke and returns.
+        Try
         If Me.InvokeRequired Then
             Me.Invoke(New dUpdateDevice(AddressOf mUpdateDeviceSettings))
 
             Exit Sub
         End If
 
-        Try
             Dim lActiveDevice As SListItem = CType(wCbbDeviceSettingsTypeValue.SelectedItem, SListItem)
 
             ' The current selection is remembered before Items.Clear wipes it, so the rebuild can

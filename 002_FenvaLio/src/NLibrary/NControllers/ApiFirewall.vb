@@ -77,6 +77,7 @@ Namespace NLibrary.NControllers
                     fPort = Nothing
                     fProfile = Nothing
                 Next
+                If fResult.pName Is Nothing Then fResult.pCountAvailable = 0
             End If
 
             Return fResult

@@ -170,7 +170,7 @@ Namespace NLibrary.NControllers
 
 
       ' Path.Combine would discard the archive path if the second part began with a backslash.
-      If (mSection.StartsWith("\")) Then mSection = mSection.Substring(1)
+      If (mSection.StartsWith("\") OrElse mSection.StartsWith(IO.Path.DirectorySeparatorChar)) Then mSection = mSection.Substring(1)
 
       Dim mDestination As String = IO.Path.Combine(iArchive, mSection)
       If Not (Directory.Exists(mDestination)) Then Directory.CreateDirectory(mDestination)

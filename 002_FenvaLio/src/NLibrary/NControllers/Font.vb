@@ -28,7 +28,7 @@ Namespace NLibrary.NControllers
 
             Dim fPathSource = iFile
             Dim fFilename = IO.Path.GetFileName(iFile)
-            Dim fPathDestination = IO.Path.Combine(IO.Path.Combine(Environment.GetEnvironmentVariable("systemroot"), "fonts"), fFilename)
+            Dim fPathDestination = IO.Path.Combine(IO.Path.Combine(Environment.GetEnvironmentVariable("SystemRoot"), "Fonts"), fFilename)
 
             If (New FileInfo(fPathDestination).Exists) Then
                 BRIGHT_Framework_Lib_Log.Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.DEBUG, $"Font {fFilename} already exists.")
@@ -40,7 +40,7 @@ Namespace NLibrary.NControllers
             Dim PFC As New PrivateFontCollection()
             PFC.AddFontFile(iFile)
             Dim fFontFamily = PFC.Families(0)
-            Dim l_oRegKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts", True)
+            Dim l_oRegKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts")
             l_oRegKey.SetValue(fFontFamily.Name, IO.Path.GetFileName(iFile))
         End Sub
 

@@ -8,6 +8,7 @@ Namespace NLibrary.NModels
     ''' <summary>"LocalSystem" for that account, else domain\user.</summary>
     Public ReadOnly Property pFullName As String
       Get
+        If String.Equals(pUsername, "LocalSystem", StringComparison.OrdinalIgnoreCase) Then Return "LocalSystem"
         If String.IsNullOrEmpty(pDomain) Then Return pUsername
         Return pDomain & "\" & pUsername
       End Get

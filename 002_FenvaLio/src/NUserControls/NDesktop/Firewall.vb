@@ -98,7 +98,7 @@ Public Class Firewall
 
             Dim objFirewallPort As FirewallPort = _controllerApiFirewall.mGet(CInt(wTxtSystemPortNumberValue.Text))
             ' Equal counts mean every rule found is enabled, so nothing is added.
-            If objFirewallPort.pCountAvailable = objFirewallPort.pCountEnabled Then
+            If objFirewallPort.pCountAvailable > 0 AndAlso objFirewallPort.pCountAvailable = objFirewallPort.pCountEnabled Then
                 MsgBox("Port '" & wTxtSystemPortNumberValue.Text & "' is already enabled at the Windows Firewall.", MsgBoxStyle.Exclamation, Nothing)
                 Exit Try
             End If

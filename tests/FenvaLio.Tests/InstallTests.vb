@@ -1,0 +1,264 @@
+Imports System.Globalization
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports Microsoft.Win32
+Imports FolderController = FenvaLio.NLibrary.NControllers.Folder
+
+''' <summary>
+''' The Install tab (J25-J30) on a main form, fetching through the support service stand-in
+''' (SupportStandIn). The programs that the tab starts are copies of stubs/bin/record-call, which note
+''' their calls in STUB_CALLS, or, where a download drops the executable bit, of SupportService.exe,
+''' which notes them in &lt;its path&gt;.log.
+''' </summary>
+Public Class InstallTests
+  Implements IClassFixture(Of SupportStandIn)
+  Implements IDisposable
+
+  Private ReadOnly _server As SupportStandIn
+  Private ReadOnly _root As String = Path.Combine(Path.GetTempPath(), "install-" & Guid.NewGuid().ToString("N"))
+  Private ReadOnly _calls As String = Path.Combine(_root, "calls.log")
+  Private ReadOnly _stubs As String
+  Private ReadOnly _path As String = Environment.GetEnvironmentVariable("PATH")
+  Private ReadOnly _culture As CultureInfo = Thread.CurrentThread.CurrentUICulture
+
+  Public Sub New(iServer As SupportStandIn)
+    _server = iServer
+    ' SupportService.exe lies in <stubs>\SupportService\bin\Debug\net48.
+    _stubs = Path.GetFullPath(Path.Combine(iServer.pExe, "..", "..", "..", "..", ".."))
+    Directory.CreateDirectory(_root)
+    Environment.SetEnvironmentVariable("STUB_CALLS", _calls)
+    Environment.SetEnvironmentVariable("PATH", Path.Combine(_stubs, "Windows") & Path.PathSeparator & _path)
+  End Sub
+
+  Public Sub Dispose() Implements IDisposable.Dispose
+    Environment.SetEnvironmentVariable("STUB_CALLS", Nothing)
+    Environment.SetEnvironmentVariable("PATH", _path)
+    Thread.CurrentThread.CurrentUICulture = _culture
+    Directory.Delete(_root, True)
+  End Sub
+
+#Region "Helpers"
+  ''' <summary>The Install tab on a shown main form whose BRIGHT folder is the test's own.</summary>
+  Private Function mOpen(iForm As FenvaLio.Support) As FenvaLio.NUserControls.Install
+    Call New FolderController(iForm).mSetBright(_root)
+    iForm.Show()
+    Dim lInstall As New FenvaLio.NUserControls.Install With {.Dock = DockStyle.Fill}
+    iForm.Controls.Add(lInstall)
+    lInstall.BringToFront()
+    Application.DoEvents()
+    Return lInstall
+  End Function
+
+  ''' <summary>Clicks a button and answers each message box it shows with OK; gives their texts.</summary>
+  Private Shared Function mClick(iButton As Button) As List(Of String)
+    Dim lTexts As New List(Of String)
+    Dim lSeen As New HashSet(Of Form)
+    Using lTimer As New Windows.Forms.Timer With {.Interval = 100}
+      AddHandler lTimer.Tick, Sub()
+                                Dim lBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(q) q.GetType().Name = "MessageBoxForm" AndAlso Not lSeen.Contains(q))
+                                If lBox Is Nothing Then Return
+                                lSeen.Add(lBox)
+                                lTexts.Add(CStr(lBox.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(lBox)))
+                                lBox.DialogResult = DialogResult.OK
+                              End Sub
+      lTimer.Start()
+      iButton.PerformClick()
+    End Using
+    Return lTexts
+  End Function
+
+  Private Shared Sub mWait(iDone As Func(Of Boolean))
+    For lTry = 1 To 300
+      Application.DoEvents()
+      If iDone() Then Return
+      Thread.Sleep(50)
+    Next
+    Assert.True(iDone())
+  End Sub
+
+  Private Function mServed(iOnline As String) As String
+    Dim lPath As String = Path.Combine(_server.pFolder, iOnline.TrimStart("/"c))
+    Directory.CreateDirectory(Path.GetDirectoryName(lPath))
+    Return lPath
+  End Function
+
+  ''' <summary>Serves at iOnline a zip made by 7za (which keeps the executable bit): name in the zip -> file.</summary>
+  Private Sub mServeZip(iOnline As String, iFiles As IDictionary(Of String, String))
+    Dim lFolder As String = Path.Combine(_root, "zip-" & Guid.NewGuid().ToString("N"))
+    For Each lFile In iFiles
+      Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(lFolder, lFile.Key)))
+      File.Copy(lFile.Value, Path.Combine(lFolder, lFile.Key))
+    Next
+    Using lProcess = Diagnostics.Process.Start(New ProcessStartInfo("7za", $"a -tzip ""{mServed(iOnline)}"" .") With {.WorkingDirectory = lFolder, .UseShellExecute = False, .RedirectStandardOutput = True})
+      lProcess.StandardOutput.ReadToEnd()
+      lProcess.WaitForExit()
+    End Using
+  End Sub
+
+  Private ReadOnly Property pRecorder As String
+    Get
+      Return Path.Combine(_stubs, "bin", "record-call")
+    End Get
+  End Property
+
+  Private Function mCalls() As String()
+    Return If(File.Exists(_calls), File.ReadAllLines(_calls).Select(Function(q) q.Trim()).ToArray(), {})
+  End Function
+
+  ''' <summary>Registers an Office whose Access lies in iPath under HKLM\iKey; gives the key to delete.</summary>
+  Private Shared Function mAddAccess(iKey As String, iPath As String) As String
+    Using lKey As RegistryKey = Registry.LocalMachine.CreateSubKey(iKey & "\Access\InstallRoot")
+      lKey.SetValue("Path", iPath)
+    End Using
+    Return iKey
+  End Function
+#End Region
+
+  <Fact>
+  Public Sub J25_OfficeRuntimeIsChosenDownloadedAndInstalled()
+    Const lOffice As String = "SOFTWARE\Microsoft\Office\ClickToRun"
+    mAddAccess(lOffice & "\REGISTRY\MACHINE\Software\Microsoft\Office\16.0", "/opt/office16")
+    Registry.LocalMachine.CreateSubKey(lOffice & "\Configuration").SetValue("ProductReleaseIds", "O365ProPlusRetail")
+    Dim lInstaller As String = mServed("/BS-Installatie-Tools/Runtime365NL/setupaccessruntimeretail.x86.nl-nl_.exe")
+    File.Copy(_server.pExe, lInstaller)
+    Thread.CurrentThread.CurrentUICulture = New CultureInfo("nl-NL")
+    Try
+      Using lForm As New FenvaLio.Support()
+        Dim lInstall = mOpen(lForm)
+        Assert.Equal(9, lInstall.wLstInstallOfficeLanguage.Items.Count)
+        Assert.Equal("365 NL", lInstall.wLstInstallOfficeLanguage.SelectedItem)
+        Assert.False(lInstall.wBtnInstallOfficeNavigationInstall.Enabled)
+
+        lInstall.wLstInstallOfficeLanguage.SelectedIndex = -1
+        Assert.Equal({"Language is required."}, mClick(lInstall.wBtnInstallOfficeNavigationDownload))
+        lInstall.wLstInstallOfficeLanguage.SelectedItem = "365 NL"
+
+        Assert.Empty(mClick(lInstall.wBtnInstallOfficeNavigationDownload))
+        mWait(Function() lInstall.wBtnInstallOfficeNavigationInstall.Enabled)
+        Dim lTexts = mClick(lInstall.wBtnInstallOfficeNavigationInstall)
+        Assert.Equal(2, lTexts.Count)
+        Assert.Matches("^Office 365 \(X(86|64)\) already installed\.", lTexts(0))
+        Assert.StartsWith("If the installation of 'setupaccessruntimeretail.x86.nl-nl_.exe' is completed", lTexts(1))
+        Dim lLog = Path.Combine(New FolderController(lForm).mGetDownload(), "setupaccessruntimeretail.x86.nl-nl_.exe.log")
+        Assert.True(File.Exists(lLog))
+        lForm.Close()
+      End Using
+    Finally
+      Registry.LocalMachine.DeleteSubKeyTree(lOffice, False)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub J26_ToolIsDownloadedIntoTheUpdateFolderAndStarted()
+    mServeZip("/BRIGHT-Update/BRIGHT-AccessUpdater.zip", New Dictionary(Of String, String) From {{"BRIGHT-AccessUpdater.exe", pRecorder}})
+    Using lForm As New FenvaLio.Support()
+      Dim lInstall = mOpen(lForm)
+      lInstall.wLstInstallToolTool.SelectedIndex = 1
+      Assert.False(lInstall.wBtnInstallToolsNavigationStart.Enabled)
+      Assert.Empty(mClick(lInstall.wBtnInstallToolsNavigationDownload))
+      mWait(Function() lInstall.wBtnInstallToolsNavigationStart.Enabled)
+      Assert.True(File.Exists(Path.Combine(New FolderController(lForm).mGetUpdate(), "BRIGHT-AccessUpdater.exe")))
+      Assert.Empty(mClick(lInstall.wBtnInstallToolsNavigationStart))
+      mWait(Function() mCalls().Contains("BRIGHT-AccessUpdater.exe"))
+      lForm.Close()
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub J27_FontsAreListedAndInstalledOrFailed()
+    Dim lSource As String = Directory.GetFiles("/usr/share/fonts", "*.ttf", SearchOption.AllDirectories).First()
+    Dim lBroken As String = Path.Combine(_root, "Broken.ttf")
+    File.WriteAllBytes(lBroken, {0, 1, 2, 3})
+    mServeZip("/BS-Installatie-Tools/BRIGHT-Tools/Fonts/Fonts.zip", New Dictionary(Of String, String) From {{"Sans.ttf", lSource}, {"Broken.ttf", lBroken}, {"Read.me", lBroken}})
+    Dim lSystemRoot As String = Environment.GetEnvironmentVariable("SystemRoot")
+    Environment.SetEnvironmentVariable("SystemRoot", _root)
+    Directory.CreateDirectory(Path.Combine(_root, "Fonts"))
+    Const lFonts As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts"
+    Try
+      Using lForm As New FenvaLio.Support()
+        Dim lInstall = mOpen(lForm)
+        Assert.Empty(mClick(lInstall.wBtnInstallFontNavigationDownload))
+        mWait(Function() lInstall.wLstInstallFontFile.Items.Count = 2)
+        Assert.Equal({"Broken.ttf", "Sans.ttf"}, lInstall.wLstInstallFontFile.Items.Cast(Of Object)().Select(Function(q) q.ToString()).ToArray())
+        Assert.Equal({"No item selected"}, mClick(lInstall.wBtnInstallFontNavigationInstall))
+
+        Dim lRightClick = Sub() GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lInstall.wLstInstallFontFile, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+        lRightClick()
+        Assert.Equal(2, lInstall.wLstInstallFontFile.SelectedItems.Count)
+        lRightClick()
+        Assert.Equal(0, lInstall.wLstInstallFontFile.SelectedItems.Count)
+        lRightClick()
+
+        Assert.Equal({"Items failed:" & vbCrLf & "Broken.ttf" & vbCrLf & vbCrLf & "Items installed:" & vbCrLf & "Sans.ttf"}, mClick(lInstall.wBtnInstallFontNavigationInstall))
+        Assert.True(File.Exists(Path.Combine(_root, "Fonts", "Sans.ttf")))
+        Using lKey As RegistryKey = Registry.LocalMachine.OpenSubKey(lFonts, True)
+          Dim lName As String = lKey.GetValueNames().Single(Function(q) CStr(lKey.GetValue(q)) = "Sans.ttf")
+          lKey.DeleteValue(lName)
+        End Using
+        lForm.Close()
+      End Using
+    Finally
+      Environment.SetEnvironmentVariable("SystemRoot", lSystemRoot)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub J28_OcxFilesAreMovedUpListedAndRun()
+    Dim lPlain As String = Path.Combine(_root, "plain.bat")
+    File.WriteAllText(lPlain, File.ReadAllText(pRecorder))
+    mServeZip("/BS-Installatie-Tools/BRIGHT-OCX/BRIGHT-OCX-W7.zip", New Dictionary(Of String, String) From {{"BRIGHT-OCX/A.bat", pRecorder}, {"BRIGHT-OCX/B.bat", lPlain}})
+    Using lForm As New FenvaLio.Support()
+      Dim lInstall = mOpen(lForm)
+      Assert.Empty(mClick(lInstall.wBtnInstallOcxNavigationDownload))
+      mWait(Function() lInstall.wLstInstallOcxFile.Items.Count = 2)
+      Assert.False(Directory.Exists(Path.Combine(New FolderController(lForm).mGetOcx(), "BRIGHT-OCX")))
+      Assert.Equal({"No item selected"}, mClick(lInstall.wBtnInstallOcxNavigationInstall))
+      lInstall.wLstInstallOcxFile.SelectedIndex = 0
+      lInstall.wLstInstallOcxFile.SelectedIndex = 1
+      ' B.bat can't be run: it lost its executable bit.
+      Assert.Equal({"Items failed:" & vbCrLf & "B.bat" & vbCrLf & vbCrLf & "Items installed:" & vbCrLf & "A.bat"}, mClick(lInstall.wBtnInstallOcxNavigationInstall))
+      Assert.Equal({"A.bat /s"}, mCalls())
+      lForm.Close()
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub J30_ShortcutsAreMadeForEachUserAndBright()
+    Dim lOffice As String = mAddAccess("SOFTWARE\Microsoft\Office\14.0", "/opt/office14")
+    Dim lAdministration As String = Path.Combine(_root, "Admin")
+    For Each lFolder In {"Users/Jan", "Users/BRIGHT"}
+      Directory.CreateDirectory(Path.Combine(lAdministration, lFolder))
+      File.WriteAllText(Path.Combine(lAdministration, lFolder, "XApps.mde"), "")
+    Next
+    File.WriteAllText(Path.Combine(lAdministration, "Admin.ico"), "")
+    Try
+      Using lForm As New FenvaLio.Support()
+        Dim lInstall = mOpen(lForm)
+        Assert.StartsWith("Office 2010 (", lInstall.wLstInstallShortcutRuntimeValue.SelectedItem.ToString())
+        lInstall.wTxtInstallShortcutAdministrationValue.Text = lAdministration
+        Assert.Equal("2 users", lInstall.wLblInstallShortcutUsersValue.Text)
+        Assert.Equal(Path.Combine(lAdministration, "Admin.ico"), lInstall.wTxtInstallShortcutIconValue.Text)
+        Assert.Equal({"XApps.mde"}, lInstall.wLstInstallShortcutAppsValue.Items.Cast(Of String)().ToArray())
+
+        Assert.Empty(mClick(lInstall.wBtnInstallShortcutNavigationCreate))
+        Dim lShortcuts As String = New FolderController(lForm).mGetShortcut()
+        Dim lUsers As String = Path.Combine(lAdministration, "Users")
+        Assert.Equal({"TargetPath=/opt/office14/MSACCESS.EXE",
+                      $"Arguments=/runtime ""{Path.Combine(lUsers, "%username%", "XApps.mde")}""",
+                      "WorkingDirectory=" & Path.Combine(lUsers, "%username%"),
+                      "IconLocation=" & Path.Combine(lAdministration, "Admin.ico")},
+                     File.ReadAllLines(Path.Combine(lShortcuts, "%username%", "Admin.lnk")))
+        Assert.Equal($"Arguments=/runtime ""{Path.Combine(lUsers, "BRIGHT", "XApps.mde")}""",
+                     File.ReadAllLines(Path.Combine(lShortcuts, "BRIGHT", "Admin.lnk"))(1))
+
+        Assert.Empty(mClick(lInstall.wBtnInstallShortcutNavigationOpenBrightShortcut))
+        mWait(Function() mCalls().Contains("explorer.exe " & lShortcuts))
+        lForm.Close()
+      End Using
+    Finally
+      Registry.LocalMachine.DeleteSubKeyTree(lOffice, False)
+    End Try
+  End Sub
+
+End Class
