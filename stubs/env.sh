@@ -11,3 +11,6 @@ if [ -w /etc/hosts ]; then
     grep -q "[[:space:]]$h\$" /etc/hosts || echo "127.0.0.1 $h" >> /etc/hosts
   done
 fi
+# Program Files of the stand-in Windows (MISCommunicator is looked up there) and the stand-ins' data.
+export STUBS_DATA="${STUBS_DATA:-$HOME/.bright-stubs}"
+export ProgramFiles="${ProgramFiles:-$STUBS_DATA/Program Files}"

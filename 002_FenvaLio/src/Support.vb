@@ -395,6 +395,7 @@ Public Class Support
   Private Sub mUpdateTabHolder()
     BackColor = wTbcDefault.BackColor
 
+    ActiveControl = wTbcDefault
     wTbcDefault.TabPages.Clear()
 
     Dim lImageList As New ImageList

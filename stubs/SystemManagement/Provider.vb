@@ -101,7 +101,7 @@ Friend Module Provider
         Dim lIsClass As Boolean = TypeOf iTarget Is ManagementClass
         If lIsClass <> iMethod.Equals("Create", StringComparison.OrdinalIgnoreCase) Then Throw New ManagementException("Invalid method")
         If iTarget._class.Equals("Win32_Process", StringComparison.OrdinalIgnoreCase) Then
-            Dim lOwner As String() = Machine.mOwner(CUInt(iTarget.GetPropertyValue("ProcessId")))
+            Dim lOwner As String() = Machine.mOwner(CUInt(iTarget.GetPropertyValue("Handle")))
             lOut("ReturnValue") = 0UI
             lOut("User") = lOwner(0)
             lOut("Domain") = lOwner(1)

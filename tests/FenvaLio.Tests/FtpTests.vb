@@ -239,17 +239,15 @@ Public Class FtpTabTests
                 lTab.wTxtBackupDownloadFolderValue.Text = Path.Combine(_local, "Missing")
                 Assert.Equal({"Folder doesn`t exist"}, mRun(lDownload))
                 lTab.wTxtBackupDownloadFolderValue.Text = _local
-                ' Process.Start(folder) runs xdg-open: a recording one comes first on PATH here.
-                File.WriteAllText(Path.Combine(_local, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & Path.Combine(_local, "opened") & """" & vbLf)
-                Process.Start("chmod", "+x """ & Path.Combine(_local, "xdg-open") & """").WaitForExit()
-                Dim lPath As String = Environment.GetEnvironmentVariable("PATH")
-                Environment.SetEnvironmentVariable("PATH", _local & Path.PathSeparator & lPath)
+                ' The folder opens in explorer.exe (stubs/Windows/explorer.exe records its call in STUB_CALLS).
+                Dim lCalls As String = Path.Combine(_local, "calls.log")
+                Environment.SetEnvironmentVariable("STUB_CALLS", lCalls)
                 Try
                     Assert.Equal({"File Download is completed."}, mRun(lDownload))
                 Finally
-                    Environment.SetEnvironmentVariable("PATH", lPath)
+                    Environment.SetEnvironmentVariable("STUB_CALLS", Nothing)
                 End Try
-                Assert.Equal(Path.Combine(_local, "20210101-080000 - Andere"), File.ReadAllText(Path.Combine(_local, "opened")).Trim())
+                Assert.Equal("explorer.exe " & Path.Combine(_local, "20210101-080000 - Andere"), File.ReadAllText(lCalls).Trim())
                 Assert.Equal("backup two", File.ReadAllText(Path.Combine(_local, "20210101-080000 - Andere", "b2.txt")))
                 Assert.False(File.Exists(Path.Combine(_local, "20210101-080000 - Andere.7z")))
             End Using

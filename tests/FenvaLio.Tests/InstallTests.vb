@@ -106,20 +106,30 @@ Public Class InstallTests
     Return If(File.Exists(_calls), File.ReadAllLines(_calls).Select(Function(q) q.Trim()).ToArray(), {})
   End Function
 
-  ''' <summary>Registers an Office whose Access lies in iPath under HKLM\iKey; gives the key to delete.</summary>
-  Private Shared Function mAddAccess(iKey As String, iPath As String) As String
-    Using lKey As RegistryKey = Registry.LocalMachine.CreateSubKey(iKey & "\Access\InstallRoot")
-      lKey.SetValue("Path", iPath)
+  ''' <summary>Sets the value iName of HKLM\iKey\iSub; gives iKey when it was not there before (for mDrop), else Nothing.</summary>
+  Private Shared Function mSet(iKey As String, iSub As String, iName As String, iValue As String) As String
+    Dim lNew As Boolean
+    Using lKey As RegistryKey = Registry.LocalMachine.OpenSubKey(iKey)
+      lNew = lKey Is Nothing
     End Using
-    Return iKey
+    Using lKey As RegistryKey = Registry.LocalMachine.CreateSubKey(iKey & "\" & iSub)
+      lKey.SetValue(iName, iValue)
+    End Using
+    Return If(lNew, iKey, Nothing)
   End Function
+
+  Private Shared Sub mDrop(ParamArray iKeys As String())
+    For Each lKey In iKeys.Where(Function(q) q IsNot Nothing)
+      Registry.LocalMachine.DeleteSubKeyTree(lKey, False)
+    Next
+  End Sub
 #End Region
 
   <Fact>
   Public Sub J25_OfficeRuntimeIsChosenDownloadedAndInstalled()
-    Const lOffice As String = "SOFTWARE\Microsoft\Office\ClickToRun"
-    mAddAccess(lOffice & "\REGISTRY\MACHINE\Software\Microsoft\Office\16.0", "/opt/office16")
-    Registry.LocalMachine.CreateSubKey(lOffice & "\Configuration").SetValue("ProductReleaseIds", "O365ProPlusRetail")
+    Const lClickToRun As String = "SOFTWARE\Microsoft\Office\ClickToRun"
+    Dim lKeys As String() = {mSet(lClickToRun, "REGISTRY\MACHINE\Software\Microsoft\Office\16.0\Access\InstallRoot", "Path", "/opt/office16"),
+                             mSet(lClickToRun, "Configuration", "ProductReleaseIds", "O365ProPlusRetail")}
     Dim lInstaller As String = mServed("/BS-Installatie-Tools/Runtime365NL/setupaccessruntimeretail.x86.nl-nl_.exe")
     File.Copy(_server.pExe, lInstaller)
     Thread.CurrentThread.CurrentUICulture = New CultureInfo("nl-NL")
@@ -145,7 +155,7 @@ Public Class InstallTests
         lForm.Close()
       End Using
     Finally
-      Registry.LocalMachine.DeleteSubKeyTree(lOffice, False)
+      mDrop(lKeys)
     End Try
   End Sub
 
@@ -224,8 +234,40 @@ Public Class InstallTests
   End Sub
 
   <Fact>
+  Public Sub J29_BrightNetIsCopiedAndInstalledAsAService()
+    mServeZip("/BRIGHT-Net/Downloads/BRIGHT-Net-Server.zip", New Dictionary(Of String, String) From {{"Service/BRIGHT-Net-Server-Service.exe", pRecorder}})
+    Dim lStore As String = Path.Combine(_root, "store.ini")
+    Environment.SetEnvironmentVariable("WMI_STORE", lStore)
+    Try
+      Using lForm As New FenvaLio.Support()
+        Dim lInstall = mOpen(lForm)
+        Assert.Equal(Path.Combine(_root, "BRIGHT-Net"), lInstall.wTxtInstallBrightNetFolderValue.Text)
+        Assert.Empty(mClick(lInstall.wBtnInstallBrightNetNavigationDownload))
+        mWait(Function() lInstall.wBtnInstallBrightNetNavigationInstall.Enabled)
+        lInstall.wTxtInstallBrightNetFolderValue.Text = ""
+        Assert.Equal({"No folder selected"}, mClick(lInstall.wBtnInstallBrightNetNavigationInstall))
+
+        Dim lFolder As String = Path.Combine(_root, "Server")
+        lInstall.wTxtInstallBrightNetFolderValue.Text = lFolder
+        Assert.Equal({"Installation of BRIGHT-Net is completed."}, mClick(lInstall.wBtnInstallBrightNetNavigationInstall))
+        Assert.True(File.Exists(Path.Combine(lFolder, "Service", "BRIGHT-Net-Server-Service.exe")))
+        Dim lService = New FenvaLio.NLibrary.NControllers.Service(lForm).mGet("BRIGHT-Net")
+        Assert.Equal(Path.Combine(lFolder, "Service\BRIGHT-Net-Server-Service.exe"), lService.pPath)
+        Assert.Equal(FenvaLio.NLibrary.NEnums.EServiceState.RUNNING, lService.pState)
+        Using lKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\BRIGHT-Net")
+          Assert.NotNull(lKey.GetValue("FailureActions"))
+        End Using
+        lForm.Close()
+      End Using
+    Finally
+      Environment.SetEnvironmentVariable("WMI_STORE", Nothing)
+      mDrop("SYSTEM\CurrentControlSet\Services\BRIGHT-Net")
+    End Try
+  End Sub
+
+  <Fact>
   Public Sub J30_ShortcutsAreMadeForEachUserAndBright()
-    Dim lOffice As String = mAddAccess("SOFTWARE\Microsoft\Office\14.0", "/opt/office14")
+    Dim lOffice As String = mSet("SOFTWARE\Microsoft\Office\14.0", "Access\InstallRoot", "Path", "/opt/office14")
     Dim lAdministration As String = Path.Combine(_root, "Admin")
     For Each lFolder In {"Users/Jan", "Users/BRIGHT"}
       Directory.CreateDirectory(Path.Combine(lAdministration, lFolder))
@@ -257,7 +299,7 @@ Public Class InstallTests
         lForm.Close()
       End Using
     Finally
-      Registry.LocalMachine.DeleteSubKeyTree(lOffice, False)
+      mDrop(lOffice)
     End Try
   End Sub
 

@@ -75,8 +75,7 @@ Public Class MobileTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
       _timer.Dispose()
-      ' Hidden, not disposed: the tab's device monitor (ApiRemote) outlives it and still updates its labels.
-      _form.Hide()
+      _form.Dispose()
       If Directory.Exists(pFolder) Then Directory.Delete(pFolder, True)
     End Sub
   End Class

@@ -18,7 +18,7 @@ Public Class OfficeRegistryTests
 
   ''' <summary>Runs iAction, then deletes those of the HKLM keys iKeys that did not exist before.</summary>
   Private Shared Sub mWithScratchKeys(ByVal iKeys As String(), ByVal iAction As Action)
-    Dim lNew As String() = iKeys.Where(Function(k) Registry.LocalMachine.OpenSubKey(k) Is Nothing).ToArray()
+    Dim lNew As String() = iKeys.Where(Function(k) mValue(Registry.LocalMachine, k, Nothing) Is Nothing).ToArray()
     Try
       iAction()
     Finally
@@ -27,6 +27,13 @@ Public Class OfficeRegistryTests
       Next
     End Try
   End Sub
+
+  ''' <summary>The value iName of a key (the key itself when iName is Nothing), closing the key again: Mono keeps open keys.</summary>
+  Private Shared Function mValue(ByVal iRoot As RegistryKey, ByVal iKey As String, ByVal iName As String) As Object
+    Using lKey = iRoot.OpenSubKey(iKey)
+      Return If(iName Is Nothing OrElse lKey Is Nothing, lKey, lKey.GetValue(iName))
+    End Using
+  End Function
 
   Private Shared Sub mInstall(ByVal iVersionKey As String, ByVal ParamArray iPrograms As String())
     For Each lProgram In iPrograms
@@ -125,19 +132,17 @@ Public Class OfficeRegistryTests
     Dim lRegistry As New NControllers.Registry(Nothing)
     Try
       Assert.Equal(ERegisteryResult.UNAVAILABLE, lRegistry.mRegister("HKEY_CURRENT_USER\" & lScratch & "\Missing"))
-      Assert.Null(Registry.CurrentUser.OpenSubKey(lScratch & "\Missing"))
+      Assert.Null(mValue(Registry.CurrentUser, lScratch & "\Missing", Nothing))
       Assert.Equal(ERegisteryResult.FAILED, lRegistry.mRegister("HKEY_CURRENT_USER\" & lScratch & "\Jet", True))
-      Using lKey = Registry.CurrentUser.OpenSubKey(lScratch & "\Jet")
-        Assert.Equal({1, 1, 100000}, {"LockDelay", "LockRetry", "MaxLocksPerFile"}.Select(Function(n) CInt(lKey.GetValue(n))))
-      End Using
+      Assert.Equal({1, 1, 100000}, {"LockDelay", "LockRetry", "MaxLocksPerFile"}.Select(Function(n) CInt(mValue(Registry.CurrentUser, lScratch & "\Jet", n))))
       ' The Windows 11 settings always go to HKEY_LOCAL_MACHINE and stop at the first failure.
       mWithScratchKeys({lScratch}, Sub()
         Dim lResults = lRegistry.mRegisterWin11(New List(Of NModels.RegistrySetting) From {
           New NModels.RegistrySetting("HKEY_CURRENT_USER\" & lScratch & "\A", "Name", "Value"),
           New NModels.RegistrySetting("HKEY_CURRENT_USER\" & lScratch & "\B", "", "Other")})
-        Assert.Equal({ERegisteryResult.FAILED}, lResults)
-        Assert.Equal("Value", CStr(Registry.LocalMachine.OpenSubKey(lScratch & "\A").GetValue("Name")))
-        Assert.Null(Registry.LocalMachine.OpenSubKey(lScratch & "\B"))
+        Assert.Equal(ERegisteryResult.FAILED, lResults.Single())
+        Assert.Equal("Value", CStr(mValue(Registry.LocalMachine, lScratch & "\A", "Name")))
+        Assert.Null(mValue(Registry.LocalMachine, lScratch & "\B", Nothing))
       End Sub)
     Finally
       Registry.CurrentUser.DeleteSubKeyTree(lScratch, False)
@@ -166,8 +171,8 @@ Public Class OfficeRegistryTests
           ' The repair writes the values, but no key gets its access rule, so all count as failed.
           Dim lMessage = mAnswer(AddressOf lPanel.wBtnSystemTroubleshootRegistryPermissions.PerformClick, DialogResult.OK).Single()
           Assert.Matches("^(\d+) checked\r?\n0 unavailable\r?\n\1 failed\r?\n0 already set\r?\n0 changed\r?\n==== Windows 11 ====\r?\n0 unavailable\r?\n1 failed\r?\n0 already set\r?\n0 changed$", lMessage)
-          Assert.Equal(1, CInt(Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Jet\4.0\Engines\Jet 4.0").GetValue("LockDelay")))
-          Assert.Equal("Bitmap Image", CStr(Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\CLSID\{0003000A-0000-0000-C000-000000000046}").GetValue("")))
+          Assert.Equal(1, CInt(mValue(Registry.LocalMachine, "SOFTWARE\Microsoft\Jet\4.0\Engines\Jet 4.0", "LockDelay")))
+          Assert.Equal("Bitmap Image", CStr(mValue(Registry.LocalMachine, "SOFTWARE\Classes\CLSID\{0003000A-0000-0000-C000-000000000046}", "")))
 
           Dim lTask As String = Path.Combine(lTemp, "tasks", "BRIGHT", "FixAccessRegistry")
           Dim lButton As Button = lPanel.wBtnSystemTroubleshootRegistryPermissionsTask
@@ -188,14 +193,14 @@ Public Class OfficeRegistryTests
           Assert.Empty(mAnswer(AddressOf lPanel.wBtnSystemTroubleshootOdbc.PerformClick))
           Assert.Empty(mAnswer(AddressOf lPanel.wBtnSystemTroubleshootWindowsUpdate.PerformClick))
           mWaitFor(Function() File.Exists(lCalls) AndAlso File.ReadAllLines(lCalls).Length >= 2)
-          Assert.Equal({"SysWOW64/odbcad32.exe", "System32/wuapp.exe /detectnow"}, File.ReadAllLines(lCalls).Select(Function(l) l.Trim()).OrderBy(Function(l) l))
+          Assert.Equal({"SysWOW64/odbcad32.exe", "System32/wuapp.exe /detectnow"}.OrderBy(Function(l) l), File.ReadAllLines(lCalls).Select(Function(l) l.Trim()).OrderBy(Function(l) l))
         End Using
       End Sub)
     Finally
       For Each lVariable In lSaved
         Environment.SetEnvironmentVariable(lVariable.Key, lVariable.Value)
       Next
-      Directory.Delete(lTemp, True)
+      If Directory.Exists(lTemp) Then Directory.Delete(lTemp, True)
     End Try
   End Sub
 
@@ -203,7 +208,8 @@ Public Class OfficeRegistryTests
   <Fact>
   Public Sub J7_FixRegistryClosesWithMinusOneAndLogsWhenAKeyFails()
     Dim lRegistry As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
-    Dim lExe As String = GetType(Support).Assembly.Location
+    ' Beside the tests, not the shadow copy that Assembly.Location can name: the copy lacks FenvaLio.exe.config.
+    Dim lExe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FenvaLio.exe")
     Dim lLog As String = Path.Combine(Path.GetDirectoryName(lExe), "Log", $"{Date.Now:yyyy-MM-dd}.log")
     Dim lLength As Long = If(File.Exists(lLog), New FileInfo(lLog).Length, 0)
     Dim lInfo As New ProcessStartInfo("mono", $"""{lExe}"" /fixregistry") With {.UseShellExecute = False}

@@ -28,12 +28,13 @@ Public Class SupportStandIn
     Loop
     pExe = Path.Combine(lRoot, "stubs", "SupportService", "bin", "Debug", "net48", "SupportService.exe")
     Directory.CreateDirectory(Path.Combine(pFolder, "BRIGHT-Support", "Downloads"))
-    _process = Diagnostics.Process.Start(New ProcessStartInfo("mono", $"""{pExe}"" --port {pPort} --folder ""{pFolder}"" --password {pPassword} --timeout 300") With {.UseShellExecute = False})
+    _process = New Diagnostics.Process With {.StartInfo = New ProcessStartInfo("mono", $"""{pExe}"" --port {pPort} --folder ""{pFolder}"" --password {pPassword} --timeout 300") With {.UseShellExecute = False, .RedirectStandardOutput = True}}
+    Dim lListening As New Threading.ManualResetEventSlim()
+    AddHandler _process.OutputDataReceived, Sub(iSender, iLine) If iLine.Data IsNot Nothing AndAlso iLine.Data.StartsWith("Support service on") Then lListening.Set()
+    _process.Start()
+    _process.BeginOutputReadLine()
+    If Not lListening.Wait(20000) Then Throw New InvalidOperationException($"The support stand-in does not listen on port {pPort}.")
     FenvaLio.My.MySettings.Default("BRIGHT_Support_Desktop_service_Index") = $"http://127.0.0.1:{pPort}/Index.svc"
-    For lTry = 1 To 100
-      If New SupportController(Nothing).mGetService().mIsAvailable() Then Exit For
-      Threading.Thread.Sleep(100)
-    Next
   End Sub
 
   ''' <summary>Puts a file on the service under BRIGHT-Support\Downloads.</summary>
@@ -52,7 +53,7 @@ End Class
 
 ''' <summary>J2, J3, J12, J37, J42, J45 and the download rules of NBSSupport.Service, against the stand-in.</summary>
 Public Class SupportServiceTests
-  Implements IClassFixture(Of SupportStandIn)
+  Implements IClassFixture(Of SupportStandIn), IDisposable
 
   Private ReadOnly _server As SupportStandIn
   Private ReadOnly _local As String = Path.Combine(Path.GetTempPath(), "support-local-" & Guid.NewGuid().ToString("N"))
@@ -62,21 +63,28 @@ Public Class SupportServiceTests
     Directory.CreateDirectory(_local)
   End Sub
 
+  Public Sub Dispose() Implements IDisposable.Dispose
+    Directory.Delete(_local, True)
+  End Sub
+
   <Fact>
   Public Sub J2_LoginTabAcceptsOnlyTheServicePassword()
     Using lForm As New FenvaLio.Support()
       lForm.Show()
-      Assert.False(New LoginController(lForm).mIsValidPassword("wrong"))
-      Assert.False(New LoginController(lForm).mIsValidPassword(""))
-      lForm.wTbcDefault.SelectedIndex = 1
-      Application.DoEvents()
-      Dim lLogin = lForm.wTbcDefault.SelectedTab.Controls.OfType(Of FenvaLio.NUserControls.Login)().Single()
-      lLogin.wTxtLoginPassword.Focus()
-      lLogin.wTxtLoginPassword.Text = _server.pPassword
-      lLogin.wBtnLoginExecute.PerformClick()
-      Assert.True(lForm.pLoggedOn)
-      Assert.Equal(New Size(1000, 750), lForm.Size)
-      lForm.Close()
+      Try
+        Assert.False(New LoginController(lForm).mIsValidPassword("wrong"))
+        Assert.False(New LoginController(lForm).mIsValidPassword(""))
+        lForm.wTbcDefault.SelectedIndex = 1
+        Application.DoEvents()
+        Dim lLogin = lForm.wTbcDefault.SelectedTab.Controls.OfType(Of FenvaLio.NUserControls.Login)().Single()
+        lForm.ActiveControl = lLogin.wTxtLoginPassword
+        lLogin.wTxtLoginPassword.Text = _server.pPassword
+        lLogin.wBtnLoginExecute.PerformClick()
+        Assert.True(lForm.pLoggedOn)
+        Assert.Equal(New Size(1000, 750), lForm.Size)
+      Finally
+        lForm.Close()
+      End Try
     End Using
   End Sub
 
@@ -148,10 +156,10 @@ Public Class SupportServiceTests
   <Fact>
   Public Sub J42_RemoteProgramIsFetchedAndStarted()
     File.Copy(_server.pExe, Path.Combine(_server.pFolder, "BRIGHT-Support", "Downloads", "TeamViewer.exe"), True)
-    Using lForm As New FenvaLio.Support()
-      Dim lFolder As New FolderController(lForm)
-      lFolder.mSetBright(_local)
-      Dim lSupport As New SupportController(lForm)
+    Dim lFolder As New FolderController(Nothing)
+    lFolder.mSetBright(_local)
+    Try
+      Dim lSupport As New SupportController(Nothing)
       Dim lStates As New List(Of String)
       AddHandler lSupport.eStateChange, Sub(iPercentage, iState) lStates.Add($"{iPercentage} {iState}")
       lSupport.mExecute()
@@ -162,7 +170,9 @@ Public Class SupportServiceTests
       Next
       Assert.True(File.Exists(lLog))
       Assert.Equal("100 Gereed..", lStates.Last())
-    End Using
+    Finally
+      lFolder.mSetBright(Nothing)
+    End Try
   End Sub
 
   <Fact>
@@ -170,20 +180,23 @@ Public Class SupportServiceTests
     Dim lOnline = _server.mServe("Panel.bin", {7, 8, 9})
     Using lForm As New FenvaLio.Support()
       lForm.Show()
-      lForm.pDownload.mAdd(lOnline, Path.Combine(_local, "Panel.bin"))
-      lForm.pDownload.mAdd("BRIGHT-Support\Downloads\Missing.bin", Path.Combine(_local, "Missing.bin"))
-      Dim lStates = Function() lForm.pDownload.wPnlHolder.Controls.Cast(Of Panel)().Select(Function(q) q.Controls.OfType(Of Label)().First().Text).ToArray()
-      For lTry = 1 To 200
-        Application.DoEvents()
-        If lStates().All(Function(q) q = "Finished.." OrElse q = "Failed..") Then Exit For
-        Threading.Thread.Sleep(50)
-      Next
-      Dim lPanels = lForm.pDownload.wPnlHolder.Controls.Cast(Of Panel)().ToDictionary(Function(q) q.Controls.OfType(Of Label)().First().Text)
-      Assert.Equal(Color.DarkGreen, lPanels("Finished..").ForeColor)
-      Assert.Equal(Color.DarkRed, lPanels("Failed..").ForeColor)
-      Assert.Equal("Download status (2/2 ready - 1 failed)", lForm.pDownload.wLblHeader.Text)
-      Assert.Equal({7, 8, 9}, File.ReadAllBytes(Path.Combine(_local, "Panel.bin")))
-      lForm.Close()
+      Try
+        lForm.pDownload.mAdd(lOnline, Path.Combine(_local, "Panel.bin"))
+        lForm.pDownload.mAdd("BRIGHT-Support\Downloads\Missing.bin", Path.Combine(_local, "Missing.bin"))
+        Dim lStates = Function() lForm.pDownload.wPnlHolder.Controls.Cast(Of Panel)().Select(Function(q) q.Controls.OfType(Of Label)().First()).ToArray()
+        For lTry = 1 To 200
+          Application.DoEvents()
+          If lStates().All(Function(q) q.Text = "Finished.." OrElse q.Text = "Failed..") Then Exit For
+          Threading.Thread.Sleep(50)
+        Next
+        Dim lColors = lStates().ToDictionary(Function(q) q.Text, Function(q) q.Parent.ForeColor)
+        Assert.Equal(Color.DarkGreen, lColors("Finished.."))
+        Assert.Equal(Color.DarkRed, lColors("Failed.."))
+        Assert.Equal("Download status (2/2 ready - 1 failed)", lForm.pDownload.wLblHeader.Text)
+        Assert.Equal({7, 8, 9}, File.ReadAllBytes(Path.Combine(_local, "Panel.bin")))
+      Finally
+        lForm.Close()
+      End Try
     End Using
   End Sub
 

@@ -103,4 +103,56 @@ Public Class WebserviceTests
     End Using
   End Sub
 
+  ''' <summary>Chooses iName, fills the fields and clicks Start.</summary>
+  Private Shared Sub mStart(iTab As FenvaLio.NUserControls.Webservice, iName As String, iUrl As String, iPassword As String, iNumberOf As String)
+    iTab.wLstWebserviceTestTypeValue.SelectedItem = iTab.wLstWebserviceTestTypeValue.Items.Cast(Of Object).Single(Function(iItem) iItem.ToString() = iName)
+    iTab.wTxtWebserviceTestUrlValue.Text = iUrl
+    iTab.wTxtWebserviceTestUsernameValue.Text = "tester"
+    iTab.wTxtWebserviceTestPasswordValue.Text = iPassword
+    iTab.wTxtWebserviceTestNumberOfValue.Text = iNumberOf
+    iTab.wBtnWebserviceTestNavigationStart.PerformClick()
+  End Sub
+
+  ''' <summary>The texts of the last run's log lines, without their times, once iLast is one of them and Start is enabled again (disabled while iRunning).</summary>
+  Private Shared Function mWait(iTab As FenvaLio.NUserControls.Webservice, iLast As String, Optional iRunning As Boolean = False) As String()
+    Dim lEnd = DateTime.Now.AddSeconds(30)
+    Dim lLines As String()
+    Do
+      Application.DoEvents()
+      Thread.Sleep(20)
+      lLines = iTab.wTxtWebserviceLog.Lines.Reverse().TakeWhile(Function(iLine) Not iLine.EndsWith("---")).Reverse().Where(Function(iLine) iLine <> "").Select(Function(iLine) System.Text.RegularExpressions.Regex.Replace(iLine, "^ *\d+ - ", "")).ToArray()
+    Loop Until (lLines.Contains(iLast) AndAlso iTab.wBtnWebserviceTestNavigationStart.Enabled <> iRunning) OrElse DateTime.Now > lEnd
+    Return lLines
+  End Function
+
+  <Fact>
+  Public Sub TabLogsFailuresAndStopsAndChecksOnlyHostAndPortOfMisCommunicator()
+    Using lForm As New Form, lTab As New FenvaLio.NUserControls.Webservice
+      lForm.Controls.Add(lTab)
+      lForm.Show()
+      Application.DoEvents()
+      lTab.wBtnWebserviceTestNavigationStart.PerformClick()
+      Assert.Equal("", lTab.wTxtWebserviceLog.Text)
+      Assert.True(lTab.wBtnWebserviceTestNavigationStart.Enabled)
+
+      mStart(lTab, "BRIGHT-Net", cUrl, "wrong", "1")
+      Assert.Equal({"Start 'BRIGHT-Net'..", "Failed: Unavailable", "Finished"}, mWait(lTab, "Finished"))
+      mStart(lTab, "BRIGHT-Net", cClosed, "secret", "1")
+      Assert.Equal({"Start 'BRIGHT-Net'..", "Failed: Unavailable", "Finished"}, mWait(lTab, "Finished"))
+
+      mStart(lTab, "Kalipso-MISCommunicator", cUrl.Replace("/service", "/other"), "wrong", "1")
+      Assert.False(lTab.wPnlWebserviceTestPassword.Visible)
+      Assert.Equal({"Start 'Kalipso-MISCommunicator'..", "Success", "Finished"}, mWait(lTab, "Finished"))
+      mStart(lTab, "Kalipso-MISCommunicator", cClosed, "secret", "1")
+      Assert.Equal("Failed: Unavailable", mWait(lTab, "Finished")(1))
+
+      mStart(lTab, "BRIGHT-Net", cUrl, "secret", "100000")
+      mWait(lTab, "Success", True)
+      lTab.wBtnWebserviceTestNavigationStop.PerformClick()
+      Dim lLines = mWait(lTab, "Stopped")
+      Assert.Equal("Stopped", lLines.Last())
+      Assert.DoesNotContain("Finished", lLines)
+    End Using
+  End Sub
+
 End Class

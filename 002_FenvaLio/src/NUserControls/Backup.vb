@@ -274,7 +274,7 @@ Public Class Backup
                 lArchiveFileInfo.Delete()
             End If
 
-            Process.Start(lExtractPath)
+            Process.Start("explorer.exe", lExtractPath)
             MsgBox("File Download is completed.", vbInformation)
 
         Catch lException As Exception

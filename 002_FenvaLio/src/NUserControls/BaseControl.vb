@@ -76,18 +76,23 @@ Namespace NUserControls
     ''' <summary>Appends a line to a log textbox; iInvoked tells that the call already runs on its thread.</summary>
     Protected Overridable Sub mAppendLog(ByVal iTextbox As TextBox, ByVal iText As String, Optional ByVal iInvoked As Boolean = False)
       If Not iInvoked AndAlso iTextbox.InvokeRequired Then
-        iTextbox.Invoke(Sub() MyClass.mAppendLog(iTextbox, iText, True))
+        mInvoke(iTextbox, Sub() MyClass.mAppendLog(iTextbox, iText, True))
       Else
         iTextbox.AppendText(iText & Environment.NewLine)
       End If
     End Sub
 
+    ''' <summary>Runs the action on the control's thread; a control that is gone meanwhile is left alone.</summary>
     Private Sub mInvoke(ByVal iControl As Control, ByVal iAction As MethodInvoker)
-      If iControl.InvokeRequired Then
-        iControl.Invoke(iAction)
-      Else
-        iAction()
-      End If
+      Try
+        If iControl.IsDisposed Then Return
+        If iControl.InvokeRequired Then
+          iControl.Invoke(iAction)
+        Else
+          iAction()
+        End If
+      Catch lException As Exception When TypeOf lException Is ObjectDisposedException OrElse (TypeOf lException Is InvalidOperationException AndAlso Not iControl.IsHandleCreated)
+      End Try
     End Sub
 #End Region
 

@@ -37,6 +37,7 @@ Namespace NLibrary.NControllers
         End Sub
 
         Public Sub mStop()
+            If _thread Is Nothing Then Return
             mSetState(EState.STOPPING)
 
             Try
