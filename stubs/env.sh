@@ -2,6 +2,7 @@
 # Sourced by start.sh and test.sh.
 STUBS=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 export MONO_IOMAP=all
+export FONTCONFIG_FILE="$STUBS/fonts.conf"
 # The stand-in Windows folder (Windows programs are small scripts there) and scripts on PATH.
 export windir="$STUBS/Windows" SystemRoot="$STUBS/Windows"
 export PATH="$STUBS/bin:$STUBS/Windows/System32:$STUBS/Windows:$PATH"

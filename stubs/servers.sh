@@ -6,6 +6,7 @@
 #                   $WEBSERVICES_USERNAME / $WEBSERVICES_PASSWORD, registration places from $STUBS_DATA/places.txt
 #   FtpServer       the vendor's FTP servers, port 21 (the hosts of the code resolve to 127.0.0.1), serving
 #                   $STUBS_DATA/ftp for the accounts of $FTP_ACCOUNTS ("<host>|<user>:<password>", space separated)
+# An empty support folder is first filled by support-data.sh and install-data.sh.
 # $STUBS_DATA defaults to ~/.bright-stubs. BRIGHT-Net and MISCommunicator start with stubs/Hosts/hosts.sh.
 set -euo pipefail
 STUBS=$(cd "$(dirname "$0")" && pwd)
@@ -24,6 +25,11 @@ start() { # name, arguments...
 
 case "${1:-start}" in
   start)
+    if [ -z "$(ls -A "$DATA/support")" ]; then
+      [ -f "$STUBS/SupportService/bin/Debug/net48/SupportService.exe" ] || dotnet build "$STUBS/SupportService/SupportService.vbproj" -nologo -clp:ErrorsOnly
+      "$STUBS/support-data.sh" "$DATA/support"
+      "$STUBS/install-data.sh" "$DATA/support"
+    fi
     start SupportService --port 8081 --folder "$DATA/support" ${SUPPORT_PASSWORD:+--password "$SUPPORT_PASSWORD"}
     start WebServices --port 8082 --places "$DATA/places.txt" ${WEBSERVICES_USERNAME:+--username "$WEBSERVICES_USERNAME"} ${WEBSERVICES_PASSWORD:+--password "$WEBSERVICES_PASSWORD"}
     accounts=()

@@ -452,6 +452,7 @@ Public Class Support
           End If
         End If
 
+        lTab.TabPage.Bounds = wTbcDefault.DisplayRectangle
         lTab.TabPage.Controls.Clear()
         lTab.TabPage.Controls.Add(lTab.UsercontrolObject)
         lTab.UsercontrolObject.Left = (lTab.TabPage.Width - lTab.UsercontrolObject.Width) / 2

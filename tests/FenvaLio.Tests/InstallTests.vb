@@ -35,6 +35,7 @@ Public Class InstallTests
     Environment.SetEnvironmentVariable("STUB_CALLS", Nothing)
     Environment.SetEnvironmentVariable("PATH", _path)
     Thread.CurrentThread.CurrentUICulture = _culture
+    Call New FolderController(Nothing).mSetBright(Nothing)
     Directory.Delete(_root, True)
   End Sub
 
@@ -249,6 +250,12 @@ Public Class InstallTests
 
         Dim lFolder As String = Path.Combine(_root, "Server")
         lInstall.wTxtInstallBrightNetFolderValue.Text = lFolder
+        ' A store that can't be written (a folder) refuses the new service.
+        Environment.SetEnvironmentVariable("WMI_STORE", _root)
+        Assert.Equal({"Installation of BRIGHT-Net is completed with failures." & vbCrLf & "Failed to install the service.." & vbCrLf &
+                      "Failed to set the recovery options for this service.." & vbCrLf & "Failed to start the service.."},
+                     mClick(lInstall.wBtnInstallBrightNetNavigationInstall))
+        Environment.SetEnvironmentVariable("WMI_STORE", lStore)
         Assert.Equal({"Installation of BRIGHT-Net is completed."}, mClick(lInstall.wBtnInstallBrightNetNavigationInstall))
         Assert.True(File.Exists(Path.Combine(lFolder, "Service", "BRIGHT-Net-Server-Service.exe")))
         Dim lService = New FenvaLio.NLibrary.NControllers.Service(lForm).mGet("BRIGHT-Net")
