@@ -4,10 +4,14 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 source stubs/env.sh
+# The tests write Mono's registry and the stand-ins' stores: each run gets fresh ones.
+scratch=$(mktemp -d)
+trap 'rm -rf "$scratch"' EXIT
+export MONO_REGISTRY_PATH="$scratch/registry" STUBS_DATA="$scratch/stubs"
 dotnet build BRIGHT-Support.slnx -nologo -clp:ErrorsOnly
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-result=$(mktemp --suffix=.xml)
+result="$scratch/result.xml"
 run=(mono "$runner" tests/FenvaLio.Tests/bin/Debug/net48/FenvaLio.Tests.dll -noshadow -xml "$result" "$@")
 set +e
 if [ -z "${DISPLAY:-}" ]; then xvfb-run -a "${run[@]}"; else "${run[@]}"; fi

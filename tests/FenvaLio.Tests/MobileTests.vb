@@ -15,18 +15,23 @@ Public Class MobileTests
     Private ReadOnly _form As New Form
     Private WithEvents _timer As New Timer With {.Interval = 50}
 
+    ''' <summary>With iShow the tab is opened first and the device plugged in (its folder moved into place) once the tab shows Disconnected.</summary>
     Public Sub New(Optional ByVal iShow As Boolean = True)
-      Directory.CreateDirectory(Path.Combine(pFolder, "files", "Application"))
-      Directory.CreateDirectory(Path.Combine(pFolder, "files", "Windows"))
-      File.WriteAllText(Path.Combine(pFolder, "files", "Windows", "wceload.exe"), "")
-      File.WriteAllText(Path.Combine(pFolder, "device.ini"), String.Join(vbLf, "[Device]", "Id=" & Guid.NewGuid().ToString(), "Name=MC75", "Platform=PocketPC",
+      Dim lStage As String = pFolder & "-stage"
+      Directory.CreateDirectory(Path.Combine(lStage, "files", "Application"))
+      Directory.CreateDirectory(Path.Combine(lStage, "files", "Windows"))
+      File.WriteAllText(Path.Combine(lStage, "files", "Windows", "wceload.exe"), "")
+      File.WriteAllText(Path.Combine(lStage, "device.ini"), String.Join(vbLf, "[Device]", "Id=" & Guid.NewGuid().ToString(), "Name=MC75", "Platform=PocketPC",
         "OSVersion=5.2.21234", "Battery=80", "[HKLM\Software\Microsoft\Today]", "[HKLM\Drivers\USB\FunctionDrivers]", "DefaultClientDriver=Serial_Class",
         "[HKLM\SOFTWARE\Microsoft\.NETCompactFramework]", "2.0.7045.00=1", "3.5.7283.00=1"))
       Environment.SetEnvironmentVariable("RAPI_DEVICE", pFolder)
-      If Not iShow Then Exit Sub
-      _form.Controls.Add(New NUserControls.Mobile)
-      _form.Show()
-      _timer.Start()
+      If iShow Then
+        _form.Controls.Add(New NUserControls.Mobile)
+        _form.Show()
+        _timer.Start()
+        mWait(Function() mText("wLblDeviceInfoStateValue") = "Disconnected")
+      End If
+      Directory.Move(lStage, pFolder)
     End Sub
 
     Public Function mFind(Of T As Control)(ByVal iName As String) As T

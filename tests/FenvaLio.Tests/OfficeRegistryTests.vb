@@ -16,13 +16,15 @@ Public Class OfficeRegistryTests
   Private Const cClickToRun As String = cOffice & "\ClickToRun\REGISTRY\MACHINE\Software\Microsoft\Office"
   Private Shared ReadOnly _arch As String = If(Environment.Is64BitOperatingSystem, "X64", "X86")
 
-  ''' <summary>Runs iAction, then deletes those of the HKLM keys iKeys that did not exist before.</summary>
+  ''' <summary>Runs iAction with the HKLM keys iKeys empty before and after (test.sh gives each run its own Mono registry).</summary>
   Private Shared Sub mWithScratchKeys(ByVal iKeys As String(), ByVal iAction As Action)
-    Dim lNew As String() = iKeys.Where(Function(k) mValue(Registry.LocalMachine, k, Nothing) Is Nothing).ToArray()
+    For Each lKey In iKeys
+      Registry.LocalMachine.DeleteSubKeyTree(lKey, False)
+    Next
     Try
       iAction()
     Finally
-      For Each lKey In lNew
+      For Each lKey In iKeys
         Registry.LocalMachine.DeleteSubKeyTree(lKey, False)
       Next
     End Try
