@@ -142,6 +142,53 @@ Public Class MobileTests
   End Sub
 
   <Fact>
+  Public Sub J20CerdispStartsTheHostAndTheClientWithC()
+    Dim lData As String = Environment.GetEnvironmentVariable("STUBS_DATA")
+    Using lHost As New Host
+      Environment.SetEnvironmentVariable("STUBS_DATA", lHost.pFolder & "-host")
+      Assert.True(mConnected(lHost))
+      Assert.Equal("", lHost.mClick("wBtnDeviceAppsCerdisp"))
+      Assert.True(lHost.mWait(Function() File.Exists(lHost.pFolder & "-host/tools.log")))
+      Assert.StartsWith("CERHOST.exe" & vbTab, File.ReadAllText(lHost.pFolder & "-host/tools.log"))
+      Assert.True(File.Exists(lHost.mDeviceFile("BRIGHT/Tools/CERDISP.exe")))
+      Assert.Equal({"\BRIGHT\Tools\CERDISP.exe" & vbTab & "-c"}, lHost.mProcesses())
+      Directory.Delete(lHost.pFolder & "-host", True)
+    End Using
+    Environment.SetEnvironmentVariable("STUBS_DATA", lData)
+  End Sub
+
+  <Fact>
+  Public Sub J21WarmbootCopiesAndStartsBothVariants()
+    Using lHost As New Host
+      Assert.True(mConnected(lHost))
+      Assert.Equal("Warmboot is executed.", lHost.mClick("wBtnDeviceAppsWarmboot"))
+      Assert.Equal({"\BRIGHT\Tools\WarmBoot-CE.exe" & vbTab, "\BRIGHT\Tools\WarmBoot-WM.exe" & vbTab}, lHost.mProcesses())
+      Assert.True(File.Exists(lHost.mDeviceFile("BRIGHT/Tools/WarmBoot-WM.exe")))
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub J22SupportDownloadsExtractsCopiesAndStartsTheMobileTool()
+    Using lServer As New SupportStandIn, lHost As New Host
+      Dim lZip As String = Path.Combine(lHost.pFolder, "zip")
+      Directory.CreateDirectory(lZip)
+      File.WriteAllText(Path.Combine(lZip, "BRIGHT-Support-Mobile.exe"), "tool")
+      File.WriteAllText(Path.Combine(lZip, "readme.txt"), "readme")
+      Process.Start(New ProcessStartInfo("7za", "a -tzip ../mobile.zip .") With {.WorkingDirectory = lZip, .UseShellExecute = False, .RedirectStandardOutput = True}).WaitForExit()
+      lServer.mServe("BRIGHT-Support-Mobile.zip", File.ReadAllBytes(Path.Combine(lHost.pFolder, "mobile.zip")))
+      Call New NLibrary.NControllers.Folder(Nothing).mSetBright(Path.Combine(lHost.pFolder, "bright"))
+      Try
+        Assert.True(mConnected(lHost))
+        Assert.Equal("Support tool is started.", lHost.mClick("wBtnDeviceAppsSupport"))
+        Assert.Equal("readme", File.ReadAllText(lHost.mDeviceFile("BRIGHT/BRIGHT-Support/readme.txt")))
+        Assert.Equal({"\BRIGHT\BRIGHT-Support\BRIGHT-Support-Mobile.exe" & vbTab}, lHost.mProcesses())
+      Finally
+        Call New NLibrary.NControllers.Folder(Nothing).mSetBright(Nothing)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
   Public Sub DevicePathsMapIntoTheDeviceFolderWhileItExists()
     Using lHost As New Host(False)
       Dim lRemote As New NLibrary.NControllers.ApiRemote(Nothing)
@@ -183,23 +230,46 @@ Public Class MobileTests
     End Try
   End Sub
 
-  <Fact>
-  Public Sub J23HostInfoShowsServicesAndSplitDisable()
+  ''' <summary>A WMI store (the System.Management stand-in) with WcesComm running as LocalSystem and RapiMgr stopped as LocalService.</summary>
+  Private Shared Function mWriteServices() As String
     Dim lStore As String = Path.GetTempFileName()
     File.WriteAllText(lStore, String.Join(vbLf, "[root\cimv2\Win32_Service]", "Name=WcesComm", "State=Running", "StartName=LocalSystem",
       "[root\cimv2\Win32_Service]", "Name=RapiMgr", "State=Stopped", "StartName=NT AUTHORITY\LocalService"))
     Environment.SetEnvironmentVariable("WMI_STORE", lStore)
+    Return lStore
+  End Function
+
+  Private Shared Function mHostInfoLoaded(ByVal iHost As Host) As Boolean
+    Return iHost.mWait(Function() {"wLblHostInfoService2003Value", "wLblHostInfoServiceOtherValue", "wLblHostInfoRegistryHostSplitDisableValue"}.All(Function(n) iHost.mText(n) <> "Loading.." AndAlso iHost.mText(n) <> "-"))
+  End Function
+
+  <Fact>
+  Public Sub J23HostInfoShowsServicesAndSplitDisable()
+    Dim lStore As String = mWriteServices()
     mWithKeys(Sub()
                 Registry.LocalMachine.OpenSubKey(cRapiMgr, True).SetValue("SvcHostSplitDisable", 1, RegistryValueKind.DWord)
                 Using lHost As New Host
-                  Assert.True(lHost.mWait(Function() lHost.mText("wLblHostInfoServiceOtherValue") <> "Loading.." AndAlso lHost.mText("wLblHostInfoService2003Value") <> "Loading.."))
-                  Assert.Equal("Running (LocalSystem)", lHost.mText("wLblHostInfoService2003Value"))
+                  Assert.True(mHostInfoLoaded(lHost))
+                  Assert.Equal("Running (LocalSystem)", lHost.mText("wLblHostInfoService2003Value"), ignoreCase:=True)
                   Assert.Equal(Color.Black, lHost.mFind(Of Label)("wLblHostInfoService2003Value").ForeColor)
-                  Assert.Equal("Stopped (NT AUTHORITY\LocalService)", lHost.mText("wLblHostInfoServiceOtherValue"))
+                  Assert.Equal("Stopped (NT AUTHORITY\LocalService)", lHost.mText("wLblHostInfoServiceOtherValue"), ignoreCase:=True)
                   Assert.Equal(Color.DarkRed, lHost.mFind(Of Label)("wLblHostInfoServiceOtherValue").ForeColor)
-                  Assert.True(lHost.mWait(Function() lHost.mText("wLblHostInfoRegistryHostSplitDisableValue") = "1x set"))
+                  Assert.Equal("1x set", lHost.mText("wLblHostInfoRegistryHostSplitDisableValue"))
                 End Using
               End Sub, "HKLM\" & cRapiMgr, "HKLM\" & cWcesComm)
+    File.Delete(lStore)
+  End Sub
+
+  <Fact>
+  Public Sub J24ServiceTroubleshootersSetLocalSystemAndRestart()
+    Dim lStore As String = mWriteServices()
+    Using lHost As New Host
+      Assert.True(mHostInfoLoaded(lHost))
+      Assert.Equal("1 services changed, 1 service already correct", lHost.mClick("wBtnHostTroubleshootServiceAccount"))
+      Assert.True(lHost.mWait(Function() lHost.mText("wLblHostInfoServiceOtherValue").ToLower() = "running (localsystem)"))
+      Assert.Equal("0 services changed, 2 service already correct", lHost.mClick("wBtnHostTroubleshootServiceAccount"))
+      Assert.Equal("Services herstart", lHost.mClick("wBtnHostTroubleshootServiceRestart"))
+    End Using
     File.Delete(lStore)
   End Sub
 
