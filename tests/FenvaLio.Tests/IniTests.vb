@@ -7,7 +7,7 @@ Imports BRIGHT_Framework_Lib_Ini
 Public Class IniTests
 
   Private Shared Function mWriteIni(ByVal iText As String) As String
-    Dim lPath As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".ini")
+    Dim lPath As String = Path.GetTempFileName()
     File.WriteAllText(lPath, iText)
     Return lPath
   End Function

@@ -1,6 +1,5 @@
 Imports System.Globalization
 Imports System.IO
-Imports System.Reflection
 Imports System.Threading
 Imports Microsoft.Win32
 Imports FolderController = FenvaLio.NLibrary.NControllers.Folder
@@ -16,24 +15,17 @@ Public Class InstallTests
   Implements IDisposable
 
   Private ReadOnly _server As SupportStandIn
-  Private ReadOnly _root As String = Path.Combine(Path.GetTempPath(), "install-" & Guid.NewGuid().ToString("N"))
+  Private ReadOnly _root As String = mCreateTempFolder("install-")
   Private ReadOnly _calls As String = Path.Combine(_root, "calls.log")
-  Private ReadOnly _stubs As String
-  Private ReadOnly _path As String = Environment.GetEnvironmentVariable("PATH")
+  Private ReadOnly _variables As New EnvironmentVariables("STUB_CALLS", _calls, "PATH", Path.Combine(pStubsFolder, "Windows") & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
   Private ReadOnly _culture As CultureInfo = Thread.CurrentThread.CurrentUICulture
 
   Public Sub New(iServer As SupportStandIn)
     _server = iServer
-    ' SupportService.exe lies in <stubs>\SupportService\bin\Debug\net48.
-    _stubs = Path.GetFullPath(Path.Combine(iServer.pExe, "..", "..", "..", "..", ".."))
-    Directory.CreateDirectory(_root)
-    Environment.SetEnvironmentVariable("STUB_CALLS", _calls)
-    Environment.SetEnvironmentVariable("PATH", Path.Combine(_stubs, "Windows") & Path.PathSeparator & _path)
   End Sub
 
   Public Sub Dispose() Implements IDisposable.Dispose
-    Environment.SetEnvironmentVariable("STUB_CALLS", Nothing)
-    Environment.SetEnvironmentVariable("PATH", _path)
+    _variables.Dispose()
     Thread.CurrentThread.CurrentUICulture = _culture
     Call New FolderController(Nothing).mSetBright(Nothing)
     Directory.Delete(_root, True)
@@ -51,33 +43,6 @@ Public Class InstallTests
     Return lInstall
   End Function
 
-  ''' <summary>Clicks a button and answers each message box it shows with OK; gives their texts.</summary>
-  Private Shared Function mClick(iButton As Button) As List(Of String)
-    Dim lTexts As New List(Of String)
-    Dim lSeen As New HashSet(Of Form)
-    Using lTimer As New Windows.Forms.Timer With {.Interval = 100}
-      AddHandler lTimer.Tick, Sub()
-                                Dim lBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(q) q.GetType().Name = "MessageBoxForm" AndAlso Not lSeen.Contains(q))
-                                If lBox Is Nothing Then Return
-                                lSeen.Add(lBox)
-                                lTexts.Add(CStr(lBox.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(lBox)))
-                                lBox.DialogResult = DialogResult.OK
-                              End Sub
-      lTimer.Start()
-      iButton.PerformClick()
-    End Using
-    Return lTexts
-  End Function
-
-  Private Shared Sub mWait(iDone As Func(Of Boolean))
-    For lTry = 1 To 300
-      Application.DoEvents()
-      If iDone() Then Return
-      Thread.Sleep(50)
-    Next
-    Assert.True(iDone())
-  End Sub
-
   Private Function mServed(iOnline As String) As String
     Dim lPath As String = Path.Combine(_server.pFolder, iOnline.TrimStart("/"c))
     Directory.CreateDirectory(Path.GetDirectoryName(lPath))
@@ -91,15 +56,12 @@ Public Class InstallTests
       Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(lFolder, lFile.Key)))
       File.Copy(lFile.Value, Path.Combine(lFolder, lFile.Key))
     Next
-    Using lProcess = Diagnostics.Process.Start(New ProcessStartInfo("7za", $"a -tzip ""{mServed(iOnline)}"" .") With {.WorkingDirectory = lFolder, .UseShellExecute = False, .RedirectStandardOutput = True})
-      lProcess.StandardOutput.ReadToEnd()
-      lProcess.WaitForExit()
-    End Using
+    mRunProgram("7za", $"a -tzip ""{mServed(iOnline)}"" .", lFolder)
   End Sub
 
   Private ReadOnly Property pRecorder As String
     Get
-      Return Path.Combine(_stubs, "bin", "record-call")
+      Return Path.Combine(pStubsFolder, "bin", "record-call")
     End Get
   End Property
 
@@ -142,12 +104,12 @@ Public Class InstallTests
         Assert.False(lInstall.wBtnInstallOfficeNavigationInstall.Enabled)
 
         lInstall.wLstInstallOfficeLanguage.SelectedIndex = -1
-        Assert.Equal({"Language is required."}, mClick(lInstall.wBtnInstallOfficeNavigationDownload))
+        Assert.Equal({"Language is required."}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOfficeNavigationDownload.PerformClick))
         lInstall.wLstInstallOfficeLanguage.SelectedItem = "365 NL"
 
-        Assert.Empty(mClick(lInstall.wBtnInstallOfficeNavigationDownload))
-        mWait(Function() lInstall.wBtnInstallOfficeNavigationInstall.Enabled)
-        Dim lTexts = mClick(lInstall.wBtnInstallOfficeNavigationInstall)
+        Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOfficeNavigationDownload.PerformClick))
+        Assert.True(mWaitFor(Function() lInstall.wBtnInstallOfficeNavigationInstall.Enabled))
+        Dim lTexts = mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOfficeNavigationInstall.PerformClick)
         Assert.Equal(2, lTexts.Count)
         Assert.Matches("^Office 365 \(X(86|64)\) already installed\.", lTexts(0))
         Assert.StartsWith("If the installation of 'setupaccessruntimeretail.x86.nl-nl_.exe' is completed", lTexts(1))
@@ -167,11 +129,11 @@ Public Class InstallTests
       Dim lInstall = mOpen(lForm)
       lInstall.wLstInstallToolTool.SelectedIndex = 1
       Assert.False(lInstall.wBtnInstallToolsNavigationStart.Enabled)
-      Assert.Empty(mClick(lInstall.wBtnInstallToolsNavigationDownload))
-      mWait(Function() lInstall.wBtnInstallToolsNavigationStart.Enabled)
+      Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallToolsNavigationDownload.PerformClick))
+      Assert.True(mWaitFor(Function() lInstall.wBtnInstallToolsNavigationStart.Enabled))
       Assert.True(File.Exists(Path.Combine(New FolderController(lForm).mGetUpdate(), "BRIGHT-AccessUpdater.exe")))
-      Assert.Empty(mClick(lInstall.wBtnInstallToolsNavigationStart))
-      mWait(Function() mCalls().Contains("BRIGHT-AccessUpdater.exe"))
+      Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallToolsNavigationStart.PerformClick))
+      Assert.True(mWaitFor(Function() mCalls().Contains("BRIGHT-AccessUpdater.exe")))
       lForm.Close()
     End Using
   End Sub
@@ -182,36 +144,30 @@ Public Class InstallTests
     Dim lBroken As String = Path.Combine(_root, "Broken.ttf")
     File.WriteAllBytes(lBroken, {0, 1, 2, 3})
     mServeZip("/BS-Installatie-Tools/BRIGHT-Tools/Fonts/Fonts.zip", New Dictionary(Of String, String) From {{"Sans.ttf", lSource}, {"Broken.ttf", lBroken}, {"Read.me", lBroken}})
-    Dim lSystemRoot As String = Environment.GetEnvironmentVariable("SystemRoot")
-    Environment.SetEnvironmentVariable("SystemRoot", _root)
     Directory.CreateDirectory(Path.Combine(_root, "Fonts"))
     Const lFonts As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts"
-    Try
-      Using lForm As New FenvaLio.Support()
-        Dim lInstall = mOpen(lForm)
-        Assert.Empty(mClick(lInstall.wBtnInstallFontNavigationDownload))
-        mWait(Function() lInstall.wLstInstallFontFile.Items.Count = 2)
-        Assert.Equal({"Broken.ttf", "Sans.ttf"}, lInstall.wLstInstallFontFile.Items.Cast(Of Object)().Select(Function(q) q.ToString()).ToArray())
-        Assert.Equal({"No item selected"}, mClick(lInstall.wBtnInstallFontNavigationInstall))
+    Using lSystemRoot As New EnvironmentVariables("SystemRoot", _root), lForm As New FenvaLio.Support()
+      Dim lInstall = mOpen(lForm)
+      Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallFontNavigationDownload.PerformClick))
+      Assert.True(mWaitFor(Function() lInstall.wLstInstallFontFile.Items.Count = 2))
+      Assert.Equal({"Broken.ttf", "Sans.ttf"}, lInstall.wLstInstallFontFile.Items.Cast(Of Object)().Select(Function(q) q.ToString()).ToArray())
+      Assert.Equal({"No item selected"}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallFontNavigationInstall.PerformClick))
 
-        Dim lRightClick = Sub() GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lInstall.wLstInstallFontFile, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
-        lRightClick()
-        Assert.Equal(2, lInstall.wLstInstallFontFile.SelectedItems.Count)
-        lRightClick()
-        Assert.Equal(0, lInstall.wLstInstallFontFile.SelectedItems.Count)
-        lRightClick()
+      Dim lRightClick = Sub() mCallNonPublic(lInstall.wLstInstallFontFile, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+      lRightClick()
+      Assert.Equal(2, lInstall.wLstInstallFontFile.SelectedItems.Count)
+      lRightClick()
+      Assert.Equal(0, lInstall.wLstInstallFontFile.SelectedItems.Count)
+      lRightClick()
 
-        Assert.Equal({"Items failed:" & vbCrLf & "Broken.ttf" & vbCrLf & vbCrLf & "Items installed:" & vbCrLf & "Sans.ttf"}, mClick(lInstall.wBtnInstallFontNavigationInstall))
-        Assert.True(File.Exists(Path.Combine(_root, "Fonts", "Sans.ttf")))
-        Using lKey As RegistryKey = Registry.LocalMachine.OpenSubKey(lFonts, True)
-          Dim lName As String = lKey.GetValueNames().Single(Function(q) CStr(lKey.GetValue(q)) = "Sans.ttf")
-          lKey.DeleteValue(lName)
-        End Using
-        lForm.Close()
+      Assert.Equal({"Items failed:" & vbCrLf & "Broken.ttf" & vbCrLf & vbCrLf & "Items installed:" & vbCrLf & "Sans.ttf"}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallFontNavigationInstall.PerformClick))
+      Assert.True(File.Exists(Path.Combine(_root, "Fonts", "Sans.ttf")))
+      Using lKey As RegistryKey = Registry.LocalMachine.OpenSubKey(lFonts, True)
+        Dim lName As String = lKey.GetValueNames().Single(Function(q) CStr(lKey.GetValue(q)) = "Sans.ttf")
+        lKey.DeleteValue(lName)
       End Using
-    Finally
-      Environment.SetEnvironmentVariable("SystemRoot", lSystemRoot)
-    End Try
+      lForm.Close()
+    End Using
   End Sub
 
   <Fact>
@@ -221,32 +177,30 @@ Public Class InstallTests
     mServeZip("/BS-Installatie-Tools/BRIGHT-OCX/BRIGHT-OCX-W7.zip", New Dictionary(Of String, String) From {{"BRIGHT-OCX/A.bat", pRecorder}, {"BRIGHT-OCX/B.bat", lPlain}})
     Using lForm As New FenvaLio.Support()
       Dim lInstall = mOpen(lForm)
-      Assert.Empty(mClick(lInstall.wBtnInstallOcxNavigationDownload))
-      mWait(Function() lInstall.wLstInstallOcxFile.Items.Count = 2)
+      Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOcxNavigationDownload.PerformClick))
+      Assert.True(mWaitFor(Function() lInstall.wLstInstallOcxFile.Items.Count = 2))
       Assert.False(Directory.Exists(Path.Combine(New FolderController(lForm).mGetOcx(), "BRIGHT-OCX")))
-      Assert.Equal({"No item selected"}, mClick(lInstall.wBtnInstallOcxNavigationInstall))
+      Assert.Equal({"No item selected"}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOcxNavigationInstall.PerformClick))
       lInstall.wLstInstallOcxFile.SelectedIndex = 0
       lInstall.wLstInstallOcxFile.SelectedIndex = 1
       ' B.bat can't be run: it lost its executable bit.
-      Assert.Equal({"Items failed:" & vbCrLf & "B.bat" & vbCrLf & vbCrLf & "Items installed:" & vbCrLf & "A.bat"}, mClick(lInstall.wBtnInstallOcxNavigationInstall))
+      Assert.Equal({"Items failed:" & vbCrLf & "B.bat" & vbCrLf & vbCrLf & "Items installed:" & vbCrLf & "A.bat"}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOcxNavigationInstall.PerformClick))
       Assert.Equal({"A.bat /s"}, mCalls())
       lForm.Close()
     End Using
   End Sub
 
   <Fact>
-  Public Sub J29_BrightNetIsCopiedAndInstalledAsAService()
+  Public Sub J29_BrightNetIsCopiedAndInstalledAsAServiceThatRestartsOnFailure()
     mServeZip("/BRIGHT-Net/Downloads/BRIGHT-Net-Server.zip", New Dictionary(Of String, String) From {{"Service/BRIGHT-Net-Server-Service.exe", pRecorder}})
-    Dim lStore As String = Path.Combine(_root, "store.ini")
-    Environment.SetEnvironmentVariable("WMI_STORE", lStore)
     Try
-      Using lForm As New FenvaLio.Support()
+      Using lStore As New StoreFile("WMI_STORE"), lForm As New FenvaLio.Support()
         Dim lInstall = mOpen(lForm)
         Assert.Equal(Path.Combine(_root, "BRIGHT-Net"), lInstall.wTxtInstallBrightNetFolderValue.Text)
-        Assert.Empty(mClick(lInstall.wBtnInstallBrightNetNavigationDownload))
-        mWait(Function() lInstall.wBtnInstallBrightNetNavigationInstall.Enabled)
+        Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallBrightNetNavigationDownload.PerformClick))
+        Assert.True(mWaitFor(Function() lInstall.wBtnInstallBrightNetNavigationInstall.Enabled))
         lInstall.wTxtInstallBrightNetFolderValue.Text = ""
-        Assert.Equal({"No folder selected"}, mClick(lInstall.wBtnInstallBrightNetNavigationInstall))
+        Assert.Equal({"No folder selected"}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallBrightNetNavigationInstall.PerformClick))
 
         Dim lFolder As String = Path.Combine(_root, "Server")
         lInstall.wTxtInstallBrightNetFolderValue.Text = lFolder
@@ -254,20 +208,21 @@ Public Class InstallTests
         Environment.SetEnvironmentVariable("WMI_STORE", _root)
         Assert.Equal({"Installation of BRIGHT-Net is completed with failures." & vbCrLf & "Failed to install the service.." & vbCrLf &
                       "Failed to set the recovery options for this service.." & vbCrLf & "Failed to start the service.."},
-                     mClick(lInstall.wBtnInstallBrightNetNavigationInstall))
-        Environment.SetEnvironmentVariable("WMI_STORE", lStore)
-        Assert.Equal({"Installation of BRIGHT-Net is completed."}, mClick(lInstall.wBtnInstallBrightNetNavigationInstall))
+                     mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallBrightNetNavigationInstall.PerformClick))
+        Environment.SetEnvironmentVariable("WMI_STORE", lStore.pPath)
+        Assert.Equal({"Installation of BRIGHT-Net is completed."}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallBrightNetNavigationInstall.PerformClick))
         Assert.True(File.Exists(Path.Combine(lFolder, "Service", "BRIGHT-Net-Server-Service.exe")))
         Dim lService = New FenvaLio.NLibrary.NControllers.Service(lForm).mGet("BRIGHT-Net")
         Assert.Equal(Path.Combine(lFolder, "Service\BRIGHT-Net-Server-Service.exe"), lService.pPath)
         Assert.Equal(FenvaLio.NLibrary.NEnums.EServiceState.RUNNING, lService.pState)
+        ' Restart after 60 s on each of three failures, the count reset after a day, as Windows keeps it.
         Using lKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\BRIGHT-Net")
-          Assert.NotNull(lKey.GetValue("FailureActions"))
+          Assert.Equal("80-51-01-00-00-00-00-00-00-00-00-00-03-00-00-00-14-00-00-00-01-00-00-00-60-EA-00-00-01-00-00-00-60-EA-00-00-01-00-00-00-60-EA-00-00",
+                       BitConverter.ToString(CType(lKey.GetValue("FailureActions"), Byte())))
         End Using
         lForm.Close()
       End Using
     Finally
-      Environment.SetEnvironmentVariable("WMI_STORE", Nothing)
       mDrop("SYSTEM\CurrentControlSet\Services\BRIGHT-Net")
     End Try
   End Sub
@@ -290,7 +245,7 @@ Public Class InstallTests
         Assert.Equal(Path.Combine(lAdministration, "Admin.ico"), lInstall.wTxtInstallShortcutIconValue.Text)
         Assert.Equal({"XApps.mde"}, lInstall.wLstInstallShortcutAppsValue.Items.Cast(Of String)().ToArray())
 
-        Assert.Empty(mClick(lInstall.wBtnInstallShortcutNavigationCreate))
+        Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallShortcutNavigationCreate.PerformClick))
         Dim lShortcuts As String = New FolderController(lForm).mGetShortcut()
         Dim lUsers As String = Path.Combine(lAdministration, "Users")
         Assert.Equal({"TargetPath=/opt/office14/MSACCESS.EXE",
@@ -301,8 +256,8 @@ Public Class InstallTests
         Assert.Equal($"Arguments=/runtime ""{Path.Combine(lUsers, "BRIGHT", "XApps.mde")}""",
                      File.ReadAllLines(Path.Combine(lShortcuts, "BRIGHT", "Admin.lnk"))(1))
 
-        Assert.Empty(mClick(lInstall.wBtnInstallShortcutNavigationOpenBrightShortcut))
-        mWait(Function() mCalls().Contains("explorer.exe " & lShortcuts))
+        Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallShortcutNavigationOpenBrightShortcut.PerformClick))
+        Assert.True(mWaitFor(Function() mCalls().Contains("explorer.exe " & lShortcuts)))
         lForm.Close()
       End Using
     Finally

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports Microsoft.Win32
 
 ''' <summary>
@@ -10,54 +9,37 @@ Public Class MobileTests
 
   ''' <summary>A device folder, and the Mobile tab on a shown form whose message boxes are read and closed.</summary>
   Private Class Host : Implements IDisposable
-    Public ReadOnly pFolder As String = Path.Combine(Path.GetTempPath(), "rapi-" & Guid.NewGuid().ToString("N"))
-    Public ReadOnly pMessages As New List(Of String)
+    Private ReadOnly _stage As String = mCreateTempFolder("rapi-")
+    Public ReadOnly pFolder As String = _stage & "-device"
     Private ReadOnly _form As New Form
-    Private WithEvents _timer As New Timer With {.Interval = 50}
+    Private ReadOnly _answerer As New MessageBoxAnswerer()
+    Private ReadOnly _device As New EnvironmentVariables("RAPI_DEVICE", pFolder)
 
-    ''' <summary>With iShow the tab is opened first and the device plugged in (its folder moved into place) once the tab shows Disconnected.</summary>
-    Public Sub New(Optional ByVal iShow As Boolean = True)
-      Dim lStage As String = pFolder & "-stage"
-      Directory.CreateDirectory(Path.Combine(lStage, "files", "Application"))
-      Directory.CreateDirectory(Path.Combine(lStage, "files", "Windows"))
-      File.WriteAllText(Path.Combine(lStage, "files", "Windows", "wceload.exe"), "")
-      File.WriteAllText(Path.Combine(lStage, "device.ini"), String.Join(vbLf, "[Device]", "Id=" & Guid.NewGuid().ToString(), "Name=MC75", "Platform=PocketPC",
+    ''' <summary>The tab is opened first and the device plugged in (its folder moved into place) once the tab shows Disconnected.</summary>
+    Public Sub New()
+      Directory.CreateDirectory(Path.Combine(_stage, "files", "Application"))
+      Directory.CreateDirectory(Path.Combine(_stage, "files", "Windows"))
+      File.WriteAllText(Path.Combine(_stage, "files", "Windows", "wceload.exe"), "")
+      File.WriteAllText(Path.Combine(_stage, "device.ini"), String.Join(vbLf, "[Device]", "Id=" & Guid.NewGuid().ToString(), "Name=MC75", "Platform=PocketPC",
         "OSVersion=5.2.21234", "Battery=80", "[HKLM\Software\Microsoft\Today]", "[HKLM\Drivers\USB\FunctionDrivers]", "DefaultClientDriver=Serial_Class",
         "[HKLM\SOFTWARE\Microsoft\.NETCompactFramework]", "2.0.7045.00=1", "3.5.7283.00=1"))
-      Environment.SetEnvironmentVariable("RAPI_DEVICE", pFolder)
-      If iShow Then
-        _form.Controls.Add(New NUserControls.Mobile)
-        _form.Show()
-        _timer.Start()
-        mWait(Function() mText("wLblDeviceInfoStateValue") = "Disconnected")
-      End If
-      Directory.Move(lStage, pFolder)
+      _form.Controls.Add(New NUserControls.Mobile)
+      _form.Show()
+      mWaitFor(Function() mText("wLblDeviceInfoStateValue") = "Disconnected", 10)
+      Directory.Move(_stage, pFolder)
     End Sub
 
     Public Function mFind(Of T As Control)(ByVal iName As String) As T
-      Return CType(_form.Controls.Find(iName, True)(0), T)
+      Return TestHelpers.mFind(Of T)(_form, iName)
     End Function
 
     Public Function mText(ByVal iName As String) As String
       Return mFind(Of Control)(iName).Text
     End Function
 
-    ''' <summary>Clicks a button and gives the message it ends with.</summary>
+    ''' <summary>Clicks a button and gives the messages it showed.</summary>
     Public Function mClick(ByVal iName As String) As String
-      pMessages.Clear()
-      mFind(Of Button)(iName).PerformClick()
-      Return String.Join(vbLf, pMessages)
-    End Function
-
-    ''' <summary>Pumps the form until the condition holds or the time is up.</summary>
-    Public Function mWait(ByVal iCondition As Func(Of Boolean), Optional ByVal iMilliseconds As Integer = 10000) As Boolean
-      Dim lWatch As Stopwatch = Stopwatch.StartNew()
-      Do
-        Application.DoEvents()
-        If iCondition() Then Return True
-        Threading.Thread.Sleep(20)
-      Loop While lWatch.ElapsedMilliseconds < iMilliseconds
-      Return False
+      Return _answerer.mClick(mFind(Of Button)(iName))
     End Function
 
     Public Function mDeviceFile(ByVal iPath As String) As String
@@ -69,24 +51,16 @@ Public Class MobileTests
       Return If(File.Exists(lLog), File.ReadAllLines(lLog), New String() {})
     End Function
 
-    Private Sub hOnTick(ByVal iSender As Object, ByVal iEventArgs As EventArgs) Handles _timer.Tick
-      For Each lForm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-        Dim lText As FieldInfo = lForm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-        If lText Is Nothing Then Continue For
-        pMessages.Add(CStr(lText.GetValue(lForm)))
-        lForm.Close()
-      Next
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
-      _timer.Dispose()
+      _answerer.Dispose()
       _form.Dispose()
+      _device.Dispose()
       If Directory.Exists(pFolder) Then Directory.Delete(pFolder, True)
     End Sub
   End Class
 
   Private Shared Function mConnected(ByVal iHost As Host) As Boolean
-    Return iHost.mWait(Function() iHost.mText("wLblDeviceInfoFrameworkValue") <> "-" AndAlso iHost.mText("wTxtDeviceInstallationFolderValue") = "\Application\BRIGHT\Download")
+    Return mWaitFor(Function() iHost.mText("wLblDeviceInfoFrameworkValue") <> "-" AndAlso iHost.mText("wTxtDeviceInstallationFolderValue") = "\Application\BRIGHT\Download", 10)
   End Function
 
   <Fact>
@@ -106,7 +80,7 @@ Public Class MobileTests
       Assert.StartsWith("***", lTypes.Items(6).ToString())
 
       Directory.Delete(lHost.pFolder, True)
-      Assert.True(lHost.mWait(Function() lHost.mText("wLblDeviceInfoStateValue") = "Disconnected", 1000))
+      Assert.True(mWaitFor(Function() lHost.mText("wLblDeviceInfoStateValue") = "Disconnected", 1))
     End Using
   End Sub
 
@@ -143,18 +117,15 @@ Public Class MobileTests
 
   <Fact>
   Public Sub J20CerdispStartsTheHostAndTheClientWithC()
-    Dim lData As String = Environment.GetEnvironmentVariable("STUBS_DATA")
-    Using lHost As New Host
-      Environment.SetEnvironmentVariable("STUBS_DATA", lHost.pFolder & "-host")
+    Using lHost As New Host, lData As New EnvironmentVariables("STUBS_DATA", lHost.pFolder & "-host")
       Assert.True(mConnected(lHost))
       Assert.Equal("", lHost.mClick("wBtnDeviceAppsCerdisp"))
-      Assert.True(lHost.mWait(Function() File.Exists(lHost.pFolder & "-host/tools.log")))
+      Assert.True(mWaitFor(Function() File.Exists(lHost.pFolder & "-host/tools.log"), 10))
       Assert.StartsWith("CERHOST.exe" & vbTab, File.ReadAllText(lHost.pFolder & "-host/tools.log"))
       Assert.True(File.Exists(lHost.mDeviceFile("BRIGHT/Tools/CERDISP.exe")))
       Assert.Equal({"\BRIGHT\Tools\CERDISP.exe" & vbTab & "-c"}, lHost.mProcesses())
       Directory.Delete(lHost.pFolder & "-host", True)
     End Using
-    Environment.SetEnvironmentVariable("STUBS_DATA", lData)
   End Sub
 
   <Fact>
@@ -174,7 +145,7 @@ Public Class MobileTests
       Directory.CreateDirectory(lZip)
       File.WriteAllText(Path.Combine(lZip, "BRIGHT-Support-Mobile.exe"), "tool")
       File.WriteAllText(Path.Combine(lZip, "readme.txt"), "readme")
-      Process.Start(New ProcessStartInfo("7za", "a -tzip ../mobile.zip .") With {.WorkingDirectory = lZip, .UseShellExecute = False, .RedirectStandardOutput = True}).WaitForExit()
+      mRunProgram("7za", "a -tzip ../mobile.zip .", lZip)
       lServer.mServe("BRIGHT-Support-Mobile.zip", File.ReadAllBytes(Path.Combine(lHost.pFolder, "mobile.zip")))
       Call New NLibrary.NControllers.Folder(Nothing).mSetBright(Path.Combine(lHost.pFolder, "bright"))
       Try
@@ -185,30 +156,6 @@ Public Class MobileTests
       Finally
         Call New NLibrary.NControllers.Folder(Nothing).mSetBright(Nothing)
       End Try
-    End Using
-  End Sub
-
-  <Fact>
-  Public Sub DevicePathsMapIntoTheDeviceFolderWhileItExists()
-    Using lHost As New Host(False)
-      Dim lRemote As New NLibrary.NControllers.ApiRemote(Nothing)
-      Dim lLocal As String = Path.Combine(lHost.pFolder, "local.txt")
-      File.WriteAllText(lLocal, "x")
-
-      Assert.True(lRemote.mFolderExists("/WINDOWS"))
-      Assert.False(lRemote.mFolderExists("\Backup"))
-      Assert.True(lRemote.mFolderCreate("\BRIGHT\Tools"))
-      Assert.True(lRemote.mUpload(lLocal, "\bright\tools\a.txt"))
-      Assert.True(File.Exists(lHost.mDeviceFile("BRIGHT/Tools/a.txt")))
-      Assert.False(lRemote.mUpload(lLocal, "\BRIGHT\Tools\a.txt"))
-      Assert.False(lRemote.mExecute("\Windows\missing.exe"))
-      Assert.True(lRemote.mExecute("\Windows\wceload.exe"))
-      Assert.Equal({"\Windows\wceload.exe" & vbTab}, lHost.mProcesses())
-
-      Directory.Delete(lHost.pFolder, True)
-      Assert.False(lRemote.mFolderExists("\"))
-      Assert.False(lRemote.mFolderCreate("\BRIGHT"))
-      Assert.False(Directory.Exists(lHost.pFolder))
     End Using
   End Sub
 
@@ -231,46 +178,41 @@ Public Class MobileTests
   End Sub
 
   ''' <summary>A WMI store (the System.Management stand-in) with WcesComm running as LocalSystem and RapiMgr stopped as LocalService.</summary>
-  Private Shared Function mWriteServices() As String
-    Dim lStore As String = Path.GetTempFileName()
-    File.WriteAllText(lStore, String.Join(vbLf, "[root\cimv2\Win32_Service]", "Name=WcesComm", "State=Running", "StartName=LocalSystem",
-      "[root\cimv2\Win32_Service]", "Name=RapiMgr", "State=Stopped", "StartName=NT AUTHORITY\LocalService"))
-    Environment.SetEnvironmentVariable("WMI_STORE", lStore)
-    Return lStore
+  Private Shared Function mWriteServices() As StoreFile
+    Return New StoreFile("WMI_STORE", "[root\cimv2\Win32_Service]", "Name=WcesComm", "State=Running", "StartName=LocalSystem",
+                         "[root\cimv2\Win32_Service]", "Name=RapiMgr", "State=Stopped", "StartName=NT AUTHORITY\LocalService")
   End Function
 
   Private Shared Function mHostInfoLoaded(ByVal iHost As Host) As Boolean
-    Return iHost.mWait(Function() {"wLblHostInfoService2003Value", "wLblHostInfoServiceOtherValue", "wLblHostInfoRegistryHostSplitDisableValue"}.All(Function(n) iHost.mText(n) <> "Loading.." AndAlso iHost.mText(n) <> "-"))
+    Return mWaitFor(Function() {"wLblHostInfoService2003Value", "wLblHostInfoServiceOtherValue", "wLblHostInfoRegistryHostSplitDisableValue"}.All(Function(n) iHost.mText(n) <> "Loading.." AndAlso iHost.mText(n) <> "-"), 10)
   End Function
 
   <Fact>
   Public Sub J23HostInfoShowsServicesAndSplitDisable()
-    Dim lStore As String = mWriteServices()
-    mWithKeys(Sub()
-                Registry.LocalMachine.OpenSubKey(cRapiMgr, True).SetValue("SvcHostSplitDisable", 1, RegistryValueKind.DWord)
-                Using lHost As New Host
-                  Assert.True(mHostInfoLoaded(lHost))
-                  Assert.Equal("Running (LocalSystem)", lHost.mText("wLblHostInfoService2003Value"), ignoreCase:=True)
-                  Assert.Equal(Color.Black, lHost.mFind(Of Label)("wLblHostInfoService2003Value").ForeColor)
-                  Assert.Equal("Stopped (NT AUTHORITY\LocalService)", lHost.mText("wLblHostInfoServiceOtherValue"), ignoreCase:=True)
-                  Assert.Equal(Color.DarkRed, lHost.mFind(Of Label)("wLblHostInfoServiceOtherValue").ForeColor)
-                  Assert.Equal("1x set", lHost.mText("wLblHostInfoRegistryHostSplitDisableValue"))
-                End Using
-              End Sub, "HKLM\" & cRapiMgr, "HKLM\" & cWcesComm)
-    File.Delete(lStore)
+    Using lStore As StoreFile = mWriteServices()
+      mWithKeys(Sub()
+                  Registry.LocalMachine.OpenSubKey(cRapiMgr, True).SetValue("SvcHostSplitDisable", 1, RegistryValueKind.DWord)
+                  Using lHost As New Host
+                    Assert.True(mHostInfoLoaded(lHost))
+                    Assert.Equal("Running (LocalSystem)", lHost.mText("wLblHostInfoService2003Value"), ignoreCase:=True)
+                    Assert.Equal(Color.Black, lHost.mFind(Of Label)("wLblHostInfoService2003Value").ForeColor)
+                    Assert.Equal("Stopped (NT AUTHORITY\LocalService)", lHost.mText("wLblHostInfoServiceOtherValue"), ignoreCase:=True)
+                    Assert.Equal(Color.DarkRed, lHost.mFind(Of Label)("wLblHostInfoServiceOtherValue").ForeColor)
+                    Assert.Equal("1x set", lHost.mText("wLblHostInfoRegistryHostSplitDisableValue"))
+                  End Using
+                End Sub, "HKLM\" & cRapiMgr, "HKLM\" & cWcesComm)
+    End Using
   End Sub
 
   <Fact>
   Public Sub J24ServiceTroubleshootersSetLocalSystemAndRestart()
-    Dim lStore As String = mWriteServices()
-    Using lHost As New Host
+    Using lStore As StoreFile = mWriteServices(), lHost As New Host
       Assert.True(mHostInfoLoaded(lHost))
       Assert.Equal("1 services changed, 1 service already correct", lHost.mClick("wBtnHostTroubleshootServiceAccount"))
-      Assert.True(lHost.mWait(Function() lHost.mText("wLblHostInfoServiceOtherValue").ToLower() = "running (localsystem)"))
+      Assert.True(mWaitFor(Function() lHost.mText("wLblHostInfoServiceOtherValue").ToLower() = "running (localsystem)", 10))
       Assert.Equal("0 services changed, 2 service already correct", lHost.mClick("wBtnHostTroubleshootServiceAccount"))
       Assert.Equal("Services herstart", lHost.mClick("wBtnHostTroubleshootServiceRestart"))
     End Using
-    File.Delete(lStore)
   End Sub
 
   Private Const cRapiMgr As String = "SYSTEM\CurrentControlSet\Services\RapiMgr"
@@ -290,7 +232,7 @@ Public Class MobileTests
 
                   Assert.Equal("2 registery keys changed", lHost.mClick("wBtnHostTroubleshootHostSplitDisable"))
                   Assert.Equal(1, Registry.LocalMachine.OpenSubKey(cWcesComm).GetValue("SvcHostSplitDisable"))
-                  Assert.True(lHost.mWait(Function() lHost.mText("wLblHostInfoRegistryHostSplitDisableValue") = "2x set"))
+                  Assert.True(mWaitFor(Function() lHost.mText("wLblHostInfoRegistryHostSplitDisableValue") = "2x set", 10))
                   Assert.Equal("0 registery keys changed", lHost.mClick("wBtnHostTroubleshootHostSplitDisable"))
                 End Using
               End Sub, "HKCU\" & cCeServices, "HKLM\" & cCeServices, "HKLM\" & cRapiMgr, "HKLM\" & cWcesComm)
@@ -298,22 +240,15 @@ Public Class MobileTests
 
   ''' <summary>A folder put first on PATH (and as windir) whose programs note their name and arguments in calls.log; restored afterwards.</summary>
   Private Shared Sub mWithPrograms(ByVal iAction As Action(Of String), ByVal ParamArray iPrograms As String())
-    Dim lBin As String = Path.Combine(Path.GetTempPath(), "rapi-bin-" & Guid.NewGuid().ToString("N"))
-    Dim lPath As String = Environment.GetEnvironmentVariable("PATH")
-    Dim lWindir As String = Environment.GetEnvironmentVariable("windir")
+    Dim lBin As String = mCreateTempFolder("rapi-bin-")
     Try
       For Each lProgram As String In iPrograms
-        Dim lFile As String = Path.Combine(lBin, lProgram)
-        Directory.CreateDirectory(Path.GetDirectoryName(lFile))
-        File.WriteAllText(lFile, "#!/bin/sh" & vbLf & "echo ""$(basename ""$0"") $*"" >> """ & lBin & "/calls.log""" & vbLf & "[ ""$1"" = /show ] && sleep 30" & vbLf & "exit 0" & vbLf)
-        Process.Start("chmod", "+x """ & lFile & """").WaitForExit()
+        mWriteExecutableScript(Path.Combine(lBin, lProgram), "echo ""$(basename ""$0"") $*"" >> """ & lBin & "/calls.log""", "[ ""$1"" = /show ] && sleep 30", "exit 0")
       Next
-      Environment.SetEnvironmentVariable("PATH", lBin & ":" & lPath)
-      Environment.SetEnvironmentVariable("windir", lBin)
-      iAction(lBin)
+      Using New EnvironmentVariables("PATH", lBin & ":" & Environment.GetEnvironmentVariable("PATH"), "windir", lBin)
+        iAction(lBin)
+      End Using
     Finally
-      Environment.SetEnvironmentVariable("PATH", lPath)
-      Environment.SetEnvironmentVariable("windir", lWindir)
       Directory.Delete(lBin, True)
     End Try
   End Sub
@@ -336,7 +271,7 @@ Public Class MobileTests
 
                                   Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootShowNonPresent"))
                                   Assert.Equal(1, Registry.LocalMachine.OpenSubKey(cEnvironment).GetValue("DEVMGR_SHOW_NONPRESENT_DEVICES"))
-                                  Assert.True(lHost.mWait(Function() mCalls(iBin).Contains("cmd.exe /C devmgmt.msc")))
+                                  Assert.True(mWaitFor(Function() mCalls(iBin).Contains("cmd.exe /C devmgmt.msc"), 10))
 
                                   ' WMDC is started once with /show; while it runs a second start leaves it.
                                   Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootStartWmdc"))

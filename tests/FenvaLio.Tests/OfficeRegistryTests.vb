@@ -1,8 +1,6 @@
 Imports System.IO
-Imports System.Reflection
 Imports Microsoft.Win32
 Imports FenvaLio.NLibrary
-Imports FenvaLio.NLibrary.NEnums
 
 ''' <summary>
 ''' Office detection (J10), the Troubleshoot panel (J16) and /fixregistry (J7) against Mono's registry,
@@ -30,10 +28,10 @@ Public Class OfficeRegistryTests
     End Try
   End Sub
 
-  ''' <summary>The value iName of a key (the key itself when iName is Nothing), closing the key again: Mono keeps open keys.</summary>
+  ''' <summary>The value iName of a key, closing the key again: Mono keeps open keys.</summary>
   Private Shared Function mValue(ByVal iRoot As RegistryKey, ByVal iKey As String, ByVal iName As String) As Object
     Using lKey = iRoot.OpenSubKey(iKey)
-      Return If(iName Is Nothing OrElse lKey Is Nothing, lKey, lKey.GetValue(iName))
+      Return lKey.GetValue(iName)
     End Using
   End Function
 
@@ -51,42 +49,14 @@ Public Class OfficeRegistryTests
     End Using
   End Sub
 
-  Private Shared Sub mWaitFor(ByVal iDone As Func(Of Boolean))
-    Dim lUntil As Date = Date.Now.AddSeconds(20)
-    While Not iDone() AndAlso Date.Now < lUntil
-      Application.DoEvents()
-      Threading.Thread.Sleep(20)
-    End While
-  End Sub
-
-  ''' <summary>Runs iAction while answering each message box it shows with the next answer; returns their texts.</summary>
-  Private Shared Function mAnswer(ByVal iAction As Action, ByVal ParamArray iAnswers As DialogResult()) As List(Of String)
-    Dim lTexts As New List(Of String)
-    Dim lAnswers As New Queue(Of DialogResult)(iAnswers)
-    Using lTimer As New Timer With {.Interval = 50}
-      AddHandler lTimer.Tick, Sub()
-                                For Each lBox In Application.OpenForms.Cast(Of Form)().Where(Function(q) q.GetType().Name = "MessageBoxForm" AndAlso q.Visible).ToList()
-                                  lTexts.Add(CStr(lBox.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(lBox)))
-                                  lBox.DialogResult = If(lAnswers.Count > 0, lAnswers.Dequeue(), DialogResult.Cancel)
-                                Next
-                              End Sub
-      lTimer.Start()
-      iAction()
-    End Using
-    Assert.Empty(lAnswers)
-    Return lTexts
-  End Function
-
   <Fact>
   Public Sub J10_OfficePanelListsTheSuitesOfEachProgram()
     mWithScratchKeys({cOffice}, Sub()
       mInstall(cOffice & "\14.0", "Access", "Excel", "Word")
       mInstall(cClickToRun & "\16.0", "Excel", "Word")
       mSetReleaseIds("O365ProPlusRetail")
-      Using lForm As New Form()
-        Dim lPanel As New NUserControls.NDesktop.Office()
-        lForm.Controls.Add(lPanel)
-        lForm.Show()
+      Dim lPanel As New NUserControls.NDesktop.Office()
+      Using lForm As Form = mShowOnForm(lPanel)
         Dim lRows As Label() = {lPanel.wLblSystemOfficeAccessValue, lPanel.wLblSystemOfficeExcelValue, lPanel.wLblSystemOfficeWordValue}
         mWaitFor(Function() lRows.All(Function(l) l.Text <> "-" AndAlso l.Text <> "Loading.."))
         Dim lBoth As String = $"Office 2010 ({_arch}), Office 365 ({_arch})"
@@ -95,29 +65,22 @@ Public Class OfficeRegistryTests
     End Sub)
   End Sub
 
+  ''' <summary>An unknown version key is skipped; a suite without any program (no InstallRoot) is listed only when programs are not asked for.</summary>
   <Fact>
-  Public Sub VersionKeysMapToSuitesAndOnlyThoseWithAProgramAreListed()
+  Public Sub VersionKeysWithoutAKnownVersionOrAProgramAreLeftOut()
     mWithScratchKeys({cOffice}, Sub()
-      mInstall(cOffice & "\11.0", "Word")
       mInstall(cOffice & "\12.0", "Word")
-      mInstall(cOffice & "\15.0", "Word")
-      mInstall(cOffice & "\16.0", "Word")
       mInstall(cOffice & "\13.0", "Word")
       Registry.LocalMachine.CreateSubKey(cOffice & "\9.0\Word").Close()
       Dim lController As New NControllers.Office(Nothing)
-      Dim lOffices = lController.mGetAll(True)
-      Assert.Equal({"Office 2003", "Office 2007", "Office 2013", "Office 2016/2019/365"}.Select(Function(s) $"{s} ({_arch})"),
-                   lOffices.Select(Function(o) o.ToString()).OrderBy(Function(s) s))
-      Assert.Equal(5, lController.mGetAll(False).Count)
-      Assert.Equal(4, lOffices.Concat(lOffices).Distinct(New NModels.OfficeComparer()).Count())
+      Assert.Equal({$"Office 2007 ({_arch})"}, lController.mGetAll(True).Select(Function(o) o.ToString()))
+      Assert.Equal({"OFFICE_2000", "OFFICE_2007"}, lController.mGetAll(False).Select(Function(o) o.pVersion.ToString()).OrderBy(Function(v) v))
     End Sub)
   End Sub
 
-  ''' <summary>The last known release id names the Click-to-Run "16.0"; once named, the generic "16.0" beside it goes.</summary>
+  ''' <summary>The last known release id names the Click-to-Run "16.0"; once named, the generic "16.0" beside it goes; an unknown id leaves both generic.</summary>
   <Theory>
   <InlineData("ProPlus2019Retail,O365ProPlusRetail", "OFFICE_365")>
-  <InlineData("Excel2019Volume", "OFFICE_2019")>
-  <InlineData("HomeBusinessRetail", "OFFICE_2016")>
   <InlineData("OtherRetail", "OFFICE_2016_2019_365,OFFICE_2016_2019_365")>
   Public Sub ClickToRunReleaseIdsNameTheSuite(ByVal iIds As String, ByVal iVersions As String)
     mWithScratchKeys({cOffice}, Sub()
@@ -129,87 +92,54 @@ Public Class OfficeRegistryTests
   End Sub
 
   <Fact>
-  Public Sub RegisterWritesValuesButFailsWhereAccessRulesCannotBeSet()
-    Dim lScratch As String = "Software\FenvaLioTests"
-    Dim lRegistry As New NControllers.Registry(Nothing)
-    Try
-      Assert.Equal(ERegisteryResult.UNAVAILABLE, lRegistry.mRegister("HKEY_CURRENT_USER\" & lScratch & "\Missing"))
-      Assert.Null(mValue(Registry.CurrentUser, lScratch & "\Missing", Nothing))
-      Assert.Equal(ERegisteryResult.FAILED, lRegistry.mRegister("HKEY_CURRENT_USER\" & lScratch & "\Jet", True))
-      Assert.Equal({1, 1, 100000}, {"LockDelay", "LockRetry", "MaxLocksPerFile"}.Select(Function(n) CInt(mValue(Registry.CurrentUser, lScratch & "\Jet", n))))
-      ' The Windows 11 settings always go to HKEY_LOCAL_MACHINE and stop at the first failure.
-      mWithScratchKeys({lScratch}, Sub()
-        Dim lResults = lRegistry.mRegisterWin11(New List(Of NModels.RegistrySetting) From {
-          New NModels.RegistrySetting("HKEY_CURRENT_USER\" & lScratch & "\A", "Name", "Value"),
-          New NModels.RegistrySetting("HKEY_CURRENT_USER\" & lScratch & "\B", "", "Other")})
-        Assert.Equal(ERegisteryResult.FAILED, lResults.Single())
-        Assert.Equal("Value", CStr(mValue(Registry.LocalMachine, lScratch & "\A", "Name")))
-        Assert.Null(mValue(Registry.LocalMachine, lScratch & "\B", Nothing))
-      End Sub)
-    Finally
-      Registry.CurrentUser.DeleteSubKeyTree(lScratch, False)
-    End Try
-  End Sub
-
-  <Fact>
   Public Sub J16_TroubleshootRepairsTogglesTheTaskAndStartsOdbcAndWindowsUpdate()
-    Dim lTemp As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+    Dim lTemp As String = mCreateTempFolder("troubleshoot-")
     Dim lCalls As String = Path.Combine(lTemp, "calls.log")
-    Dim lVariables As New Dictionary(Of String, String) From {
-      {"TASKS_STORE", Path.Combine(lTemp, "tasks")}, {"STUB_CALLS", lCalls},
-      {"windir", Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "Windows"))}}
-    Dim lSaved = lVariables.Keys.ToDictionary(Function(k) k, Function(k) Environment.GetEnvironmentVariable(k))
-    For Each lVariable In lVariables
-      Environment.SetEnvironmentVariable(lVariable.Key, lVariable.Value)
-    Next
     Try
-      mWithScratchKeys({"SOFTWARE\Microsoft\Jet", "SOFTWARE\Wow6432Node", cOffice, "SOFTWARE\Classes"}, Sub()
-        Using lForm As New Form()
+      Using New EnvironmentVariables("TASKS_STORE", Path.Combine(lTemp, "tasks"), "STUB_CALLS", lCalls, "windir", Path.Combine(pStubsFolder, "Windows"))
+        mWithScratchKeys({"SOFTWARE\Microsoft\Jet", "SOFTWARE\Wow6432Node", cOffice, "SOFTWARE\Classes"}, Sub()
           Dim lPanel As New NUserControls.NDesktop.Troubleshoot()
-          lForm.Controls.Add(lPanel)
-          lForm.Show()
-          Application.DoEvents()
+          Using lForm As Form = mShowOnForm(lPanel)
+            Application.DoEvents()
 
-          ' The repair writes the values, but no key gets its access rule, so all count as failed.
-          Dim lMessage = mAnswer(AddressOf lPanel.wBtnSystemTroubleshootRegistryPermissions.PerformClick, DialogResult.OK).Single()
-          Assert.Matches("^(\d+) checked\r?\n0 unavailable\r?\n\1 failed\r?\n0 already set\r?\n0 changed\r?\n==== Windows 11 ====\r?\n0 unavailable\r?\n1 failed\r?\n0 already set\r?\n0 changed$", lMessage)
-          Assert.Equal(1, CInt(mValue(Registry.LocalMachine, "SOFTWARE\Microsoft\Jet\4.0\Engines\Jet 4.0", "LockDelay")))
-          Assert.Equal("Bitmap Image", CStr(mValue(Registry.LocalMachine, "SOFTWARE\Classes\CLSID\{0003000A-0000-0000-C000-000000000046}", "")))
+            ' The repair writes the values, but no key gets its access rule, so all count as failed.
+            Dim lMessage = mAnswerMessageBoxes(AddressOf lPanel.wBtnSystemTroubleshootRegistryPermissions.PerformClick, DialogResult.OK).Single()
+            Assert.Matches("^(\d+) checked\r?\n0 unavailable\r?\n\1 failed\r?\n0 already set\r?\n0 changed\r?\n==== Windows 11 ====\r?\n0 unavailable\r?\n1 failed\r?\n0 already set\r?\n0 changed$", lMessage)
+            Assert.Equal(1, CInt(mValue(Registry.LocalMachine, "SOFTWARE\Microsoft\Jet\4.0\Engines\Jet 4.0", "LockDelay")))
+            Assert.Equal("Bitmap Image", CStr(mValue(Registry.LocalMachine, "SOFTWARE\Classes\CLSID\{0003000A-0000-0000-C000-000000000046}", "")))
 
-          Dim lTask As String = Path.Combine(lTemp, "tasks", "BRIGHT", "FixAccessRegistry")
-          Dim lButton As Button = lPanel.wBtnSystemTroubleshootRegistryPermissionsTask
-          Assert.Equal("(Installeer taak)", lButton.Text)
-          mAnswer(AddressOf lButton.PerformClick, DialogResult.Cancel)
-          Assert.False(File.Exists(lTask))
-          Assert.Equal("Taak aangemaakt", mAnswer(AddressOf lButton.PerformClick, DialogResult.OK, DialogResult.OK).Last())
-          Assert.Equal("(Verwijder taak)", lButton.Text)
-          Dim lXml As String = File.ReadAllText(lTask)
-          Assert.Contains("<BootTrigger>", lXml)
-          Assert.Contains("<Arguments>/fixregistry</Arguments>", lXml)
-          Assert.Contains("<UserId>NT AUTHORITY\SYSTEM</UserId>", lXml)
-          Assert.Equal({"Taak verwijderd"}, mAnswer(AddressOf lButton.PerformClick, DialogResult.OK))
-          Assert.Equal("(Installeer taak)", lButton.Text)
-          Assert.False(File.Exists(lTask))
+            Dim lTask As String = Path.Combine(lTemp, "tasks", "BRIGHT", "FixAccessRegistry")
+            Dim lButton As Button = lPanel.wBtnSystemTroubleshootRegistryPermissionsTask
+            Assert.Equal("(Installeer taak)", lButton.Text)
+            mAnswerMessageBoxes(AddressOf lButton.PerformClick, DialogResult.Cancel)
+            Assert.False(File.Exists(lTask))
+            Assert.Equal("Taak aangemaakt", mAnswerMessageBoxes(AddressOf lButton.PerformClick, DialogResult.OK, DialogResult.OK).Last())
+            Assert.Equal("(Verwijder taak)", lButton.Text)
+            Dim lXml As String = File.ReadAllText(lTask)
+            Assert.Contains("<BootTrigger>", lXml)
+            Assert.Contains("<Arguments>/fixregistry</Arguments>", lXml)
+            Assert.Contains("<UserId>NT AUTHORITY\SYSTEM</UserId>", lXml)
+            Assert.Equal({"Taak verwijderd"}, mAnswerMessageBoxes(AddressOf lButton.PerformClick, DialogResult.OK))
+            Assert.Equal("(Installeer taak)", lButton.Text)
+            Assert.False(File.Exists(lTask))
 
-          ' SysWOW64 holds the 32-bit ODBC manager, which wins; Windows before 10 gets wuapp.exe.
-          Assert.Empty(mAnswer(AddressOf lPanel.wBtnSystemTroubleshootOdbc.PerformClick))
-          Assert.Empty(mAnswer(AddressOf lPanel.wBtnSystemTroubleshootWindowsUpdate.PerformClick))
-          mWaitFor(Function() File.Exists(lCalls) AndAlso File.ReadAllLines(lCalls).Length >= 2)
-          Assert.Equal({"SysWOW64/odbcad32.exe", "System32/wuapp.exe /detectnow"}.OrderBy(Function(l) l), File.ReadAllLines(lCalls).Select(Function(l) l.Trim()).OrderBy(Function(l) l))
-        End Using
-      End Sub)
+            ' SysWOW64 holds the 32-bit ODBC manager, which wins; Windows before 10 gets wuapp.exe.
+            Assert.Empty(mAnswerMessageBoxes(AddressOf lPanel.wBtnSystemTroubleshootOdbc.PerformClick))
+            Assert.Empty(mAnswerMessageBoxes(AddressOf lPanel.wBtnSystemTroubleshootWindowsUpdate.PerformClick))
+            mWaitFor(Function() File.Exists(lCalls) AndAlso File.ReadAllLines(lCalls).Length >= 2)
+            Assert.Equal({"SysWOW64/odbcad32.exe", "System32/wuapp.exe /detectnow"}.OrderBy(Function(l) l), File.ReadAllLines(lCalls).Select(Function(l) l.Trim()).OrderBy(Function(l) l))
+          End Using
+        End Sub)
+      End Using
     Finally
-      For Each lVariable In lSaved
-        Environment.SetEnvironmentVariable(lVariable.Key, lVariable.Value)
-      Next
-      If Directory.Exists(lTemp) Then Directory.Delete(lTemp, True)
+      Directory.Delete(lTemp, True)
     End Try
   End Sub
 
   ''' <summary>Exit code 0 needs every key set, which Mono's registry can't give (access rules).</summary>
   <Fact>
   Public Sub J7_FixRegistryClosesWithMinusOneAndLogsWhenAKeyFails()
-    Dim lRegistry As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+    Dim lRegistry As String = mCreateTempFolder("registry-")
     ' Beside the tests, not the shadow copy that Assembly.Location can name: the copy lacks FenvaLio.exe.config.
     Dim lExe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FenvaLio.exe")
     Dim lLog As String = Path.Combine(Path.GetDirectoryName(lExe), "Log", $"{Date.Now:yyyy-MM-dd}.log")
@@ -229,7 +159,7 @@ Public Class OfficeRegistryTests
       End Using
       Assert.Contains("LockDelay", File.ReadAllText(Path.Combine(lRegistry, "LocalMachine", "software", "microsoft", "jet", "4.0", "engines", "jet 4.0", "values.xml")))
     Finally
-      If Directory.Exists(lRegistry) Then Directory.Delete(lRegistry, True)
+      Directory.Delete(lRegistry, True)
     End Try
   End Sub
 

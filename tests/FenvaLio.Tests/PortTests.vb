@@ -1,4 +1,3 @@
-Imports System.Threading
 Imports FenvaLio.NUserControls
 
 ''' <summary>
@@ -11,20 +10,10 @@ Public Class PortTests
   Public Sub New(iServer As SupportStandIn)
   End Sub
 
-  ''' <summary>Pumps the form's messages until iDone holds, at most ten seconds.</summary>
-  Private Shared Sub mWait(iDone As Func(Of Boolean))
-    Dim lEnd = DateTime.Now.AddSeconds(10)
-    Do Until iDone() OrElse DateTime.Now > lEnd
-      Application.DoEvents()
-      Thread.Sleep(20)
-    Loop
-  End Sub
-
   ''' <summary>Shows the tab in a form, runs iTest on it and closes the form, which stops the server.</summary>
   Private Shared Sub mWithTab(iTest As Action(Of Port))
-    Using lForm As New Form, lControl As New Port
-      lForm.Controls.Add(lControl)
-      lForm.Show()
+    Dim lControl As New Port
+    Using lForm As Form = mShowOnForm(lControl)
       Try
         iTest(lControl)
       Finally
@@ -37,7 +26,7 @@ Public Class PortTests
   Public Sub J35_J36_ServerLogsTheLocalClientAndStops()
     mWithTab(
       Sub(iTab)
-        mWait(Function() iTab.wLblPortServerIPValue.Text <> "-" AndAlso iTab.wLblPortServerIPValue.Text <> "Loading..")
+        mWaitFor(Function() iTab.wLblPortServerIPValue.Text <> "-" AndAlso iTab.wLblPortServerIPValue.Text <> "Loading..")
         Assert.Matches("^\d+\.\d+\.\d+\.\d+( / \d+\.\d+\.\d+\.\d+)*$", iTab.wLblPortServerIPValue.Text)
 
         iTab.wBtnPortServerNavigationStop.PerformClick()
@@ -48,17 +37,17 @@ Public Class PortTests
 
         iTab.wTxtPortServerPortValue.Text = "18351"
         iTab.wBtnPortServerNavigationStart.PerformClick()
-        mWait(Function() iTab.wTxtPortServerLogValue.Text.Contains("'RUNNING'"))
+        mWaitFor(Function() iTab.wTxtPortServerLogValue.Text.Contains("'RUNNING'"))
         iTab.wTxtPortClientLocalHostValue.Text = "127.0.0.1"
         iTab.wTxtPortClientLocalPortValue.Text = "18351"
         iTab.wBtnPortClientLocalNavigationConnect.PerformClick()
         Assert.Equal({"-------------------------------", "Connecting to '127.0.0.1:18351'..", "Connected..", "Data 'BRIGHT' send..", "Connection closed.."}, iTab.wTxtPortClientLocalLogValue.Lines.Where(Function(iLine) iLine <> ""))
-        mWait(Function() iTab.wTxtPortServerLogValue.Text.Contains("Data "))
+        mWaitFor(Function() iTab.wTxtPortServerLogValue.Text.Contains("Data "))
         Assert.Contains("Client connected '127.0.0.1'..", iTab.wTxtPortServerLogValue.Lines)
         Assert.Contains("Data 'BRIGHT' received from '127.0.0.1'..", iTab.wTxtPortServerLogValue.Lines)
 
         iTab.wBtnPortServerNavigationStop.PerformClick()
-        mWait(Function() iTab.wTxtPortServerLogValue.Text.Contains("'STOPPED'"))
+        mWaitFor(Function() iTab.wTxtPortServerLogValue.Text.Contains("'STOPPED'"))
         Assert.EndsWith("State changed 'STOPPED'..", iTab.wTxtPortServerLogValue.Text.TrimEnd())
         iTab.wBtnPortClientLocalNavigationConnect.PerformClick()
         Assert.EndsWith("Failed to connect..", iTab.wTxtPortClientLocalLogValue.Text.TrimEnd())
@@ -69,16 +58,16 @@ Public Class PortTests
   Public Sub J37_OnlineClientConnectsToTheAddressTheServiceReported()
     mWithTab(
       Sub(iTab)
-        mWait(Function() iTab.wTxtPortClientOnlineHostValue.Text <> "")
+        mWaitFor(Function() iTab.wTxtPortClientOnlineHostValue.Text <> "")
         Assert.Equal("127.0.0.1", iTab.wTxtPortClientOnlineHostValue.Text)
 
         iTab.wTxtPortServerPortValue.Text = "18352"
         iTab.wBtnPortServerNavigationStart.PerformClick()
-        mWait(Function() iTab.wTxtPortServerLogValue.Text.Contains("'RUNNING'"))
+        mWaitFor(Function() iTab.wTxtPortServerLogValue.Text.Contains("'RUNNING'"))
         iTab.wTxtPortClientOnlinePortValue.Text = "18352"
         iTab.wBtnPortClientOnlineNavigationConnect.PerformClick()
         Assert.Contains("Data 'BRIGHT' send..", iTab.wTxtPortClientOnlineLogValue.Lines)
-        mWait(Function() iTab.wTxtPortServerLogValue.Text.Contains("Data "))
+        mWaitFor(Function() iTab.wTxtPortServerLogValue.Text.Contains("Data "))
         Assert.Contains("Data 'BRIGHT' received from '127.0.0.1'..", iTab.wTxtPortServerLogValue.Lines)
         iTab.wBtnPortServerNavigationStop.PerformClick()
       End Sub)

@@ -9,7 +9,7 @@ Public Class ProductTests
 
   <Fact>
   Public Sub ProductShowsOneRootNodePerDatabaseWithItsApplications()
-    Dim lRoot As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+    Dim lRoot As String = mCreateTempFolder("product-")
     Dim lData1 As String = Path.Combine(lRoot, "Admin1", "Data1.mdb")
     Dim lData2 As String = Path.Combine(lRoot, "Admin2", "Data2.mdb")
     Directory.CreateDirectory(Path.GetDirectoryName(lData1))
@@ -20,10 +20,8 @@ Public Class ProductTests
     Dim lFolder As New FenvaLio.NLibrary.NControllers.Folder(Nothing)
     Try
       lFolder.mSetBright(lRoot)
-      Using lForm As New Form()
-        lForm.Controls.Add(New FenvaLio.NUserControls.Product())
-        lForm.Show()
-        Dim lTree As TreeView = CType(lForm.Controls.Find("wTrvProductOverview", True).Single(), TreeView)
+      Using lForm As Form = mShowOnForm(New FenvaLio.NUserControls.Product())
+        Dim lTree As TreeView = mFind(Of TreeView)(lForm, "wTrvProductOverview")
         Dim lNodes As String() = lTree.Nodes.Cast(Of TreeNode)().Select(Function(iNode) iNode.Text & ": " & String.Join(", ", iNode.Nodes.Cast(Of TreeNode)().Select(Function(iChild) iChild.Text))).OrderBy(Function(iText) iText).ToArray()
         Assert.Equal(New String() {
           "Data1.mdb (" & lData1 & "): App1.mde (" & Path.Combine(lRoot, "Admin1", "App1.mde") & "), App2.mde (" & Path.Combine(lRoot, "Admin1", "App2.mde") & ")",

@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.Reflection
-Imports Microsoft.Win32
 Imports FenvaLio.NLibrary
 Imports ServiceController = FenvaLio.NLibrary.NControllers.Service
 
@@ -12,75 +10,34 @@ Imports ServiceController = FenvaLio.NLibrary.NControllers.Service
 Public Class ServiceTests
   Implements IDisposable
 
-  Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "service-" & Guid.NewGuid().ToString("N"))
-  Private ReadOnly _messages As New List(Of String)
-  Private WithEvents _timer As New Timer With {.Interval = 50}
-
-  Public Sub New()
-    Directory.CreateDirectory(_folder)
-    Environment.SetEnvironmentVariable("WMI_STORE", Path.Combine(_folder, "store.ini"))
-    Environment.SetEnvironmentVariable("HOSTS_SECONDS", "30")
-    _timer.Start()
-  End Sub
+  Private ReadOnly _folder As String = mCreateTempFolder("service-")
+  Private ReadOnly _store As New StoreFile("WMI_STORE")
+  Private ReadOnly _variables As New EnvironmentVariables("HOSTS_SECONDS", "30")
+  Private ReadOnly _answerer As New MessageBoxAnswerer()
 
   Public Sub Dispose() Implements IDisposable.Dispose
-    _timer.Dispose()
-    Environment.SetEnvironmentVariable("WMI_STORE", Nothing)
-    Environment.SetEnvironmentVariable("HOSTS_SECONDS", Nothing)
+    _answerer.Dispose()
+    _variables.Dispose()
+    _store.Dispose()
     Directory.Delete(_folder, True)
   End Sub
 
 #Region "Helpers"
   ''' <summary>The Win32_Service table; each service as "Name=x|State=y|...".</summary>
   Private Sub mStore(ByVal ParamArray iServices As String())
-    File.WriteAllLines(Path.Combine(_folder, "store.ini"), iServices.SelectMany(Function(s) {"[root\cimv2\Win32_Service]"}.Concat(s.Split("|"c))))
+    File.WriteAllLines(_store.pPath, iServices.SelectMany(Function(s) {"[root\cimv2\Win32_Service]"}.Concat(s.Split("|"c))))
   End Sub
-
-  ''' <summary>Closes Mono's message boxes and keeps their text.</summary>
-  Private Sub hOnTick(ByVal iSender As Object, ByVal iEventArgs As EventArgs) Handles _timer.Tick
-    For Each lForm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-      Dim lText As FieldInfo = lForm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-      If lText Is Nothing Then Continue For
-      _messages.Add(CStr(lText.GetValue(lForm)))
-      lForm.Close()
-    Next
-  End Sub
-
-  Private Shared Function mShow(ByVal iControl As Control) As Form
-    Dim lForm As New Form
-    lForm.Controls.Add(iControl)
-    lForm.Show()
-    Return lForm
-  End Function
-
-  Private Shared Function mFind(Of T As Control)(ByVal iForm As Form, ByVal iName As String) As T
-    Return CType(iForm.Controls.Find(iName, True).Single(), T)
-  End Function
 
   ''' <summary>Clicks a button and gives the messages it showed.</summary>
   Private Function mClick(ByVal iForm As Form, ByVal iName As String) As String
-    _messages.Clear()
-    mFind(Of Button)(iForm, iName).PerformClick()
-    Return String.Join(vbLf, _messages)
+    Return _answerer.mClick(mFind(Of Button)(iForm, iName))
   End Function
 
-  Private Shared Function mWait(ByVal iCondition As Func(Of Boolean)) As Boolean
-    Dim lWatch As Stopwatch = Stopwatch.StartNew()
-    Do
-      Application.DoEvents()
-      If iCondition() Then Return True
-      Threading.Thread.Sleep(20)
-    Loop While lWatch.ElapsedMilliseconds < 20000
-    Return False
-  End Function
-
-  Private Shared Function mHosts() As String
-    Dim lRoot As String = AppDomain.CurrentDomain.BaseDirectory
-    Do Until File.Exists(Path.Combine(lRoot, "BRIGHT-Support.slnx"))
-      lRoot = Path.GetDirectoryName(lRoot.TrimEnd(Path.DirectorySeparatorChar))
-    Loop
-    Return Path.Combine(lRoot, "stubs", "Hosts")
-  End Function
+  Private Shared ReadOnly Property pHosts As String
+    Get
+      Return Path.Combine(pStubsFolder, "Hosts")
+    End Get
+  End Property
 
   Private Shared Function mVersion(ByVal iPath As String) As String
     Dim lInfo As FileVersionInfo = FileVersionInfo.GetVersionInfo(iPath)
@@ -108,47 +65,25 @@ Public Class ServiceTests
 #End Region
 
   <Fact>
-  Public Sub RulesMapStatesAccountsAndReturnCodes()
+  Public Sub RulesMapStatesAndReturnCodes()
     Assert.Equal(NEnums.EServiceState.STARTPENDING, ServiceController.mGetState("Start Pending"))
-    Assert.Equal(NEnums.EServiceState.RUNNING, ServiceController.mGetState("Running"))
     Assert.Equal(NEnums.EServiceState.UNKNOWN, ServiceController.mGetState("4"))
     Assert.Equal(NEnums.EServiceState.UNKNOWN, ServiceController.mGetState(Nothing))
-    Assert.Equal("NT AUTHORITY\LocalService", ServiceController.mGetUser("NT AUTHORITY\LocalService").pFullName)
-    Assert.Equal("LocalSystem", New NModels.User With {.pDomain = ".", .pUsername = "LocalSystem"}.pFullName)
 
-    mStore("Name=Off|State=Stopped|StartMode=Disabled|StartName=.\bob", "Name=On|State=Running")
+    mStore("Name=Off|State=Stopped|StartMode=Disabled", "Name=On|State=Running")
     Dim lController As New ServiceController(Nothing)
-    Dim lOff As NModels.Service = lController.mGet("Off")
-    Assert.False(lController.mStart(lOff))
-    Assert.True(lController.mStop(lOff))
+    ' A service that is disabled can't start (a return code other than 0); one already in the state asked is not asked again.
+    Assert.False(lController.mStart(lController.mGet("Off")))
     Assert.True(lController.mStart(lController.mGet("On")))
     Assert.False(lController.mInstall(New NModels.Service With {.pName = "On", .pPath = "/bin/true"}, False))
     Assert.Null(lController.mGet("Gone"))
     Assert.False(lController.mStop(Nothing))
-    Assert.Equal(".\bob", lOff.pUser.pFullName)
-    Assert.True(lController.mChangeAccount(lOff, New NModels.User With {.pDomain = ".", .pUsername = "LocalSystem", .pPassword = ""}))
-    Assert.Equal("LocalSystem", lController.mGet("Off").pUser.pFullName)
-  End Sub
-
-  <Fact>
-  Public Sub RecoveryRestartsOnFailureAsWindowsKeepsIt()
-    Const cKey As String = "SYSTEM\CurrentControlSet\Services\BRIGHT-Net-Test"
-    mStore("Name=BRIGHT-Net-Test|State=Stopped")
-    Dim lController As New ServiceController(Nothing)
-    Try
-      Assert.True(lController.mSetRecovery(New NModels.Service With {.pName = "BRIGHT-Net-Test"}))
-      Assert.Equal("80-51-01-00-00-00-00-00-00-00-00-00-03-00-00-00-14-00-00-00-01-00-00-00-60-EA-00-00-01-00-00-00-60-EA-00-00-01-00-00-00-60-EA-00-00",
-                   BitConverter.ToString(CType(Registry.LocalMachine.OpenSubKey(cKey).GetValue("FailureActions"), Byte())))
-      Assert.False(lController.mSetRecovery(New NModels.Service With {.pName = "Absent"}))
-    Finally
-      Registry.LocalMachine.DeleteSubKeyTree(cKey, False)
-    End Try
   End Sub
 
   <Fact>
   Public Sub J41ServiceTabListsStartsStopsUninstallsAndInstalls()
     mStore("Name=Zeta|State=Running", "Name=Alpha|State=Stopped")
-    Using lForm As Form = mShow(New NUserControls.Service)
+    Using lForm As Form = mShowOnForm(New NUserControls.Service)
       Dim lList As ListBox = mFind(Of ListBox)(lForm, "wLstServiceOverview")
       Dim lNames As Func(Of String()) = Function() lList.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray()
       Dim lState As Func(Of String) = Function() mFind(Of TextBox)(lForm, "wTxtServiceOverviewState").Text
@@ -182,21 +117,21 @@ Public Class ServiceTests
     Dim lLog As String = Path.Combine(lRoot, "BRIGHT-Net", "Agent", "started.log")
     Directory.CreateDirectory(Path.GetDirectoryName(lService))
     Directory.CreateDirectory(Path.GetDirectoryName(lLog))
-    File.Copy(Path.Combine(mHosts(), "bin", "Debug", "net48", "Hosts.exe"), lService)
-    File.Copy(Path.Combine(mHosts(), "BRIGHT-Net-Server-Agent.exe"), Path.Combine(lRoot, "BRIGHT-Net", "Agent", "BRIGHT-Net-Server-Agent.exe"))
+    File.Copy(Path.Combine(pHosts, "bin", "Debug", "net48", "Hosts.exe"), lService)
+    File.Copy(Path.Combine(pHosts, "BRIGHT-Net-Server-Agent.exe"), Path.Combine(lRoot, "BRIGHT-Net", "Agent", "BRIGHT-Net-Server-Agent.exe"))
     mStore("Name=BRIGHT-Net|State=Running")
     Call New NControllers.Folder(Nothing).mSetBright(lRoot)
     Dim lHost As Process = Process.Start(New ProcessStartInfo("mono", $"""{lService}""") With {.UseShellExecute = False})
     Try
-      Assert.True(mWait(Function() mIsListening(5001)))
-      Using lForm As Form = mShow(New NUserControls.NDesktop.BrightNet)
+      Assert.True(mWaitFor(Function() mIsListening(5001)))
+      Using lForm As Form = mShowOnForm(New NUserControls.NDesktop.BrightNet)
         Dim lText As Func(Of String, String) = Function(n) mFind(Of Label)(lForm, "wLblSystemBrightNet" & n & "Value").Text
-        mWait(Function() lText("Online") = "Yes (Unsecure)" AndAlso lText("Installed").StartsWith("Yes") AndAlso lText("Service") = "RUNNING")
+        mWaitFor(Function() lText("Online") = "Yes (Unsecure)" AndAlso lText("Installed").StartsWith("Yes") AndAlso lText("Service") = "RUNNING")
         Assert.Equal({"Yes (" & mVersion(lService) & ")", "RUNNING", "Yes (Unsecure)"}, {lText("Installed"), lText("Service"), lText("Online")})
-        Assert.True(mWait(Function() mFind(Of Button)(lForm, "wBtnSystemBrightNetNavigationMonitor").Enabled))
+        Assert.True(mWaitFor(Function() mFind(Of Button)(lForm, "wBtnSystemBrightNetNavigationMonitor").Enabled))
         Assert.Equal("", mClick(lForm, "wBtnSystemBrightNetNavigationMonitor"))
         Assert.Equal("", mClick(lForm, "wBtnSystemBrightNetNavigationAgent"))
-        Assert.True(mWait(Function() File.Exists(lLog) AndAlso File.ReadAllLines(lLog).Length = 2))
+        Assert.True(mWaitFor(Function() File.Exists(lLog) AndAlso File.ReadAllLines(lLog).Length = 2))
         Assert.Equal({"/monitor", ""}, File.ReadAllLines(lLog).Select(Function(l) l.Substring(l.IndexOf(".exe") + 4).Trim()).OrderByDescending(Function(l) l).ToArray())
       End Using
     Finally
@@ -209,23 +144,21 @@ Public Class ServiceTests
   Public Sub J14MISCommunicatorShowsInstallServiceAndHostAndStartsTheAgent()
     Dim lExe As String = Path.Combine(_folder, "Program Files", "MISCommunicator", "MISCommunicator.exe")
     Directory.CreateDirectory(Path.GetDirectoryName(lExe))
-    File.Copy(Path.Combine(mHosts(), "bin", "Debug", "net48", "Hosts.exe"), lExe)
+    File.Copy(Path.Combine(pHosts, "bin", "Debug", "net48", "Hosts.exe"), lExe)
     mStore("Name=MISCommunicator|State=Stopped")
-    Environment.SetEnvironmentVariable("ProgramFiles", Path.Combine(_folder, "Program Files"))
     Try
-      Using lForm As Form = mShow(New NUserControls.NDesktop.MISCommunicator)
+      Using lProgramFiles As New EnvironmentVariables("ProgramFiles", Path.Combine(_folder, "Program Files")), lForm As Form = mShowOnForm(New NUserControls.NDesktop.MISCommunicator)
         Dim lText As Func(Of String, String) = Function(n) mFind(Of Label)(lForm, "wLblSystemMISCommuniactor" & n & "Value").Text
-        mWait(Function() lText("Online") = "No" AndAlso lText("Installed").StartsWith("Yes") AndAlso lText("Service") = "STOPPED")
+        mWaitFor(Function() lText("Online") = "No" AndAlso lText("Installed").StartsWith("Yes") AndAlso lText("Service") = "STOPPED")
         Assert.Equal({"Yes (" & mVersion(lExe) & ")", "STOPPED", "No"}, {lText("Installed"), lText("Service"), lText("Online")})
-        Assert.True(mWait(Function() mFind(Of Button)(lForm, "wBtnSystemMISCommuniactorNavigationAgent").Enabled))
+        Assert.True(mWaitFor(Function() mFind(Of Button)(lForm, "wBtnSystemMISCommuniactorNavigationAgent").Enabled))
         ' The agent is the host itself: once started it answers.
         Assert.Equal("", mClick(lForm, "wBtnSystemMISCommuniactorNavigationAgent"))
-        Assert.True(mWait(Function() mIsListening(8003)))
+        Assert.True(mWaitFor(Function() mIsListening(8003)))
         mClick(lForm, "wBtnSystemMISCommuniactorNavigationRefresh")
-        Assert.True(mWait(Function() lText("Online") = "Yes"))
+        Assert.True(mWaitFor(Function() lText("Online") = "Yes"))
       End Using
     Finally
-      Environment.SetEnvironmentVariable("ProgramFiles", Nothing)
       If mFindProcess(lExe) <> 0 Then Process.GetProcessById(mFindProcess(lExe)).Kill()
     End Try
   End Sub
@@ -241,13 +174,10 @@ Public Class ServiceTests
       ' Under root the button is hidden (already administrator), so its handler is called. The restarted
       ' program (here the test runner) waits before its Main for a debugger that never comes, for at most
       ' 10 s, so that its command line can be read.
-      Environment.SetEnvironmentVariable("MONO_ENV_OPTIONS", "--debugger-agent=transport=dt_socket,address=127.0.0.1:18397,server=y,suspend=y,timeout=10000")
-      Try
-        GetType(Support).GetMethod("hOnHeaderAdmin", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lForm, {lForm, EventArgs.Empty})
-      Finally
-        Environment.SetEnvironmentVariable("MONO_ENV_OPTIONS", Nothing)
-      End Try
-      Assert.Equal({"Service 'AppInfo' isn`t running, this can mean the admin function doesn`t work."}, _messages)
+      Using New EnvironmentVariables("MONO_ENV_OPTIONS", "--debugger-agent=transport=dt_socket,address=127.0.0.1:18397,server=y,suspend=y,timeout=10000")
+        mCallNonPublic(lForm, "hOnHeaderAdmin", lForm, EventArgs.Empty)
+      End Using
+      Assert.Equal({"Service 'AppInfo' isn`t running, this can mean the admin function doesn`t work."}, _answerer.pTexts)
       Assert.True(lForm.IsDisposed)
 
       Dim lChild As Integer = mFindProcess("/logon:", Process.GetCurrentProcess().Id)

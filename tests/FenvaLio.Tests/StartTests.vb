@@ -20,7 +20,7 @@ Public Class StartTests
   End Sub
 
   <Fact>
-  Public Sub LogonKeyOfNowLogsOn()
+  Public Sub LogonKeyIsAHashThatChangesWithTheTime()
     Using lForm As New Support()
       Dim lKey = lForm.mGetLogonKey(DateTime.Now)
       Assert.Matches("^[0-9a-f]{32}$", lKey)
@@ -37,7 +37,7 @@ Public Class StartTests
         ' The X window is the client area and Mono's own frame, a few pixels less than the form.
         Dim lFound As Boolean = False
         For lTry = 1 To 60
-          Dim lGeometry = mRun("xdotool", "search --name ""^BRIGHT-Support$"" getwindowgeometry %@")
+          Dim lGeometry = mRunProgram("xdotool", "search --name ""^BRIGHT-Support$"" getwindowgeometry %@")
           For Each lMatch As RegularExpressions.Match In RegularExpressions.Regex.Matches(lGeometry, "Position: (\d+),(\d+).*\n\s*Geometry: (\d+)x(\d+)")
             Dim lValues = lMatch.Groups.Cast(Of RegularExpressions.Group)().Skip(1).Select(Function(q) CInt(q.Value)).ToArray()
             lFound = lFound OrElse (lValues(0) = 30 AndAlso lValues(1) = 40 AndAlso lValues(2) > 660 AndAlso lValues(2) <= 700 AndAlso lValues(3) > 460 AndAlso lValues(3) <= 500)
@@ -51,14 +51,5 @@ Public Class StartTests
       End Try
     End Using
   End Sub
-
-  Private Shared Function mRun(iFile As String, iArguments As String) As String
-    Dim lInfo As New ProcessStartInfo(iFile, iArguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
-    Using lProcess = Diagnostics.Process.Start(lInfo)
-      Dim lOutput = lProcess.StandardOutput.ReadToEnd()
-      lProcess.WaitForExit()
-      Return lOutput
-    End Using
-  End Function
 
 End Class
