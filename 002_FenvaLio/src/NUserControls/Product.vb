@@ -107,7 +107,7 @@ Public Class Product
 
         If Not _databases.ContainsKey(iPath) Then
 
-            Dim lDataVersion As String = BRIGHT_Framework_Lib_Ini.Ini.mGet(IO.Path.Combine(IO.Path.GetDirectoryName(iPath), "BRIGHT.ini"), IO.Path.GetFileName(iPath), "DataVersie", Nothing)
+            Dim lDataVersion As String = BRIGHT_Framework_Lib_Ini.Ini.mGet(IO.Path.Combine(IO.Path.GetDirectoryName(iPath), "BRIGHT.ini"), IO.Path.GetFileName(iPath), "AppsVersie", Nothing)
 
             Dim lDatabase As SDatabase = New SDatabase
             lDatabase.Path = iPath
