@@ -34,7 +34,7 @@ Public Class UpdateSearcher
         Dim lUpdate As Update = Nothing
         For Each lLine As String In File.ReadAllLines(lPath).Select(Function(l) l.Trim())
             If lLine.StartsWith("[") AndAlso lLine.EndsWith("]") Then
-                lUpdate = New Update With {.Title = lLine.Substring(1, lLine.Length - 2)}
+                lUpdate = New Update
                 lResult.Updates.Add(lUpdate)
             ElseIf lUpdate IsNot Nothing AndAlso lLine.Contains("=") AndAlso Not lLine.StartsWith(";") Then
                 Dim lValue As Boolean = CBool(lLine.Substring(lLine.IndexOf("=") + 1).Trim())
@@ -65,7 +65,7 @@ Public Class UpdateSearcher
 
     ''' <summary>Starts Search on its own thread; EndSearch waits for it and gives its result.</summary>
     Public Function BeginSearch(ByVal iCriteria As String, ByVal iOnCompleted As Object, ByVal iState As Object) As SearchJob
-        Dim lJob As New SearchJob With {.AsyncState = iState}
+        Dim lJob As New SearchJob
         lJob._thread = New Thread(Sub()
                                       Try
                                           lJob._result = Search(iCriteria)
@@ -92,8 +92,6 @@ Public Class SearchJob
     Friend _error As Exception
     Friend _aborted As Boolean
 
-    Public Property AsyncState As Object
-
     Public ReadOnly Property IsCompleted As Boolean
         Get
             Return _aborted OrElse Not _thread.IsAlive
@@ -112,7 +110,6 @@ Public Class SearchResult
 End Class
 
 Public Class Update
-    Public Property Title As String
     Public Property IsInstalled As Boolean
     Public Property IsHidden As Boolean
 End Class

@@ -1,5 +1,5 @@
-' Stand-in for the Windows Firewall COM classes of hnetcfg.dll (HNetCfg.FwMgr, HNetCfg.FWOpenPort,
-' HNetCfg.FwAuthorizedApplication), reached through CreateObject(ProgId).
+' Stand-in for the Windows Firewall COM classes of hnetcfg.dll (HNetCfg.FwMgr, HNetCfg.FWOpenPort),
+' reached through CreateObject(ProgId).
 ' The firewall's state is a text file: $FIREWALL_STORE, else ~/.firewall-store. Lines:
 '   profile <DOMAIN|STANDARD> <True|False>                      which profiles are enabled
 '   port <DOMAIN|STANDARD> <number> <protocol> <True|False> <name>   globally opened ports
@@ -29,11 +29,6 @@ Public Class FwOpenPort
     Public Property Scope As NET_FW_SCOPE_ Implements INetFwOpenPort.Scope
     Public Property Protocol As NET_FW_IP_PROTOCOL_ Implements INetFwOpenPort.Protocol
     Public Property IpVersion As NET_FW_IP_VERSION_ Implements INetFwOpenPort.IpVersion
-End Class
-
-' Named by ApiFirewall.mGetInstance ("INetAuthApp") but never requested: no members.
-<ProgId("HNetCfg.FwAuthorizedApplication")>
-Public Class FwAuthorizedApplication
 End Class
 
 Friend Class FwPolicy

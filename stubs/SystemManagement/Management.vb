@@ -12,10 +12,6 @@ Public Class ManagementException
     End Sub
 End Class
 
-''' <summary>Options of InvokeMethod; none changes anything here.</summary>
-Public Class InvokeMethodOptions
-End Class
-
 Public Class ObjectQuery
     Public Sub New(ByVal iQueryString As String)
         QueryString = iQueryString
@@ -31,19 +27,13 @@ Public Class PropertyData
     End Sub
 
     Public ReadOnly Property Name As String
-    Public Property Value As Object
+    Public ReadOnly Property Value As Object
 End Class
 
 Public Class PropertyDataCollection
     Implements IEnumerable
 
     Friend ReadOnly _items As New List(Of PropertyData)
-
-    Public ReadOnly Property Count As Integer
-        Get
-            Return _items.Count
-        End Get
-    End Property
 
     ''' <summary>Property names are matched without regard to case, as WMI does.</summary>
     Default Public ReadOnly Property Item(ByVal iName As String) As PropertyData
@@ -93,22 +83,15 @@ Public Class ManagementBaseObject
         End Get
     End Property
 
-    Default Public Property Item(ByVal iName As String) As Object
+    Default Public ReadOnly Property Item(ByVal iName As String) As Object
         Get
             Return GetPropertyValue(iName)
         End Get
-        Set(ByVal iValue As Object)
-            SetPropertyValue(iName, iValue)
-        End Set
     End Property
 
     Public Function GetPropertyValue(ByVal iName As String) As Object
         Return Properties(iName).Value
     End Function
-
-    Public Sub SetPropertyValue(ByVal iName As String, ByVal iValue As Object)
-        Properties(iName).Value = iValue
-    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
     End Sub
@@ -120,11 +103,8 @@ Public Class ManagementObject
     ''' <summary>Key value of an object made from a path (e.g. Win32_Service.Name='x') and not read yet.</summary>
     Friend _key As String
 
-    Public Sub New()
-    End Sub
-
     Public Sub New(ByVal iPath As String)
-        Provider.mParsePath(iPath, _namespace, _class, _key)
+        Provider.mParsePath(iPath, _class, _key)
     End Sub
 
     Friend Sub New(ByVal iNamespace As String, ByVal iClass As String, ByVal iProperties As IDictionary(Of String, Object))
@@ -146,13 +126,6 @@ Public Class ManagementObject
         mSetProperties(lFound.Properties._items.ToDictionary(Function(p) p.Name, Function(p) p.Value))
     End Sub
 
-    ''' <summary>The in-parameters of a method, to fill and pass to InvokeMethod; Nothing when it takes none.</summary>
-    Public Function GetMethodParameters(ByVal iMethod As String) As ManagementBaseObject
-        Dim lIn As String() = Provider.mParameters(_class, iMethod).Where(Function(p) Not p.StartsWith(">")).ToArray()
-        If lIn.Length = 0 Then Return Nothing
-        Return New ManagementBaseObject(_namespace, "__PARAMETERS", lIn.ToDictionary(Function(p) p, Function(p) CObj(Nothing)))
-    End Function
-
     ''' <summary>Calls a method with its parameters in order; out-parameters are written back into iArgs.</summary>
     Public Function InvokeMethod(ByVal iMethod As String, ByVal iArgs As Object()) As Object
         Dim lParameters As String() = Provider.mParameters(_class, iMethod)
@@ -166,23 +139,12 @@ Public Class ManagementObject
         Next
         Return lOut("ReturnValue")
     End Function
-
-    ''' <summary>Calls a method with the in-parameters of GetMethodParameters; returns ReturnValue and the out-parameters.</summary>
-    Public Function InvokeMethod(ByVal iMethod As String, ByVal iInParams As ManagementBaseObject, ByVal iOptions As InvokeMethodOptions) As ManagementBaseObject
-        Dim lIn As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
-        If iInParams IsNot Nothing Then
-            For Each lProperty As PropertyData In iInParams.Properties
-                lIn(lProperty.Name) = lProperty.Value
-            Next
-        End If
-        Return New ManagementBaseObject(_namespace, "__PARAMETERS", Provider.mInvoke(Me, iMethod, lIn))
-    End Function
 End Class
 
 Public Class ManagementClass
     Inherits ManagementObject
 
-    ''' <summary>A class path such as "Win32_Process" or "root\cimv2:Win32_Service".</summary>
+    ''' <summary>A class path such as "Win32_Process".</summary>
     Public Sub New(ByVal iPath As String)
         MyBase.New(iPath)
     End Sub

@@ -28,7 +28,6 @@ Friend Module Provider
         {"Win32_Service.StartService", {}},
         {"Win32_Service.StopService", {}},
         {"Win32_Service.Delete", {}},
-        {"Win32_Service.ChangeStartMode", {"StartMode"}},
         {"Win32_Service.Change", {"DisplayName", "PathName", "ServiceType", "ErrorControl", "StartMode", "DesktopInteract", "StartName", "StartPassword", "LoadOrderGroup", "LoadOrderGroupDependencies", "ServiceDependencies"}},
         {"Win32_Service.Create", {"Name", "DisplayName", "PathName", "ServiceType", "ErrorControl", "StartMode", "DesktopInteract", "StartName", "StartPassword", "LoadOrderGroup", "LoadOrderGroupDependencies", "ServiceDependencies"}}}
 
@@ -38,11 +37,10 @@ Friend Module Provider
         Return Regex.Replace(iScope, "^\\\\[^\\]+\\", "")
     End Function
 
-    ''' <summary>Splits "[\\host\namespace:]Class[.Key='value']"; the key is Nothing when absent.</summary>
-    Friend Sub mParsePath(ByVal iPath As String, ByRef oNamespace As String, ByRef oClass As String, ByRef oKey As String)
-        Dim lMatch As Match = Regex.Match(iPath, "^(?:(?<ns>[^:]+):)?(?<class>\w+)(?:\.\w+=(?:'(?<key>(?:\\.|[^'])*)'|""(?<key>(?:\\.|[^""])*)""|(?<key>\d+)))?$")
+    ''' <summary>Splits "Class[.Key='value']" (of the default namespace); the key is Nothing when absent.</summary>
+    Friend Sub mParsePath(ByVal iPath As String, ByRef oClass As String, ByRef oKey As String)
+        Dim lMatch As Match = Regex.Match(iPath, "^(?<class>\w+)(?:\.\w+='(?<key>(?:\\.|[^'])*)')?$")
         If Not lMatch.Success Then Throw New ManagementException("Invalid object path")
-        oNamespace = mNamespace(lMatch.Groups("ns").Value)
         oClass = lMatch.Groups("class").Value
         oKey = If(lMatch.Groups("key").Success, Regex.Replace(lMatch.Groups("key").Value, "\\(.)", "$1"), Nothing)
     End Sub

@@ -12,8 +12,8 @@
 '   StartName=LocalSystem
 '   [root\SecurityCenter2\AntiVirusProduct]
 '   displayName=Windows Defender
-' Win32_Service's methods (StartService, StopService, Delete, ChangeStartMode, Change, and Create on the
-' class) change that table only, line by line, and answer with WMI's return codes.
+' Win32_Service's methods (StartService, StopService, Delete, Change, and Create on the class) change
+' that table only, line by line, and answer with WMI's return codes.
 Imports System.IO
 
 Friend Module Store
@@ -87,8 +87,8 @@ Friend Module Store
 
     ''' <summary>
     ''' A Win32_Service method on the service iName (Nothing for Create); returns WMI's code: 0 done, 2 access
-    ''' denied (the store cannot be written), 5 not running, 10 already running, 14 disabled, 16 marked for
-    ''' deletion, 20 invalid name, 21 invalid parameter, 23 the service exists.
+    ''' denied (the store cannot be written), 5 not running, 10 already running, 14 disabled, 20 invalid
+    ''' name, 21 invalid parameter, 23 the service exists.
     ''' </summary>
     Friend Function mInvokeService(ByVal iName As String, ByVal iMethod As String, ByVal iIn As IDictionary(Of String, Object)) As UInteger
         Dim lIn As Func(Of String, String) = Function(n) If(iIn.ContainsKey(n) AndAlso iIn(n) IsNot Nothing, CStr(iIn(n)), Nothing)
@@ -99,7 +99,6 @@ Friend Module Store
                                                                      String.Equals(s.mGet("Name"), lName, StringComparison.OrdinalIgnoreCase))
             If iName IsNot Nothing AndAlso lService Is Nothing Then Throw New ManagementException("Not found")
             Dim lRunning As Boolean = lService IsNot Nothing AndAlso "Running".Equals(lService.mGet("State"), StringComparison.OrdinalIgnoreCase)
-            Dim lPending As Boolean = lService IsNot Nothing AndAlso lService.mGet("DeletePending") IsNot Nothing
             Dim lStartMode As String = lIn("StartMode")
             If lStartMode IsNot Nothing Then
                 If Not _startModes.ContainsKey(lStartMode) Then Return 21UI
@@ -122,21 +121,14 @@ Friend Module Store
                     lService.mSet("StartMode", If(lStartMode, "Manual"))
                     lService.mSet("StartName", If(lIn("StartName"), "LocalSystem"))
                 Case "startservice"
-                    If lPending Then Return 16UI
                     If lRunning Then Return 10UI
                     If "Disabled".Equals(lService.mGet("StartMode"), StringComparison.OrdinalIgnoreCase) Then Return 14UI
                     lService.mSet("State", "Running")
                 Case "stopservice"
                     If Not lRunning Then Return 5UI
                     lService.mSet("State", "Stopped")
-                    ' A service deleted while it ran goes once it stops, as Windows does.
-                    If lPending Then lSections.Remove(lService)
                 Case "delete"
-                    If lPending Then Return 16UI
-                    If lRunning Then lService.mSet("DeletePending", "True") Else lSections.Remove(lService)
-                Case "changestartmode"
-                    If lStartMode Is Nothing Then Return 21UI
-                    lService.mSet("StartMode", lStartMode)
+                    lSections.Remove(lService)
                 Case "change"
                     ' Parameters left Nothing keep their value; the password is not kept.
                     For Each lProperty As String In {"DisplayName", "PathName", "StartName"}
