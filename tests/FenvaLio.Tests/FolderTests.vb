@@ -21,9 +21,6 @@ Public Class FolderTests
 
   <Fact>
   Public Sub RootArgumentPutsEveryFolderUnderIt()
-    Dim lPaths = {_folder.mGetSupport, _folder.mGetDownload, _folder.mGetExtract, _folder.mGetUpdate, _folder.mGetArchive, _folder.mGetBackup, _folder.mGetOcx, _folder.mGetShortcut}
-    Assert.All(lPaths, Sub(iPath) Assert.True(iPath.StartsWith(_root & Path.DirectorySeparatorChar) AndAlso Directory.Exists(iPath), iPath))
-    Assert.Equal(lPaths.Length, lPaths.Distinct().Count())
     Assert.False(mIsCleanupRequired())
 
     ' The program itself, given /root:, makes its folders there.

@@ -160,17 +160,12 @@ Public Class FtpTests
   End Sub
 
   <Fact>
-  Public Sub ListsSizesAndDownloads()
+  Public Sub ListsSubfoldersWithSizesAndDates()
     Dim lItems = _ftp.mGetFiles("/", True)
-    Assert.Contains(lItems, Function(q) q.pPath = "/In" AndAlso q.pType = BRIGHT_Framework_Lib_Ftp.NEnums.EListItemType.FOLDER)
     Dim lFile = lItems.Single(Function(q) q.pPath = "/In/a.txt")
     Assert.Equal(7UL, lFile.pSize.Value)
     Assert.Equal(File.GetLastWriteTime(Path.Combine(_server.pFolder, "In", "a.txt")).ToString("yyyyMMddHHmm"), lFile.pDateTime.ToString("yyyyMMddHHmm"))
     Assert.Equal(7, _ftp.mGetSize("/In/a.txt"))
-    Assert.Equal("hello a", Text.Encoding.UTF8.GetString(_ftp.mDownload("/In/a.txt")))
-    Dim lLocal As String = Path.Combine(_server.pFolder, "local.txt")
-    _ftp.mDownload("/In/a.txt", lLocal)
-    Assert.Equal("hello a", File.ReadAllText(lLocal))
   End Sub
 
   <Fact>

@@ -2,7 +2,8 @@ Imports System.IO
 Imports BRIGHT_Framework_Lib_Ini
 
 ''' <summary>
-''' The rules of BRIGHT_Framework_Lib_Ini: sections, keys, comments, whitespace, case, defaults.
+''' The rules of BRIGHT_Framework_Lib_Ini that decide the product overview (J46) and that ProductTests
+''' misses: sections, keys, comments, whitespace, case.
 ''' </summary>
 Public Class IniTests
 
@@ -27,20 +28,6 @@ Public Class IniTests
       Assert.Equal("a=b", lApp("Path"))
       Assert.Equal(2, lApp.Count)
       Assert.Empty(New NModels.File(lPath & ".missing"))
-    Finally
-      File.Delete(lPath)
-    End Try
-  End Sub
-
-  <Fact>
-  Public Sub GetReadsOneValueOrGivesTheDefault()
-    Dim lPath As String = mWriteIni("[App1]" & vbCrLf & "AppsVersie=5.2" & vbCrLf & "Empty=")
-    Try
-      Assert.Equal("5.2", Ini.mGet(lPath, "app1", "appsversie", Nothing))
-      Assert.Equal("", Ini.mGet(lPath, "App1", "Empty", "x"))
-      Assert.Equal("x", Ini.mGet(lPath, "App1", "DataVersie", "x"))
-      Assert.Null(Ini.mGet(lPath, "App2", "AppsVersie", Nothing))
-      Assert.Equal("x", Ini.mGet(lPath & ".missing", "App1", "AppsVersie", "x"))
     Finally
       File.Delete(lPath)
     End Try

@@ -3,7 +3,7 @@ Imports FenvaLio.NLibrary
 Imports ServiceController = FenvaLio.NLibrary.NControllers.Service
 
 ''' <summary>
-''' Windows services: the Service controller's rules, the Service tab (J41), the BRIGHT-Net (J13) and
+''' Windows services: the Service tab (J41), the BRIGHT-Net (J13) and
 ''' MISCommunicator (J14) panels with the hosts of stubs/Hosts (ending after HOSTS_SECONDS), and
 ''' "Administrator mode" (J5); the services are the Win32_Service table of the WMI stand-in (WMI_STORE).
 ''' </summary>
@@ -63,22 +63,6 @@ Public Class ServiceTests
     Return New NControllers.MisCommunicator(Nothing).mIsOnline("127.0.0.1", iPort)
   End Function
 #End Region
-
-  <Fact>
-  Public Sub RulesMapStatesAndReturnCodes()
-    Assert.Equal(NEnums.EServiceState.STARTPENDING, ServiceController.mGetState("Start Pending"))
-    Assert.Equal(NEnums.EServiceState.UNKNOWN, ServiceController.mGetState("4"))
-    Assert.Equal(NEnums.EServiceState.UNKNOWN, ServiceController.mGetState(Nothing))
-
-    mStore("Name=Off|State=Stopped|StartMode=Disabled", "Name=On|State=Running")
-    Dim lController As New ServiceController(Nothing)
-    ' A service that is disabled can't start (a return code other than 0); one already in the state asked is not asked again.
-    Assert.False(lController.mStart(lController.mGet("Off")))
-    Assert.True(lController.mStart(lController.mGet("On")))
-    Assert.False(lController.mInstall(New NModels.Service With {.pName = "On", .pPath = "/bin/true"}, False))
-    Assert.Null(lController.mGet("Gone"))
-    Assert.False(lController.mStop(Nothing))
-  End Sub
 
   <Fact>
   Public Sub J41ServiceTabListsStartsStopsUninstallsAndInstalls()

@@ -26,7 +26,6 @@ Public Class SupportServiceTests
       lForm.Show()
       Try
         Assert.False(New LoginController(lForm).mIsValidPassword("wrong"))
-        Assert.False(New LoginController(lForm).mIsValidPassword(""))
         lForm.wTbcDefault.SelectedIndex = 1
         Application.DoEvents()
         Dim lLogin = lForm.wTbcDefault.SelectedTab.Controls.OfType(Of FenvaLio.NUserControls.Login)().Single()

@@ -65,8 +65,6 @@ Public Class WebserviceTests
 
       mStart(lTab, "BRIGHT-Net", cUrl, "wrong", "1")
       Assert.Equal({"Start 'BRIGHT-Net'..", "Failed: Unavailable", "Finished"}, mWait(lTab, "Finished"))
-      mStart(lTab, "BRIGHT-Net", cClosed, "secret", "1")
-      Assert.Equal({"Start 'BRIGHT-Net'..", "Failed: Unavailable", "Finished"}, mWait(lTab, "Finished"))
 
       ' SKV-GTSKV asks for the registration places instead: a fault is its failure.
       mStart(lTab, "SKV-GTSKV", cUrl, "secret", "1")

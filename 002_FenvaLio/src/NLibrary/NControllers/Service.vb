@@ -102,23 +102,23 @@ Namespace NLibrary.NControllers
     End Function
 #End Region
 
-#Region "Friend - Rules"
+#Region "Private - Rules"
     ''' <summary>Win32_Service.State ("Running", "Start Pending", ...) as EServiceState; UNKNOWN for anything else.</summary>
-    Friend Shared Function mGetState(ByVal iState As String) As EServiceState
+    Private Shared Function mGetState(ByVal iState As String) As EServiceState
       Dim lState As EServiceState
       If iState IsNot Nothing AndAlso Not IsNumeric(iState) AndAlso [Enum].TryParse(iState.Replace(" ", ""), True, lState) Then Return lState
       Return EServiceState.UNKNOWN
     End Function
 
     ''' <summary>Win32_Service.StartName as a user: "NT AUTHORITY\LocalService" is domain and name, "LocalSystem" a name only.</summary>
-    Friend Shared Function mGetUser(ByVal iStartName As String) As NModels.User
+    Private Shared Function mGetUser(ByVal iStartName As String) As NModels.User
       Dim lIndex As Integer = If(iStartName, "").IndexOf("\")
       If lIndex < 0 Then Return New NModels.User With {.pUsername = iStartName}
       Return New NModels.User With {.pDomain = iStartName.Substring(0, lIndex), .pUsername = iStartName.Substring(lIndex + 1)}
     End Function
 
     ''' <summary>A WMI return code as done (0) or not; the others are logged.</summary>
-    Friend Shared Function mIsDone(ByVal iMethod As String, ByVal iReturnValue As Object) As Boolean
+    Private Shared Function mIsDone(ByVal iMethod As String, ByVal iReturnValue As Object) As Boolean
       If Convert.ToUInt32(iReturnValue) = 0 Then Return True
       Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.FAILED, "Win32_Service." & iMethod & " returned " & iReturnValue.ToString())
       Return False
@@ -128,7 +128,7 @@ Namespace NLibrary.NControllers
     ''' SERVICE_FAILURE_ACTIONS as Windows keeps it in FailureActions: the reset period (s), no reboot message,
     ''' no command, the number of actions and their offset (20), then per action SC_ACTION_RESTART (1) and its delay (ms).
     ''' </summary>
-    Friend Shared Function mGetFailureActions(ByVal iResetSeconds As Integer, ByVal iDelayMilliseconds As Integer, ByVal iCount As Integer) As Byte()
+    Private Shared Function mGetFailureActions(ByVal iResetSeconds As Integer, ByVal iDelayMilliseconds As Integer, ByVal iCount As Integer) As Byte()
       Dim lValues As New List(Of Integer) From {iResetSeconds, 0, 0, iCount, 20}
       For i As Integer = 1 To iCount
         lValues.AddRange({1, iDelayMilliseconds})
