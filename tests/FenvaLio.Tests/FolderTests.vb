@@ -28,7 +28,7 @@ Public Class FolderTests
     Dim lInfo As New ProcessStartInfo("mono", $"""{GetType(Folder).Assembly.Location}"" /root:{lRoot}") With {.UseShellExecute = False}
     Using lProcess = Diagnostics.Process.Start(lInfo)
       Try
-        Assert.True(mWaitFor(Function() Directory.Exists(Path.Combine(lRoot, "BRIGHT-Temp", "Download")), 30))
+        Assert.True(mWaitFor(Function() Directory.Exists(Path.Combine(lRoot, "BRIGHT-Temp", "Download"))))
       Finally
         If Not lProcess.HasExited Then lProcess.Kill()
         lProcess.WaitForExit()
@@ -107,7 +107,7 @@ Public Class FolderTests
       mClickUpdate(lForm)
       Assert.True(lForm.IsDisposed)
     End Using
-    Assert.True(mWaitFor(Function() System.IO.File.Exists(lLog), 10))
+    Assert.True(mWaitFor(Function() System.IO.File.Exists(lLog)))
     Assert.Equal($"{lApplication} /update /wait:{Diagnostics.Process.GetCurrentProcess().Id} /root:{_root}", System.IO.File.ReadAllText(lLog).Trim())
     Assert.True(System.IO.File.Exists(Path.Combine(_folder.mGetExtract, "BRIGHT-Support", "BRIGHT-Support.exe")))
   End Sub

@@ -19,12 +19,17 @@ Public Class InstallTests
   Private ReadOnly _calls As String = Path.Combine(_root, "calls.log")
   Private ReadOnly _variables As New EnvironmentVariables("STUB_CALLS", _calls, "PATH", Path.Combine(pStubsFolder, "Windows") & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
   Private ReadOnly _culture As CultureInfo = Thread.CurrentThread.CurrentUICulture
+  Private _form As FenvaLio.Support
 
   Public Sub New(iServer As SupportStandIn)
     _server = iServer
   End Sub
 
   Public Sub Dispose() Implements IDisposable.Dispose
+    If _form IsNot Nothing Then
+      mCloseWhenIdle(_form)
+      _form.Dispose()
+    End If
     _variables.Dispose()
     Thread.CurrentThread.CurrentUICulture = _culture
     Call New FolderController(Nothing).mSetBright(Nothing)
@@ -32,12 +37,13 @@ Public Class InstallTests
   End Sub
 
 #Region "Helpers"
-  ''' <summary>The Install tab on a shown main form whose BRIGHT folder is the test's own.</summary>
-  Private Function mOpen(iForm As FenvaLio.Support) As FenvaLio.NUserControls.Install
-    Call New FolderController(iForm).mSetBright(_root)
-    iForm.Show()
+  ''' <summary>The Install tab on a shown main form (_form, closed once idle when the test ends) whose BRIGHT folder is the test's own.</summary>
+  Private Function mOpen() As FenvaLio.NUserControls.Install
+    _form = New FenvaLio.Support()
+    Call New FolderController(_form).mSetBright(_root)
+    _form.Show()
     Dim lInstall As New FenvaLio.NUserControls.Install With {.Dock = DockStyle.Fill}
-    iForm.Controls.Add(lInstall)
+    _form.Controls.Add(lInstall)
     lInstall.BringToFront()
     Application.DoEvents()
     Return lInstall
@@ -97,26 +103,23 @@ Public Class InstallTests
     File.Copy(_server.pExe, lInstaller)
     Thread.CurrentThread.CurrentUICulture = New CultureInfo("nl-NL")
     Try
-      Using lForm As New FenvaLio.Support()
-        Dim lInstall = mOpen(lForm)
-        Assert.Equal(9, lInstall.wLstInstallOfficeLanguage.Items.Count)
-        Assert.Equal("365 NL", lInstall.wLstInstallOfficeLanguage.SelectedItem)
-        Assert.False(lInstall.wBtnInstallOfficeNavigationInstall.Enabled)
+      Dim lInstall = mOpen()
+      Assert.Equal(9, lInstall.wLstInstallOfficeLanguage.Items.Count)
+      Assert.Equal("365 NL", lInstall.wLstInstallOfficeLanguage.SelectedItem)
+      Assert.False(lInstall.wBtnInstallOfficeNavigationInstall.Enabled)
 
-        lInstall.wLstInstallOfficeLanguage.SelectedIndex = -1
-        Assert.Equal({"Language is required."}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOfficeNavigationDownload.PerformClick))
-        lInstall.wLstInstallOfficeLanguage.SelectedItem = "365 NL"
+      lInstall.wLstInstallOfficeLanguage.SelectedIndex = -1
+      Assert.Equal({"Language is required."}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOfficeNavigationDownload.PerformClick))
+      lInstall.wLstInstallOfficeLanguage.SelectedItem = "365 NL"
 
-        Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOfficeNavigationDownload.PerformClick))
-        Assert.True(mWaitFor(Function() lInstall.wBtnInstallOfficeNavigationInstall.Enabled))
-        Dim lTexts = mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOfficeNavigationInstall.PerformClick)
-        Assert.Equal(2, lTexts.Count)
-        Assert.Matches("^Office 365 \(X(86|64)\) already installed\.", lTexts(0))
-        Assert.StartsWith("If the installation of 'setupaccessruntimeretail.x86.nl-nl_.exe' is completed", lTexts(1))
-        Dim lLog = Path.Combine(New FolderController(lForm).mGetDownload(), "setupaccessruntimeretail.x86.nl-nl_.exe.log")
-        Assert.True(File.Exists(lLog))
-        lForm.Close()
-      End Using
+      Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOfficeNavigationDownload.PerformClick))
+      Assert.True(mWaitFor(Function() lInstall.wBtnInstallOfficeNavigationInstall.Enabled))
+      Dim lTexts = mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOfficeNavigationInstall.PerformClick)
+      Assert.Equal(2, lTexts.Count)
+      Assert.Matches("^Office 365 \(X(86|64)\) already installed\.", lTexts(0))
+      Assert.StartsWith("If the installation of 'setupaccessruntimeretail.x86.nl-nl_.exe' is completed", lTexts(1))
+      Dim lLog = Path.Combine(New FolderController(_form).mGetDownload(), "setupaccessruntimeretail.x86.nl-nl_.exe.log")
+      Assert.True(File.Exists(lLog))
     Finally
       mDrop(lKeys)
     End Try
@@ -125,17 +128,14 @@ Public Class InstallTests
   <Fact>
   Public Sub J26_ToolIsDownloadedIntoTheUpdateFolderAndStarted()
     mServeZip("/BRIGHT-Update/BRIGHT-AccessUpdater.zip", New Dictionary(Of String, String) From {{"BRIGHT-AccessUpdater.exe", pRecorder}})
-    Using lForm As New FenvaLio.Support()
-      Dim lInstall = mOpen(lForm)
-      lInstall.wLstInstallToolTool.SelectedIndex = 1
-      Assert.False(lInstall.wBtnInstallToolsNavigationStart.Enabled)
-      Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallToolsNavigationDownload.PerformClick))
-      Assert.True(mWaitFor(Function() lInstall.wBtnInstallToolsNavigationStart.Enabled))
-      Assert.True(File.Exists(Path.Combine(New FolderController(lForm).mGetUpdate(), "BRIGHT-AccessUpdater.exe")))
-      Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallToolsNavigationStart.PerformClick))
-      Assert.True(mWaitFor(Function() mCalls().Contains("BRIGHT-AccessUpdater.exe")))
-      lForm.Close()
-    End Using
+    Dim lInstall = mOpen()
+    lInstall.wLstInstallToolTool.SelectedIndex = 1
+    Assert.False(lInstall.wBtnInstallToolsNavigationStart.Enabled)
+    Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallToolsNavigationDownload.PerformClick))
+    Assert.True(mWaitFor(Function() lInstall.wBtnInstallToolsNavigationStart.Enabled))
+    Assert.True(File.Exists(Path.Combine(New FolderController(_form).mGetUpdate(), "BRIGHT-AccessUpdater.exe")))
+    Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallToolsNavigationStart.PerformClick))
+    Assert.True(mWaitFor(Function() mCalls().Contains("BRIGHT-AccessUpdater.exe")))
   End Sub
 
   <Fact>
@@ -146,8 +146,8 @@ Public Class InstallTests
     mServeZip("/BS-Installatie-Tools/BRIGHT-Tools/Fonts/Fonts.zip", New Dictionary(Of String, String) From {{"Sans.ttf", lSource}, {"Broken.ttf", lBroken}, {"Read.me", lBroken}})
     Directory.CreateDirectory(Path.Combine(_root, "Fonts"))
     Const lFonts As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts"
-    Using lSystemRoot As New EnvironmentVariables("SystemRoot", _root), lForm As New FenvaLio.Support()
-      Dim lInstall = mOpen(lForm)
+    Using lSystemRoot As New EnvironmentVariables("SystemRoot", _root)
+      Dim lInstall = mOpen()
       Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallFontNavigationDownload.PerformClick))
       Assert.True(mWaitFor(Function() lInstall.wLstInstallFontFile.Items.Count = 2))
       Assert.Equal({"Broken.ttf", "Sans.ttf"}, lInstall.wLstInstallFontFile.Items.Cast(Of Object)().Select(Function(q) q.ToString()).ToArray())
@@ -166,7 +166,6 @@ Public Class InstallTests
         Dim lName As String = lKey.GetValueNames().Single(Function(q) CStr(lKey.GetValue(q)) = "Sans.ttf")
         lKey.DeleteValue(lName)
       End Using
-      lForm.Close()
     End Using
   End Sub
 
@@ -175,27 +174,24 @@ Public Class InstallTests
     Dim lPlain As String = Path.Combine(_root, "plain.bat")
     File.WriteAllText(lPlain, File.ReadAllText(pRecorder))
     mServeZip("/BS-Installatie-Tools/BRIGHT-OCX/BRIGHT-OCX-W7.zip", New Dictionary(Of String, String) From {{"BRIGHT-OCX/A.bat", pRecorder}, {"BRIGHT-OCX/B.bat", lPlain}})
-    Using lForm As New FenvaLio.Support()
-      Dim lInstall = mOpen(lForm)
-      Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOcxNavigationDownload.PerformClick))
-      Assert.True(mWaitFor(Function() lInstall.wLstInstallOcxFile.Items.Count = 2))
-      Assert.False(Directory.Exists(Path.Combine(New FolderController(lForm).mGetOcx(), "BRIGHT-OCX")))
-      Assert.Equal({"No item selected"}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOcxNavigationInstall.PerformClick))
-      lInstall.wLstInstallOcxFile.SelectedIndex = 0
-      lInstall.wLstInstallOcxFile.SelectedIndex = 1
-      ' B.bat can't be run: it lost its executable bit.
-      Assert.Equal({"Items failed:" & vbCrLf & "B.bat" & vbCrLf & vbCrLf & "Items installed:" & vbCrLf & "A.bat"}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOcxNavigationInstall.PerformClick))
-      Assert.Equal({"A.bat /s"}, mCalls())
-      lForm.Close()
-    End Using
+    Dim lInstall = mOpen()
+    Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOcxNavigationDownload.PerformClick))
+    Assert.True(mWaitFor(Function() lInstall.wLstInstallOcxFile.Items.Count = 2))
+    Assert.False(Directory.Exists(Path.Combine(New FolderController(_form).mGetOcx(), "BRIGHT-OCX")))
+    Assert.Equal({"No item selected"}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOcxNavigationInstall.PerformClick))
+    lInstall.wLstInstallOcxFile.SelectedIndex = 0
+    lInstall.wLstInstallOcxFile.SelectedIndex = 1
+    ' B.bat can't be run: it lost its executable bit.
+    Assert.Equal({"Items failed:" & vbCrLf & "B.bat" & vbCrLf & vbCrLf & "Items installed:" & vbCrLf & "A.bat"}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallOcxNavigationInstall.PerformClick))
+    Assert.Equal({"A.bat /s"}, mCalls())
   End Sub
 
   <Fact>
   Public Sub J29_BrightNetIsCopiedAndInstalledAsAServiceThatRestartsOnFailure()
     mServeZip("/BRIGHT-Net/Downloads/BRIGHT-Net-Server.zip", New Dictionary(Of String, String) From {{"Service/BRIGHT-Net-Server-Service.exe", pRecorder}})
     Try
-      Using lStore As New StoreFile("WMI_STORE"), lForm As New FenvaLio.Support()
-        Dim lInstall = mOpen(lForm)
+      Using lStore As New StoreFile("WMI_STORE")
+        Dim lInstall = mOpen()
         Assert.Equal(Path.Combine(_root, "BRIGHT-Net"), lInstall.wTxtInstallBrightNetFolderValue.Text)
         Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallBrightNetNavigationDownload.PerformClick))
         Assert.True(mWaitFor(Function() lInstall.wBtnInstallBrightNetNavigationInstall.Enabled))
@@ -212,7 +208,7 @@ Public Class InstallTests
         Environment.SetEnvironmentVariable("WMI_STORE", lStore.pPath)
         Assert.Equal({"Installation of BRIGHT-Net is completed."}, mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallBrightNetNavigationInstall.PerformClick))
         Assert.True(File.Exists(Path.Combine(lFolder, "Service", "BRIGHT-Net-Server-Service.exe")))
-        Dim lService = New FenvaLio.NLibrary.NControllers.Service(lForm).mGet("BRIGHT-Net")
+        Dim lService = New FenvaLio.NLibrary.NControllers.Service(_form).mGet("BRIGHT-Net")
         Assert.Equal(Path.Combine(lFolder, "Service\BRIGHT-Net-Server-Service.exe"), lService.pPath)
         Assert.Equal(FenvaLio.NLibrary.NEnums.EServiceState.RUNNING, lService.pState)
         ' Restart after 60 s on each of three failures, the count reset after a day, as Windows keeps it.
@@ -220,7 +216,6 @@ Public Class InstallTests
           Assert.Equal("80-51-01-00-00-00-00-00-00-00-00-00-03-00-00-00-14-00-00-00-01-00-00-00-60-EA-00-00-01-00-00-00-60-EA-00-00-01-00-00-00-60-EA-00-00",
                        BitConverter.ToString(CType(lKey.GetValue("FailureActions"), Byte())))
         End Using
-        lForm.Close()
       End Using
     Finally
       mDrop("SYSTEM\CurrentControlSet\Services\BRIGHT-Net")
@@ -237,29 +232,26 @@ Public Class InstallTests
     Next
     File.WriteAllText(Path.Combine(lAdministration, "Admin.ico"), "")
     Try
-      Using lForm As New FenvaLio.Support()
-        Dim lInstall = mOpen(lForm)
-        Assert.StartsWith("Office 2010 (", lInstall.wLstInstallShortcutRuntimeValue.SelectedItem.ToString())
-        lInstall.wTxtInstallShortcutAdministrationValue.Text = lAdministration
-        Assert.Equal("2 users", lInstall.wLblInstallShortcutUsersValue.Text)
-        Assert.Equal(Path.Combine(lAdministration, "Admin.ico"), lInstall.wTxtInstallShortcutIconValue.Text)
-        Assert.Equal({"XApps.mde"}, lInstall.wLstInstallShortcutAppsValue.Items.Cast(Of String)().ToArray())
+      Dim lInstall = mOpen()
+      Assert.StartsWith("Office 2010 (", lInstall.wLstInstallShortcutRuntimeValue.SelectedItem.ToString())
+      lInstall.wTxtInstallShortcutAdministrationValue.Text = lAdministration
+      Assert.Equal("2 users", lInstall.wLblInstallShortcutUsersValue.Text)
+      Assert.Equal(Path.Combine(lAdministration, "Admin.ico"), lInstall.wTxtInstallShortcutIconValue.Text)
+      Assert.Equal({"XApps.mde"}, lInstall.wLstInstallShortcutAppsValue.Items.Cast(Of String)().ToArray())
 
-        Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallShortcutNavigationCreate.PerformClick))
-        Dim lShortcuts As String = New FolderController(lForm).mGetShortcut()
-        Dim lUsers As String = Path.Combine(lAdministration, "Users")
-        Assert.Equal({"TargetPath=/opt/office14/MSACCESS.EXE",
-                      $"Arguments=/runtime ""{Path.Combine(lUsers, "%username%", "XApps.mde")}""",
-                      "WorkingDirectory=" & Path.Combine(lUsers, "%username%"),
-                      "IconLocation=" & Path.Combine(lAdministration, "Admin.ico")},
-                     File.ReadAllLines(Path.Combine(lShortcuts, "%username%", "Admin.lnk")))
-        Assert.Equal($"Arguments=/runtime ""{Path.Combine(lUsers, "BRIGHT", "XApps.mde")}""",
-                     File.ReadAllLines(Path.Combine(lShortcuts, "BRIGHT", "Admin.lnk"))(1))
+      Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallShortcutNavigationCreate.PerformClick))
+      Dim lShortcuts As String = New FolderController(_form).mGetShortcut()
+      Dim lUsers As String = Path.Combine(lAdministration, "Users")
+      Assert.Equal({"TargetPath=/opt/office14/MSACCESS.EXE",
+                    $"Arguments=/runtime ""{Path.Combine(lUsers, "%username%", "XApps.mde")}""",
+                    "WorkingDirectory=" & Path.Combine(lUsers, "%username%"),
+                    "IconLocation=" & Path.Combine(lAdministration, "Admin.ico")},
+                   File.ReadAllLines(Path.Combine(lShortcuts, "%username%", "Admin.lnk")))
+      Assert.Equal($"Arguments=/runtime ""{Path.Combine(lUsers, "BRIGHT", "XApps.mde")}""",
+                   File.ReadAllLines(Path.Combine(lShortcuts, "BRIGHT", "Admin.lnk"))(1))
 
-        Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallShortcutNavigationOpenBrightShortcut.PerformClick))
-        Assert.True(mWaitFor(Function() mCalls().Contains("explorer.exe " & lShortcuts)))
-        lForm.Close()
-      End Using
+      Assert.Empty(mAnswerMessageBoxes(AddressOf lInstall.wBtnInstallShortcutNavigationOpenBrightShortcut.PerformClick))
+      Assert.True(mWaitFor(Function() mCalls().Contains("explorer.exe " & lShortcuts)))
     Finally
       mDrop(lOffice)
     End Try

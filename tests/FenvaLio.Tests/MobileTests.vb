@@ -25,7 +25,7 @@ Public Class MobileTests
         "[HKLM\SOFTWARE\Microsoft\.NETCompactFramework]", "2.0.7045.00=1", "3.5.7283.00=1"))
       _form.Controls.Add(New NUserControls.Mobile)
       _form.Show()
-      mWaitFor(Function() mText("wLblDeviceInfoStateValue") = "Disconnected", 10)
+      mWaitFor(Function() mText("wLblDeviceInfoStateValue") = "Disconnected")
       Directory.Move(_stage, pFolder)
     End Sub
 
@@ -60,7 +60,7 @@ Public Class MobileTests
   End Class
 
   Private Shared Function mConnected(ByVal iHost As Host) As Boolean
-    Return mWaitFor(Function() iHost.mText("wLblDeviceInfoFrameworkValue") <> "-" AndAlso iHost.mText("wTxtDeviceInstallationFolderValue") = "\Application\BRIGHT\Download", 10)
+    Return mWaitFor(Function() iHost.mText("wLblDeviceInfoFrameworkValue") <> "-" AndAlso iHost.mText("wTxtDeviceInstallationFolderValue") = "\Application\BRIGHT\Download")
   End Function
 
   <Fact>
@@ -80,7 +80,7 @@ Public Class MobileTests
       Assert.StartsWith("***", lTypes.Items(6).ToString())
 
       Directory.Delete(lHost.pFolder, True)
-      Assert.True(mWaitFor(Function() lHost.mText("wLblDeviceInfoStateValue") = "Disconnected", 1))
+      Assert.True(mWaitFor(Function() lHost.mText("wLblDeviceInfoStateValue") = "Disconnected"))
     End Using
   End Sub
 
@@ -120,7 +120,7 @@ Public Class MobileTests
     Using lHost As New Host, lData As New EnvironmentVariables("STUBS_DATA", lHost.pFolder & "-host")
       Assert.True(mConnected(lHost))
       Assert.Equal("", lHost.mClick("wBtnDeviceAppsCerdisp"))
-      Assert.True(mWaitFor(Function() File.Exists(lHost.pFolder & "-host/tools.log"), 10))
+      Assert.True(mWaitFor(Function() File.Exists(lHost.pFolder & "-host/tools.log")))
       Assert.StartsWith("CERHOST.exe" & vbTab, File.ReadAllText(lHost.pFolder & "-host/tools.log"))
       Assert.True(File.Exists(lHost.mDeviceFile("BRIGHT/Tools/CERDISP.exe")))
       Assert.Equal({"\BRIGHT\Tools\CERDISP.exe" & vbTab & "-c"}, lHost.mProcesses())
@@ -184,7 +184,7 @@ Public Class MobileTests
   End Function
 
   Private Shared Function mHostInfoLoaded(ByVal iHost As Host) As Boolean
-    Return mWaitFor(Function() {"wLblHostInfoService2003Value", "wLblHostInfoServiceOtherValue", "wLblHostInfoRegistryHostSplitDisableValue"}.All(Function(n) iHost.mText(n) <> "Loading.." AndAlso iHost.mText(n) <> "-"), 10)
+    Return mWaitFor(Function() {"wLblHostInfoService2003Value", "wLblHostInfoServiceOtherValue", "wLblHostInfoRegistryHostSplitDisableValue"}.All(Function(n) iHost.mText(n) <> "Loading.." AndAlso iHost.mText(n) <> "-"))
   End Function
 
   <Fact>
@@ -209,7 +209,7 @@ Public Class MobileTests
     Using lStore As StoreFile = mWriteServices(), lHost As New Host
       Assert.True(mHostInfoLoaded(lHost))
       Assert.Equal("1 services changed, 1 service already correct", lHost.mClick("wBtnHostTroubleshootServiceAccount"))
-      Assert.True(mWaitFor(Function() lHost.mText("wLblHostInfoServiceOtherValue").ToLower() = "running (localsystem)", 10))
+      Assert.True(mWaitFor(Function() lHost.mText("wLblHostInfoServiceOtherValue").ToLower() = "running (localsystem)"))
       Assert.Equal("0 services changed, 2 service already correct", lHost.mClick("wBtnHostTroubleshootServiceAccount"))
       Assert.Equal("Services herstart", lHost.mClick("wBtnHostTroubleshootServiceRestart"))
     End Using
@@ -232,7 +232,7 @@ Public Class MobileTests
 
                   Assert.Equal("2 registery keys changed", lHost.mClick("wBtnHostTroubleshootHostSplitDisable"))
                   Assert.Equal(1, Registry.LocalMachine.OpenSubKey(cWcesComm).GetValue("SvcHostSplitDisable"))
-                  Assert.True(mWaitFor(Function() lHost.mText("wLblHostInfoRegistryHostSplitDisableValue") = "2x set", 10))
+                  Assert.True(mWaitFor(Function() lHost.mText("wLblHostInfoRegistryHostSplitDisableValue") = "2x set"))
                   Assert.Equal("0 registery keys changed", lHost.mClick("wBtnHostTroubleshootHostSplitDisable"))
                 End Using
               End Sub, "HKCU\" & cCeServices, "HKLM\" & cCeServices, "HKLM\" & cRapiMgr, "HKLM\" & cWcesComm)
@@ -271,7 +271,7 @@ Public Class MobileTests
 
                                   Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootShowNonPresent"))
                                   Assert.Equal(1, Registry.LocalMachine.OpenSubKey(cEnvironment).GetValue("DEVMGR_SHOW_NONPRESENT_DEVICES"))
-                                  Assert.True(mWaitFor(Function() mCalls(iBin).Contains("cmd.exe /C devmgmt.msc"), 10))
+                                  Assert.True(mWaitFor(Function() mCalls(iBin).Contains("cmd.exe /C devmgmt.msc")))
 
                                   ' WMDC is started once with /show; while it runs a second start leaves it.
                                   Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootStartWmdc"))
@@ -285,7 +285,8 @@ Public Class MobileTests
                                   File.Copy("/bin/sleep", Path.Combine(iBin, "wmdc.exe"))
                                   Dim lRunning As Process = Process.Start(Path.Combine(iBin, "wmdc.exe"), "30")
                                   Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootKillWmdc"))
-                                  Assert.True(lRunning.WaitForExit(2000))
+                                  ' Once both killed programs are gone (and reaped), none is found.
+                                  Assert.True(mWaitFor(Function() lRunning.HasExited AndAlso Process.GetProcessesByName("wmdc").Length = 0))
                                   Assert.Equal("No process found.", lHost.mClick("wBtnHostTroubleshootKillWmdc"))
                                 End Using
                               End Sub, "HKLM\" & cEnvironment)

@@ -58,10 +58,6 @@ Public Class ServiceTests
     Next
     Return 0
   End Function
-
-  Private Shared Function mIsListening(ByVal iPort As Integer) As Boolean
-    Return New NControllers.MisCommunicator(Nothing).mIsOnline("127.0.0.1", iPort)
-  End Function
 #End Region
 
   <Fact>
@@ -105,6 +101,7 @@ Public Class ServiceTests
     File.Copy(Path.Combine(pHosts, "BRIGHT-Net-Server-Agent.exe"), Path.Combine(lRoot, "BRIGHT-Net", "Agent", "BRIGHT-Net-Server-Agent.exe"))
     mStore("Name=BRIGHT-Net|State=Running")
     Call New NControllers.Folder(Nothing).mSetBright(lRoot)
+    mFreePort(5001)
     Dim lHost As Process = Process.Start(New ProcessStartInfo("mono", $"""{lService}""") With {.UseShellExecute = False})
     Try
       Assert.True(mWaitFor(Function() mIsListening(5001)))
@@ -130,6 +127,7 @@ Public Class ServiceTests
     Directory.CreateDirectory(Path.GetDirectoryName(lExe))
     File.Copy(Path.Combine(pHosts, "bin", "Debug", "net48", "Hosts.exe"), lExe)
     mStore("Name=MISCommunicator|State=Stopped")
+    mFreePort(8003)
     Try
       Using lProgramFiles As New EnvironmentVariables("ProgramFiles", Path.Combine(_folder, "Program Files")), lForm As Form = mShowOnForm(New NUserControls.NDesktop.MISCommunicator)
         Dim lText As Func(Of String, String) = Function(n) mFind(Of Label)(lForm, "wLblSystemMISCommuniactor" & n & "Value").Text

@@ -9,13 +9,16 @@ Public Class StartTests
   Public Sub GuestSeesRemoteAndLoginWithVersion()
     Using lForm As New Support()
       lForm.Show()
-      Application.DoEvents()
-      Dim lTitles = lForm.wTbcDefault.TabPages.Cast(Of TabPage)().Select(Function(q) q.Text).ToArray()
-      Assert.Equal({"Remote", "Login"}, lTitles)
-      Assert.False(lForm.pLoggedOn)
-      Dim lVersion = FileVersionInfo.GetVersionInfo(GetType(Support).Assembly.Location).FileVersion
-      Assert.Equal("v" & lVersion, lForm.wLblVersionValue.Text)
-      lForm.Close()
+      Try
+        Application.DoEvents()
+        Dim lTitles = lForm.wTbcDefault.TabPages.Cast(Of TabPage)().Select(Function(q) q.Text).ToArray()
+        Assert.Equal({"Remote", "Login"}, lTitles)
+        Assert.False(lForm.pLoggedOn)
+        Dim lVersion = FileVersionInfo.GetVersionInfo(GetType(Support).Assembly.Location).FileVersion
+        Assert.Equal("v" & lVersion, lForm.wLblVersionValue.Text)
+      Finally
+        mCloseWhenIdle(lForm)
+      End Try
     End Using
   End Sub
 

@@ -35,7 +35,7 @@ Public Class SupportServiceTests
         Assert.True(lForm.pLoggedOn)
         Assert.Equal(New Size(1000, 750), lForm.Size)
       Finally
-        lForm.Close()
+        mCloseWhenIdle(lForm)
       End Try
     End Using
   End Sub
@@ -64,12 +64,14 @@ Public Class SupportServiceTests
   Private Shared Function mUpdateLinkColor() As Color
     Using lForm As New FenvaLio.Support()
       lForm.Show()
-      Dim lCheck = CType(lForm.GetType().GetField("_updateCheck", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(lForm), Threading.Thread)
-      Assert.True(mWaitFor(Function() Not lCheck.IsAlive))
-      Assert.True(lForm.wLbnVersionUpdate.Visible)
-      Dim lColor As Color = lForm.wLbnVersionUpdate.LinkColor
-      lForm.Close()
-      Return lColor
+      Try
+        Dim lCheck = CType(lForm.GetType().GetField("_updateCheck", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(lForm), Threading.Thread)
+        Assert.True(mWaitFor(Function() Not lCheck.IsAlive))
+        Assert.True(lForm.wLbnVersionUpdate.Visible)
+        Return lForm.wLbnVersionUpdate.LinkColor
+      Finally
+        mCloseWhenIdle(lForm)
+      End Try
     End Using
   End Function
 
@@ -130,7 +132,7 @@ Public Class SupportServiceTests
       Dim lStates As New List(Of String)
       AddHandler lSupport.eStateChange, Sub(iPercentage, iState) lStates.Add($"{iPercentage} {iState}")
       lSupport.mExecute()
-      Assert.True(mWaitFor(Function() File.Exists(Path.Combine(lFolder.mGetDownload(), "TeamViewer.exe.log")), 10))
+      Assert.True(mWaitFor(Function() File.Exists(Path.Combine(lFolder.mGetDownload(), "TeamViewer.exe.log"))))
       Assert.Equal("100 Gereed..", lStates.Last())
     Finally
       lFolder.mSetBright(Nothing)
@@ -146,14 +148,14 @@ Public Class SupportServiceTests
         lForm.pDownload.mAdd(lOnline, Path.Combine(_local, "Panel.bin"))
         lForm.pDownload.mAdd("BRIGHT-Support\Downloads\Missing.bin", Path.Combine(_local, "Missing.bin"))
         Dim lStates = Function() lForm.pDownload.wPnlHolder.Controls.Cast(Of Panel)().Select(Function(q) q.Controls.OfType(Of Label)().First()).ToArray()
-        mWaitFor(Function() lStates().All(Function(q) q.Text = "Finished.." OrElse q.Text = "Failed.."), 10)
+        Assert.True(mWaitFor(Function() lStates().All(Function(q) q.Text = "Finished.." OrElse q.Text = "Failed..")))
         Dim lColors = lStates().ToDictionary(Function(q) q.Text, Function(q) q.Parent.ForeColor)
         Assert.Equal(Color.DarkGreen, lColors("Finished.."))
         Assert.Equal(Color.DarkRed, lColors("Failed.."))
         Assert.Equal("Download status (2/2 ready - 1 failed)", lForm.pDownload.wLblHeader.Text)
         Assert.Equal({7, 8, 9}, File.ReadAllBytes(Path.Combine(_local, "Panel.bin")))
       Finally
-        lForm.Close()
+        mCloseWhenIdle(lForm)
       End Try
     End Using
   End Sub

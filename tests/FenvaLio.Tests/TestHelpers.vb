@@ -9,9 +9,9 @@ Imports System.Reflection
 Public Module TestHelpers
 
 #Region "Forms"
-  ''' <summary>A shown form that holds iControl (disposing the form disposes the control).</summary>
+  ''' <summary>A shown form that holds iControl (disposing the form closes it and disposes the control).</summary>
   Public Function mShowOnForm(ByVal iControl As Control) As Form
-    Dim lForm As New Form
+    Dim lForm As New TestForm
     lForm.Controls.Add(iControl)
     lForm.Show()
     Return lForm
@@ -41,8 +41,8 @@ Public Module TestHelpers
     End Using
   End Function
 
-  ''' <summary>Pumps the messages until iCondition holds or iSeconds have passed; gives whether it holds.</summary>
-  Public Function mWaitFor(ByVal iCondition As Func(Of Boolean), Optional ByVal iSeconds As Double = 20) As Boolean
+  ''' <summary>Pumps the messages until iCondition holds or iSeconds have passed (room for a cold Mono start); gives whether it holds.</summary>
+  Public Function mWaitFor(ByVal iCondition As Func(Of Boolean), Optional ByVal iSeconds As Double = 90) As Boolean
     Dim lEnd As Date = Date.Now.AddSeconds(iSeconds)
     Do Until iCondition()
       If Date.Now > lEnd Then Return False
@@ -51,6 +51,18 @@ Public Module TestHelpers
     Loop
     Return True
   End Function
+
+  ''' <summary>
+  ''' Closes a shown main form as a user would, once it shows its work done: the update check that its
+  ''' loading started has ended, and each queued download shows Finished or Failed.
+  ''' </summary>
+  Public Sub mCloseWhenIdle(ByVal iForm As Support)
+    If iForm.IsDisposed Then Return
+    Dim lCheck = CType(GetType(Support).GetField("_updateCheck", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(iForm), Threading.Thread)
+    Dim lStates = iForm.wPnlDownload.Controls.OfType(Of NUserControls.Download)().SelectMany(Function(d) d.wPnlHolder.Controls.Cast(Of Control)()).Select(Function(q) q.Controls.OfType(Of Label)().First())
+    mWaitFor(Function() (lCheck Is Nothing OrElse Not lCheck.IsAlive) AndAlso lStates.All(Function(q) q.Text = "Finished.." OrElse q.Text = "Failed.."))
+    iForm.Close()
+  End Sub
 #End Region
 
 #Region "Files and programs"
@@ -88,6 +100,22 @@ Public Module TestHelpers
     Directory.CreateDirectory(Path.GetDirectoryName(iPath))
     File.WriteAllText(iPath, "#!/bin/sh" & vbLf & String.Join(vbLf, iLines) & vbLf)
     mRunProgram("chmod", $"+x ""{iPath}""")
+  End Sub
+
+  Public Function mIsListening(ByVal iPort As Integer) As Boolean
+    Try
+      Using lClient As New TcpClient("127.0.0.1", iPort)
+        Return True
+      End Using
+    Catch lException As SocketException
+      Return False
+    End Try
+  End Function
+
+  ''' <summary>Stops what listens on port iPort: a stand-in that a run that was killed left behind would answer for this one.</summary>
+  Public Sub mFreePort(ByVal iPort As Integer)
+    mRunProgram("fuser", $"-k -n tcp {iPort}")
+    Assert.True(mWaitFor(Function() Not mIsListening(iPort)), $"Port {iPort} stays taken.")
   End Sub
 #End Region
 
@@ -138,6 +166,61 @@ Public Class MessageBoxAnswerer
 
   Public Sub Dispose() Implements IDisposable.Dispose
     _timer.Dispose()
+  End Sub
+End Class
+
+''' <summary>The form of mShowOnForm: disposing it closes it first, as a user closes a window, so that the program's closing handlers stop what its controls started.</summary>
+Public Class TestForm
+  Inherits Form
+
+  Protected Overrides Sub Dispose(ByVal iDisposing As Boolean)
+    If iDisposing AndAlso Visible Then OnFormClosing(New FormClosingEventArgs(CloseReason.UserClosing, False))
+    MyBase.Dispose(iDisposing)
+  End Sub
+End Class
+
+''' <summary>
+''' Fails a test that leaves a dialog unanswered (a message box, or a form of the program's own shown
+''' modally, that no MessageBoxAnswerer handles) instead of letting the run hang on it: a dialog still
+''' open after a minute is cancelled, and the test fails with its text.
+''' </summary>
+<AttributeUsage(AttributeTargets.Assembly)>
+Public Class DialogGuardAttribute
+  Inherits Sdk.BeforeAfterTestAttribute
+
+  Private ReadOnly _opened As New Dictionary(Of Form, Date)
+  Private ReadOnly _cancelled As New List(Of String)
+  Private _timer As Threading.Timer
+
+  Public Overrides Sub Before(ByVal iMethod As MethodInfo)
+    _opened.Clear()
+    _cancelled.Clear()
+    _timer = New Threading.Timer(AddressOf mCheck, Nothing, 1000, 1000)
+  End Sub
+
+  Public Overrides Sub After(ByVal iMethod As MethodInfo)
+    _timer.Dispose()
+    SyncLock _cancelled
+      If _cancelled.Count > 0 Then Throw New InvalidOperationException("A dialog that no test answered: " & String.Join(" / ", _cancelled))
+    End SyncLock
+  End Sub
+
+  ''' <summary>Runs on a timer thread: the forms are only read here, and cancelled on their own thread.</summary>
+  Private Sub mCheck(ByVal iState As Object)
+    SyncLock _cancelled
+      Try
+        For Each lForm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(q) q.Modal AndAlso q.Visible).ToArray()
+          If Not _opened.ContainsKey(lForm) Then _opened(lForm) = Date.Now
+          If Date.Now - _opened(lForm) > TimeSpan.FromMinutes(1) AndAlso _opened.Remove(lForm) Then
+            Dim lText = lForm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(lForm)
+            _cancelled.Add(If(lText, lForm.Text).ToString())
+            lForm.BeginInvoke(New MethodInvoker(Sub() lForm.DialogResult = DialogResult.Cancel))
+          End If
+        Next
+      Catch lException As InvalidOperationException
+        ' The forms changed while they were read: the next tick reads them again.
+      End Try
+    End SyncLock
   End Sub
 End Class
 
@@ -200,21 +283,15 @@ Public MustInherit Class StandInServer
     End Get
   End Property
 
-  ''' <summary>Starts the stand-in with --port iPort and iArguments and waits until the port answers.</summary>
+  ''' <summary>Starts the stand-in with --port iPort and iArguments, once the port is free, and waits until it answers there.</summary>
   Protected Sub mStart(ByVal iProject As String, ByVal iPort As Integer, ByVal iArguments As String)
+    mFreePort(iPort)
     _exe = Path.Combine(pStubsFolder, iProject, "bin", "Debug", "net48", iProject & ".exe")
     _process = Diagnostics.Process.Start(New ProcessStartInfo("mono", $"""{_exe}"" --port {iPort} {iArguments}") With {.UseShellExecute = False, .RedirectStandardOutput = True})
     _process.BeginOutputReadLine()
-    For lTry = 1 To 200
-      Try
-        Using lClient As New TcpClient("127.0.0.1", iPort)
-          Return
-        End Using
-      Catch lException As SocketException
-        Threading.Thread.Sleep(100)
-      End Try
-    Next
-    Throw New InvalidOperationException($"The stand-in {iProject} does not listen on port {iPort}.")
+    If Not mWaitFor(Function() _process.HasExited OrElse mIsListening(iPort)) OrElse _process.HasExited Then
+      Throw New InvalidOperationException($"The stand-in {iProject} does not listen on port {iPort}.")
+    End If
   End Sub
 
   Public Overridable Sub Dispose() Implements IDisposable.Dispose

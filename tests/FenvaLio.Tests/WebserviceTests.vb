@@ -35,10 +35,10 @@ Public Class WebserviceTests
     iTab.wBtnWebserviceTestNavigationStart.PerformClick()
   End Sub
 
-  ''' <summary>The texts of the last run's log lines, without their times, once iLast is one of them and Start is enabled again (disabled while iRunning).</summary>
+  ''' <summary>The texts of the last run's log lines, without their times, once iLast is one of them and the buttons show the run ended (Start enabled, Stop disabled), or still going while iRunning.</summary>
   Private Shared Function mWait(iTab As FenvaLio.NUserControls.Webservice, iLast As String, Optional iRunning As Boolean = False) As String()
     Dim lLines As Func(Of String()) = Function() iTab.wTxtWebserviceLog.Lines.Reverse().TakeWhile(Function(iLine) Not iLine.EndsWith("---")).Reverse().Where(Function(iLine) iLine <> "").Select(Function(iLine) Regex.Replace(iLine, "^ *\d+ - ", "")).ToArray()
-    mWaitFor(Function() lLines().Contains(iLast) AndAlso iTab.wBtnWebserviceTestNavigationStart.Enabled <> iRunning, 30)
+    mWaitFor(Function() lLines().Contains(iLast) AndAlso iTab.wBtnWebserviceTestNavigationStart.Enabled <> iRunning AndAlso iTab.wBtnWebserviceTestNavigationStop.Enabled = iRunning)
     Return lLines()
   End Function
 
