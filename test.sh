@@ -14,14 +14,13 @@ runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 result="$scratch/result.xml"
 run=(mono "$runner" tests/FenvaLio.Tests/bin/Debug/net48/FenvaLio.Tests.dll -noshadow -xml "$result" "$@")
 [ -z "${DISPLAY:-}" ] && run=(xvfb-run -a "${run[@]}")
-# The runner gets a process group of its own: a run that is stopped midway (Ctrl+C, kill) stops it and all
-# that it started (Xvfb, stand-ins, programs) along with it. What a run that was killed outright left behind
-# is stopped by the tests themselves before they take its ports.
-setsid "${run[@]}" &
-group=$!
-trap 'kill -- -$group 2>/dev/null; exit 130' INT TERM HUP
+# A run that is stopped midway (Ctrl+C, kill, timeout) stops the runner and all that it started (Xvfb,
+# stand-ins, programs) along with it. What a run that was killed outright left behind is stopped by the
+# tests themselves before they take its ports.
+"${run[@]}" &
+trap 'trap "" TERM; kill 0; exit 130' INT TERM HUP
 set +e
-wait $group
+wait $!
 status=$?
 set -e
 passed=$(grep -o '<assembly [^>]*' "$result" | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*' || echo 0)
