@@ -128,6 +128,7 @@ Public Class FtpTabTests
         Using New EnvironmentVariables("STUB_CALLS", lCalls)
           Assert.Equal({"File Download is completed."}, mRun(lDownload))
         End Using
+        Assert.True(mWaitFor(Function() File.Exists(lCalls)))
         Assert.Equal("explorer.exe " & Path.Combine(_local, "20210101-080000 - Andere"), File.ReadAllText(lCalls).Trim())
         Assert.Equal("backup two", File.ReadAllText(Path.Combine(_local, "20210101-080000 - Andere", "b2.txt")))
         Assert.False(File.Exists(Path.Combine(_local, "20210101-080000 - Andere.7z")))
