@@ -2,7 +2,7 @@ Imports System.IO
 
 ''' <summary>
 ''' J38-J40 (Ftp tab) and J31-J33 (Backup tab) against stubs/FtpServer on port 21 (root only; it stops
-''' itself after two minutes), reached through download.vendor.example and files.vendor.example, which the
+''' itself after ten minutes), reached through download.vendor.example and files.vendor.example, which the
 ''' hosts file points at 127.0.0.1.
 ''' </summary>
 Public Class FtpTabTests
@@ -15,7 +15,7 @@ Public Class FtpTabTests
       Directory.CreateDirectory(Path.Combine(pFolder, "In"))
       File.WriteAllText(Path.Combine(pFolder, "In", "a.txt"), "hello a")
       File.WriteAllText(Path.Combine(pFolder, "readme.txt"), "read me")
-      mStart("FtpServer", 21, $"--folder ""{pFolder}"" --seconds 120 --account ""download.vendor.example|tester:secret"" --account ""files.vendor.example|UPLOAD:<FTP_PASSWORD>""")
+      mStart("FtpServer", 21, $"--folder ""{pFolder}"" --seconds 600 --account ""download.vendor.example|tester:secret"" --account ""files.vendor.example|UPLOAD:<FTP_PASSWORD>""")
     End Sub
   End Class
 
@@ -149,7 +149,7 @@ Public Class FtpTests
     Public Sub New()
       Directory.CreateDirectory(Path.Combine(pFolder, "In"))
       File.WriteAllText(Path.Combine(pFolder, "In", "a.txt"), "hello a")
-      mStart("FtpServer", 2121, $"--folder ""{pFolder}"" --seconds 120 --account ""127.0.0.1|tester:secret""")
+      mStart("FtpServer", 2121, $"--folder ""{pFolder}"" --seconds 600 --account ""127.0.0.1|tester:secret""")
     End Sub
   End Class
 

@@ -12,7 +12,7 @@ Public Class ServiceTests
 
   Private ReadOnly _folder As String = mCreateTempFolder("service-")
   Private ReadOnly _store As New StoreFile("WMI_STORE")
-  Private ReadOnly _variables As New EnvironmentVariables("HOSTS_SECONDS", "30")
+  Private ReadOnly _variables As New EnvironmentVariables("HOSTS_SECONDS", "300")
   Private ReadOnly _answerer As New MessageBoxAnswerer()
 
   Public Sub Dispose() Implements IDisposable.Dispose

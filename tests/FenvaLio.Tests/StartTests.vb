@@ -39,7 +39,7 @@ Public Class StartTests
       Try
         ' The X window is the client area and Mono's own frame, a few pixels less than the form.
         Dim lFound As Boolean = False
-        For lTry = 1 To 60
+        For lTry = 1 To 180
           Dim lGeometry = mRunProgram("xdotool", "search --name ""^BRIGHT-Support$"" getwindowgeometry %@")
           For Each lMatch As RegularExpressions.Match In RegularExpressions.Regex.Matches(lGeometry, "Position: (\d+),(\d+).*\n\s*Geometry: (\d+)x(\d+)")
             Dim lValues = lMatch.Groups.Cast(Of RegularExpressions.Group)().Skip(1).Select(Function(q) CInt(q.Value)).ToArray()

@@ -303,7 +303,7 @@ End Class
 
 ''' <summary>
 ''' Runs stubs/SupportService on 127.0.0.1:18381 with a fresh password, and points the setting
-''' BRIGHT_Support_Desktop_service_Index at it; it stops itself after five minutes. Nothing listens on pPort + 1.
+''' BRIGHT_Support_Desktop_service_Index at it; it stops itself after ten minutes. Nothing listens on pPort + 1.
 ''' </summary>
 Public Class SupportStandIn
   Inherits StandInServer
@@ -314,7 +314,7 @@ Public Class SupportStandIn
 
   Public Sub New()
     Directory.CreateDirectory(Path.Combine(pFolder, "BRIGHT-Support", "Downloads"))
-    mStart("SupportService", pPort, $"--folder ""{pFolder}"" --password {pPassword} --timeout 300")
+    mStart("SupportService", pPort, $"--folder ""{pFolder}"" --password {pPassword} --timeout 600")
     mSetUrl($"http://127.0.0.1:{pPort}/Index.svc")
   End Sub
 

@@ -4,7 +4,7 @@ Imports System.Text.RegularExpressions
 ''' <summary>
 ''' J34: the Webservice tab with the web service clients of BRIGHT_Framework_Lib_Services, against
 ''' stubs/WebServices on 127.0.0.1:18082 (user "tester", password "secret"; it stops itself after
-''' two minutes). Nothing listens on port 18089.
+''' ten minutes). Nothing listens on port 18089.
 ''' </summary>
 Public Class WebserviceTests
   Implements IClassFixture(Of WebserviceTests.SServer)
@@ -18,7 +18,7 @@ Public Class WebserviceTests
     Public Sub New()
       Dim lPlaces As String = Path.Combine(pFolder, "places.txt")
       File.WriteAllLines(lPlaces, {"Zwolle", "Deventer"})
-      mStart("WebServices", 18082, $"--username tester --password secret --places ""{lPlaces}"" --timeout 120")
+      mStart("WebServices", 18082, $"--username tester --password secret --places ""{lPlaces}"" --timeout 600")
     End Sub
   End Class
 
