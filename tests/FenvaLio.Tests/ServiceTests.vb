@@ -150,6 +150,7 @@ Public Class ServiceTests
     mStore("Name=Appinfo|State=Stopped")
     Using lForm As New Support()
       lForm.Show()
+      Assert.True(mWaitForIdle(lForm))
       lForm.pLoggedOn = True
       lForm.wTbcDefault.SelectedTab = lForm.wTbcDefault.TabPages.Cast(Of TabPage)().Single(Function(p) p.Text = "Service")
       Dim lExpected As String = $"/width:{lForm.Width} /height:{lForm.Height} /left:{lForm.Left} /top:{lForm.Top} /logon:(?<key>\w+) /tab:service$"

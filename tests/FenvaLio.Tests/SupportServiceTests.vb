@@ -65,8 +65,7 @@ Public Class SupportServiceTests
     Using lForm As New FenvaLio.Support()
       lForm.Show()
       Try
-        Dim lCheck = CType(lForm.GetType().GetField("_updateCheck", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(lForm), Threading.Thread)
-        Assert.True(mWaitFor(Function() Not lCheck.IsAlive))
+        Assert.True(mWaitForIdle(lForm))
         Assert.True(lForm.wLbnVersionUpdate.Visible)
         Return lForm.wLbnVersionUpdate.LinkColor
       Finally

@@ -52,15 +52,17 @@ Public Module TestHelpers
     Return True
   End Function
 
-  ''' <summary>
-  ''' Closes a shown main form as a user would, once it shows its work done: the update check that its
-  ''' loading started has ended, and each queued download shows Finished or Failed.
-  ''' </summary>
-  Public Sub mCloseWhenIdle(ByVal iForm As Support)
-    If iForm.IsDisposed Then Return
+  ''' <summary>Waits until a shown main form shows its work done, as a user would: the update check that its loading started has ended, and each queued download shows Finished or Failed.</summary>
+  Public Function mWaitForIdle(ByVal iForm As Support) As Boolean
     Dim lCheck = CType(GetType(Support).GetField("_updateCheck", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(iForm), Threading.Thread)
     Dim lStates = iForm.wPnlDownload.Controls.OfType(Of NUserControls.Download)().SelectMany(Function(d) d.wPnlHolder.Controls.Cast(Of Control)()).Select(Function(q) q.Controls.OfType(Of Label)().First())
-    mWaitFor(Function() (lCheck Is Nothing OrElse Not lCheck.IsAlive) AndAlso lStates.All(Function(q) q.Text = "Finished.." OrElse q.Text = "Failed.."))
+    Return mWaitFor(Function() (lCheck Is Nothing OrElse Not lCheck.IsAlive) AndAlso lStates.All(Function(q) q.Text = "Finished.." OrElse q.Text = "Failed.."))
+  End Function
+
+  ''' <summary>Closes a shown main form once it is idle (mWaitForIdle).</summary>
+  Public Sub mCloseWhenIdle(ByVal iForm As Support)
+    If iForm.IsDisposed Then Return
+    mWaitForIdle(iForm)
     iForm.Close()
   End Sub
 #End Region
