@@ -219,8 +219,8 @@ Public Class DialogGuardAttribute
             lForm.BeginInvoke(New MethodInvoker(Sub() lForm.DialogResult = DialogResult.Cancel))
           End If
         Next
-      Catch lException As InvalidOperationException
-        ' The forms changed while they were read: the next tick reads them again.
+      Catch lException As Exception
+        ' The forms changed while they were read (this is not their thread): the next tick reads them again.
       End Try
     End SyncLock
   End Sub
