@@ -75,6 +75,9 @@ Public Class Support
     mUpdateTabFocus()
 
     'Fire and forget:
+    ' Mono: Load comes before InvokeRequired turns True, so the thread may show the link itself and make it a
+    ' second window that is never painted and stays put. Made here, the link keeps the form's one window.
+    Dim lLinkHandle As IntPtr = wLbnVersionUpdate.Handle
     _updateCheck = New Thread(AddressOf mUpdateVersion)
     _updateCheck.Start()
   End Sub
