@@ -104,6 +104,7 @@ Public Module TestHelpers
     mRunProgram("chmod", $"+x ""{iPath}""")
   End Sub
 
+  ''' <summary>Whether something answers on 127.0.0.1:iPort.</summary>
   Public Function mIsListening(ByVal iPort As Integer) As Boolean
     Try
       Using lClient As New TcpClient("127.0.0.1", iPort)
