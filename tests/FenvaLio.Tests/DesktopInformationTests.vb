@@ -41,7 +41,6 @@ Public Class DesktopInformationTests
       mWaitFor(Function() mText(lForm, lRows(5)) = "Failed" AndAlso mIsLoaded(lForm, lRows))
       Assert.Equal("Failed", mText(lForm, lRows(5)))
       Assert.NotEqual("Failed", mText(lForm, lRows(3)))
-      lForm.Close()
     End Using
   End Sub
 

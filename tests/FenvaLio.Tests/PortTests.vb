@@ -10,15 +10,11 @@ Public Class PortTests
   Public Sub New(iServer As SupportStandIn)
   End Sub
 
-  ''' <summary>Shows the tab in a form, runs iTest on it and closes the form, which stops the server.</summary>
+  ''' <summary>Shows the tab in a form and runs iTest on it; disposing the form closes it, which stops the server.</summary>
   Private Shared Sub mWithTab(iTest As Action(Of Port))
     Dim lControl As New Port
     Using lForm As Form = mShowOnForm(lControl)
-      Try
-        iTest(lControl)
-      Finally
-        lForm.Close()
-      End Try
+      iTest(lControl)
     End Using
   End Sub
 
