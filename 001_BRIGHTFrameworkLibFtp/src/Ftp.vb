@@ -126,6 +126,9 @@ Public Class Ftp
                     Dim month As Integer = CType(line.Substring(0, 2), Integer)
                     Dim day As Integer = CType(line.Substring(3, 2), Integer)
                     Dim hour As Integer = CType(line.Substring(12, 2), Integer)
+                    ' The hour is on a 12-hour clock with its AM/PM marker at 17-18: 12AM is 0, 1PM is 13.
+                    If line.Substring(17, 2) = "PM" AndAlso hour < 12 Then hour += 12
+                    If line.Substring(17, 2) = "AM" AndAlso hour = 12 Then hour = 0
                     Dim minute As Integer = CType(line.Substring(15, 2), Integer)
                     Dim second As Integer = 0
                     itm.pDateTime = New DateTime(year, month, day, hour, minute, second)
@@ -146,6 +149,8 @@ Public Class Ftp
     ''' <param name="iLocalFile">Local filepath to store</param>
     Public Sub mDownload(iFtpFile As String, iLocalFile As String)
         Dim data As Byte() = mExecute(NEnums.EMethod.DOWNLOAD, iFtpFile)
+        ' A failed download leaves the local file as it was; the reason is in pLastException.
+        If data Is Nothing Then Return
         ' The old file is deleted first, otherwise OpenOrCreate would leave trailing bytes from a
         ' longer previous file.
         If File.Exists(iLocalFile) = True Then File.Delete(iLocalFile)
@@ -172,7 +177,7 @@ Public Class Ftp
     Public Function mUpload(iFtpFile As String, iLocalFile As String) As Boolean
         Dim result As Boolean = False
         Dim data As Byte()
-        Using stream As New FileStream(iLocalFile, FileMode.Open)
+        Using stream As New FileStream(iLocalFile, FileMode.Open, FileAccess.Read)
             ' The upper bound is Length - 1, giving exactly Length elements. CType throws
             ' OverflowException for files of 2 GB or more.
             ReDim data(CType(stream.Length - 1, Integer))
@@ -218,12 +223,13 @@ Public Class Ftp
                 Dim speedCounters As New Dictionary(Of String, Integer)
                 Dim speedTmp As Integer = 0
                 RaiseEvent eUploadStateChange(0, 0, url, False)
-                Dim fileID As String = String.Format("{0:yyyyMMddHHmmss}", Date.Now)
-                If speedCounters.ContainsKey(fileID) = False Then speedCounters.Add(fileID, 0)
                 ReDim buffer(1024)
                 Dim read As Integer = iStream.Read(buffer, 0, 1024)
                 Dim totalRead As Long = 0
                 While read > 0
+                    ' One bucket a second, as in mExecute: the speed is the average of the finished seconds.
+                    Dim fileID As String = String.Format("{0:yyyyMMddHHmmss}", Date.Now)
+                    If speedCounters.ContainsKey(fileID) = False Then speedCounters.Add(fileID, 0)
                     requestStream.Write(buffer, 0, read)
                     speedCounters(fileID) += 1
                     If totalRead >= totalStep Then
@@ -241,7 +247,7 @@ Public Class Ftp
                 RaiseEvent eUploadStateChange(100, speedTmp, url, True)
             End Using
             result = True
-        Catch ex As System.Net.WebException
+        Catch ex As System.Net.WebException When TypeOf ex.Response Is FtpWebResponse AndAlso CType(ex.Response, FtpWebResponse).StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable
             ' A 550 reply is taken to mean a missing folder. The file name and its separator are
             ' stripped ("a/b/c.txt" becomes "a/b"), the tree is created, and the upload is retried
             ' from the stream start.
@@ -256,8 +262,8 @@ Public Class Ftp
                 End If
             End If
         Catch ex As Exception
-            ' WebExceptions are caught only by the clause above, so they never trigger this
-            ' passive retry. Retrying requires a seekable stream.
+            ' Every failure but the 550 above ends here, a web error too: the first one in active mode
+            ' retries in passive mode. Retrying requires a seekable stream.
             If _passiveYN = True Then _lastException = ex
             If _passiveYN = False Then
                 _passiveYN = True
@@ -287,6 +293,7 @@ Public Class Ftp
             If response.StatusCode = FtpStatusCode.CommandOK Then result = True
             If response.StatusCode = FtpStatusCode.PathnameCreated Then result = True
             If result = False Then _lastException = New Exception(String.Format("Failed to createDirectory: {0} {1}", response.StatusCode, response.StatusDescription))
+            response.Close()
         Catch ex As System.Net.WebException
             Dim response As System.Net.FtpWebResponse = CType(ex.Response, System.Net.FtpWebResponse)
             ' A 550 is treated as a missing parent. The parent is created recursively, then this
@@ -302,6 +309,7 @@ Public Class Ftp
                     If result = True Then result = mCreateDirectory(pathOriginal, False)
                 End If
             End If
+            If result = False Then _lastException = ex
         Catch ex As Exception
             If _passiveYN = True Then _lastException = ex
             If _passiveYN = False Then
@@ -484,7 +492,7 @@ Public Class Ftp
     Public ReadOnly Property pLastException() As Exception
         Get
             ' Only mExecute clears this at its start. mCreateDirectory and the stream upload leave
-            ' an earlier value in place when they succeed.
+            ' an earlier value in place when they succeed, and set it when they fail.
             Return _lastException
         End Get
     End Property

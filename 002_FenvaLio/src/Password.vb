@@ -21,13 +21,14 @@ Public Class Password
     ''' FAILED.
     ''' </summary>
     Public Shared Function mShow() As EResult
-        Dim loPassword As New Password
+        Using loPassword As New Password
 
-        ' show the login
-        loPassword.ShowDialog()
+            ' show the login
+            loPassword.ShowDialog()
 
-        'return the result
-        mShow = loPassword._result
+            'return the result
+            mShow = loPassword._result
+        End Using
     End Function
 
 

@@ -109,7 +109,7 @@ Public Class Support
       End If
       Dim lFolder As New Folder(Me)
       Dim lArguments As String = ""
-      lArguments += " /root:" + lFolder.mGetBright()
+      lArguments += " /root:""" + lFolder.mGetBright() + """"
       lArguments += " /width:" + Width.ToString()
       lArguments += " /height:" + Height.ToString()
       lArguments += " /left:" + Left.ToString()
@@ -156,12 +156,15 @@ Public Class Support
       Dim loExeFolder As String = IO.Path.Combine(lFolder.mGetExtract(), "BRIGHT-Support")
       Dim loExeFull As String = IO.Path.Combine(loExeFolder, "BRIGHT-Support.exe")
 
+      ' What is run is the support service's own file: one whose MD5 differs from the service's is
+      ' fetched again (an error stops the update).
+      lFile.mDownload("BRIGHT-Support\Downloads\BRIGHT-Support-Desktop.exe", liExeFull)
       lFile.mDecompress(liExeFull, loExeFolder, Nothing)
 
       Dim lInfo As New ProcessStartInfo()
       lInfo.WorkingDirectory = IO.Path.Combine(lFolder.mGetSupport(), "Application")
       lInfo.FileName = loExeFull
-      lInfo.Arguments = String.Format("/update /wait:{0} /root:{1}", Diagnostics.Process.GetCurrentProcess().Id, lFolder.mGetBright())
+      lInfo.Arguments = String.Format("/update /wait:{0} /root:""{1}""", Diagnostics.Process.GetCurrentProcess().Id, lFolder.mGetBright())
       lInfo.UseShellExecute = True
       Diagnostics.Process.Start(lInfo)
       Me.Close()
@@ -565,11 +568,27 @@ Public Class Support
   Public Function mGetLogonKey(ByVal iDateTime As DateTime) As String
     Dim lString As String = "support-" + String.Format("{0:yyyyMMddHHmmss}", iDateTime) + "-logon"
     Dim lBuilder As New StringBuilder()
-    Dim lBuffer As Byte() = MD5.Create().ComputeHash(Encoding.ASCII.GetBytes(lString))
+    ' Keyed with this installation's own random secret (mGetLogonSecret), so that no key can be made
+    ' from the time alone.
+    Dim lBuffer As Byte() = New HMACMD5(mGetLogonSecret()).ComputeHash(Encoding.ASCII.GetBytes(lString))
     For Each lChar As Byte In lBuffer
       lBuilder.Append(lChar.ToString("x2"))
     Next
     Return lBuilder.ToString()
+  End Function
+
+  ''' <summary>
+  ''' The secret of the logon keys: random bytes made at the first use and kept in BRIGHT-Temp\Logon.key,
+  ''' where the program that Administrator mode restarts (with the same /root:) finds them.
+  ''' </summary>
+  Private Function mGetLogonSecret() As Byte()
+    Dim lPath As String = IO.Path.Combine(IO.Path.GetDirectoryName(New Folder(Me).mGetDownload()), "Logon.key")
+    If Not IO.File.Exists(lPath) Then
+      Dim lSecret(31) As Byte
+      RandomNumberGenerator.Create().GetBytes(lSecret)
+      IO.File.WriteAllBytes(lPath, lSecret)
+    End If
+    Return IO.File.ReadAllBytes(lPath)
   End Function
 
   Public Function mGetAppInfoServiceState() As NLibrary.NEnums.EServiceState

@@ -179,7 +179,7 @@ Module Program
     End Function
 
     ''' <summary>
-    ''' One line per entry in the columns Ftp.mGetFiles reads: MM-dd-yyyy at 0, HH:mm at 12, "&lt;DIR&gt;"
+    ''' One line per entry in the columns Ftp.mGetFiles reads: MM-dd-yyyy at 0, hh:mm at 12 and AM/PM at 17, "&lt;DIR&gt;"
     ''' at 26, the size right-aligned in 31-39, the name from 41. A file path lists just that file.
     ''' </summary>
     Private Function mGetListing(iLocal As String) As String
@@ -187,7 +187,7 @@ Module Program
         Dim lEntries As IEnumerable(Of FileSystemInfo) = If(File.Exists(iLocal), {New FileInfo(iLocal)}, New DirectoryInfo(iLocal).GetFileSystemInfos().OrderBy(Function(q) q.Name))
         For Each lEntry As FileSystemInfo In lEntries
             Dim lFile As FileInfo = TryCast(lEntry, FileInfo)
-            lText.AppendFormat("{0:MM-dd-yyyy  HH:mm}         {1,-5}{2,9} {3}" & vbCrLf, lEntry.LastWriteTime, If(lFile Is Nothing, "<DIR>", ""), If(lFile Is Nothing, "", lFile.Length.ToString()), lEntry.Name)
+            lText.AppendFormat(Globalization.CultureInfo.InvariantCulture, "{0:MM-dd-yyyy  hh:mmtt}       {1,-5}{2,9} {3}" & vbCrLf, lEntry.LastWriteTime, If(lFile Is Nothing, "<DIR>", ""), If(lFile Is Nothing, "", lFile.Length.ToString()), lEntry.Name)
         Next
         Return lText.ToString()
     End Function

@@ -95,15 +95,20 @@ Public Class FolderTests
     End Using
 
     ' A 7z archive named like the self-extracting download, holding a stand-in updater that
-    ' records where and how it was started.
+    ' records where and how it was started. The support service has it; the Download folder still
+    ' holds an older one, from before the service got it.
     Dim lLog As String = Path.Combine(_root, "updater.log")
     Dim lUpdater As String = Path.Combine(_root, "BRIGHT-Support.exe")
+    Dim lArchive As String = Path.Combine(_root, "update.7z")
     mWriteExecutableScript(lUpdater, $"echo ""$PWD $*"" >> '{lLog}'")
+    mRunProgram("7za", $"a -t7z ""{lArchive}"" ""{lUpdater}""")
+    mWriteExecutableScript(lUpdater, $"echo old >> '{lLog}'")
     mRunProgram("7za", $"a -t7z ""{Path.Combine(_folder.mGetDownload, "BRIGHT-Support-Desktop.exe")}"" ""{lUpdater}""")
     Dim lApplication As String = Path.Combine(_folder.mGetSupport, "Application")
     Directory.CreateDirectory(lApplication)
 
-    Using lForm As New Support()
+    Using lServer As New SupportStandIn, lForm As New Support()
+      lServer.mServe("BRIGHT-Support-Desktop.exe", System.IO.File.ReadAllBytes(lArchive))
       mClickUpdate(lForm)
       Assert.True(lForm.IsDisposed)
     End Using

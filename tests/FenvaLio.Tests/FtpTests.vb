@@ -83,6 +83,15 @@ Public Class FtpTabTests
       Assert.Empty(lTab.wLstFtpDownloadItems.Items)
       Assert.Equal("read me", File.ReadAllText(Path.Combine(_local, "To", "readme.txt")))
       Assert.Equal("hello a", File.ReadAllText(Path.Combine(_local, "To", "a.txt")))
+
+      ' A file gone from the server fails the batch, though the file after it would come; the local copy stays.
+      lTab.wTrvFtpFolders.SelectedNode = lTab.wTrvFtpFolders.Nodes(1)
+      lTab.wBtnFtpDownloadAdd.PerformClick()
+      lTab.wTrvFtpFolders.SelectedNode = lIn.Nodes(0)
+      lTab.wBtnFtpDownloadAdd.PerformClick()
+      File.Delete(Path.Combine(_server.pFolder, "readme.txt"))
+      Assert.StartsWith("Failed download file.", mRun(AddressOf lTab.wBtnFtpDownloadExecute.PerformClick).Single())
+      Assert.Equal("read me", File.ReadAllText(Path.Combine(_local, "To", "readme.txt")))
     End Using
   End Sub
 
@@ -132,6 +141,17 @@ Public Class FtpTabTests
         Assert.Equal("explorer.exe " & Path.Combine(_local, "20210101-080000 - Andere"), File.ReadAllText(lCalls).Trim())
         Assert.Equal("backup two", File.ReadAllText(Path.Combine(_local, "20210101-080000 - Andere", "b2.txt")))
         Assert.False(File.Exists(Path.Combine(_local, "20210101-080000 - Andere.7z")))
+
+        ' A damaged backup fails to extract, and that is shown.
+        File.WriteAllText(Path.Combine(_server.pFolder, "In", "20220101-080000 - Kapot.7z"), "not an archive")
+        Assert.Empty(mRun(AddressOf lTab.wBtnBackupDownloadFileRefresh.PerformClick))
+        lTab.wCbbBackupDownloadFileValue.SelectedIndex = 1
+        Assert.Equal({"Failed Downloading file."}, mRun(lDownload))
+
+        ' An upload that the server refuses (here its folder is gone) is shown as failed, and the
+        ' local backup is not offered for clean-up.
+        Directory.Delete(Path.Combine(_server.pFolder, "In"), True)
+        Assert.Equal({"Failed uploading file."}, mRun(lUpload))
       End Using
     Finally
       lFolder.mSetBright(Nothing)
@@ -162,10 +182,14 @@ Public Class FtpTests
 
   <Fact>
   Public Sub ListsSubfoldersWithSizesAndDates()
+    ' The listing's clock has 12 hours and AM/PM: 03:30PM is 15:30, 12:10AM is 00:10.
+    File.SetLastWriteTime(Path.Combine(_server.pFolder, "In", "a.txt"), New Date(2021, 3, 4, 15, 30, 0))
+    Directory.SetLastWriteTime(Path.Combine(_server.pFolder, "In"), New Date(2021, 3, 4, 0, 10, 0))
     Dim lItems = _ftp.mGetFiles("/", True)
     Dim lFile = lItems.Single(Function(q) q.pPath = "/In/a.txt")
     Assert.Equal(7UL, lFile.pSize.Value)
-    Assert.Equal(File.GetLastWriteTime(Path.Combine(_server.pFolder, "In", "a.txt")).ToString("yyyyMMddHHmm"), lFile.pDateTime.ToString("yyyyMMddHHmm"))
+    Assert.Equal(New Date(2021, 3, 4, 15, 30, 0), lFile.pDateTime)
+    Assert.Equal(New Date(2021, 3, 4, 0, 10, 0), lItems.Single(Function(q) q.pPath = "/In").pDateTime)
     Assert.Equal(7, _ftp.mGetSize("/In/a.txt"))
   End Sub
 
@@ -175,7 +199,10 @@ Public Class FtpTests
     Assert.Equal("hello b", File.ReadAllText(Path.Combine(_server.pFolder, "In", "b.txt")))
     Dim lLocal As String = Path.Combine(_server.pFolder, "c-local.txt")
     File.WriteAllText(lLocal, "hello c")
-    Assert.True(_ftp.mUpload("/In/c.txt", lLocal))
+    ' A file that another program has open for reading is uploaded too.
+    Using lOpen As New FileStream(lLocal, FileMode.Open, FileAccess.Read, FileShare.Read)
+      Assert.True(_ftp.mUpload("/In/c.txt", lLocal))
+    End Using
     Assert.Equal("hello c", File.ReadAllText(Path.Combine(_server.pFolder, "In", "c.txt")))
     ' The stream upload reports its progress and makes the folders that are missing.
     Dim lStates As New List(Of Integer)
@@ -194,6 +221,12 @@ Public Class FtpTests
     Assert.False(_ftp.mUpload("/Missing/e.txt", Text.Encoding.UTF8.GetBytes("e")))
     Assert.Equal(Net.FtpStatusCode.ActionNotTakenFileUnavailable, CType(CType(_ftp.pLastException, Net.WebException).Response, Net.FtpWebResponse).StatusCode)
     Assert.Null(_ftp.mDownload("/In/none.txt"))
+    ' A failed download leaves a local file of that name as it was.
+    Dim lLocal As String = Path.Combine(_server.pFolder, "none-local.txt")
+    File.WriteAllText(lLocal, "kept")
+    _ftp.mDownload("/In/none.txt", lLocal)
+    Assert.NotNull(_ftp.pLastException)
+    Assert.Equal("kept", File.ReadAllText(lLocal))
     Dim lWrong As New BRIGHT_Framework_Lib_Ftp.Ftp("ftp://127.0.0.1:2121/", "127.0.0.1|tester", "wrong", True, False, False)
     Assert.Equal(Net.FtpStatusCode.NotLoggedIn, CType(CType(lWrong.pLastException, Net.WebException).Response, Net.FtpWebResponse).StatusCode)
   End Sub

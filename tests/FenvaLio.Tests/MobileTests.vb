@@ -212,6 +212,13 @@ Public Class MobileTests
       Assert.True(mWaitFor(Function() lHost.mText("wLblHostInfoServiceOtherValue").ToLower() = "running (localsystem)"))
       Assert.Equal("0 services changed, 2 service already correct", lHost.mClick("wBtnHostTroubleshootServiceAccount"))
       Assert.Equal("Services herstart", lHost.mClick("wBtnHostTroubleshootServiceRestart"))
+      Dim lServices As New NLibrary.NControllers.Service(Nothing)
+      Assert.Equal({NLibrary.NEnums.EServiceState.RUNNING, NLibrary.NEnums.EServiceState.RUNNING}, {lServices.mGet("WcesComm").pState, lServices.mGet("RapiMgr").pState})
+
+      ' A host with only one of the two services gets that one set.
+      File.WriteAllLines(lStore.pPath, {"[root\cimv2\Win32_Service]", "Name=RapiMgr", "State=Running", "StartName=NT AUTHORITY\LocalService"})
+      Assert.Equal("1 services changed, 0 service already correct", lHost.mClick("wBtnHostTroubleshootServiceAccount"))
+      Assert.Equal("LocalSystem", lServices.mGet("RapiMgr").pUser.pUsername)
     End Using
   End Sub
 
@@ -243,9 +250,11 @@ Public Class MobileTests
     Dim lBin As String = mCreateTempFolder("rapi-bin-")
     Try
       For Each lProgram As String In iPrograms
-        mWriteExecutableScript(Path.Combine(lBin, lProgram), "echo ""$(basename ""$0"") $*"" >> """ & lBin & "/calls.log""", "[ ""$1"" = /show ] && sleep 30", "exit 0")
+        mWriteExecutableScript(Path.Combine(lBin, lProgram), "echo ""$(basename ""$0"") $*"" >> """ & lBin & "/calls.log""",
+                               "[ -n ""$DEVMGR_SHOW_NONPRESENT_DEVICES"" ] && echo ""DEVMGR_SHOW_NONPRESENT_DEVICES=$DEVMGR_SHOW_NONPRESENT_DEVICES $(basename ""$0"") $*"" >> """ & lBin & "/calls.log""",
+                               "[ ""$1"" = /show ] && sleep 30", "exit 0")
       Next
-      Using New EnvironmentVariables("PATH", lBin & ":" & Environment.GetEnvironmentVariable("PATH"), "windir", lBin)
+      Using New EnvironmentVariables("PATH", lBin & ":" & Environment.GetEnvironmentVariable("PATH"), "windir", lBin, "DEVMGR_SHOW_NONPRESENT_DEVICES", Nothing)
         iAction(lBin)
       End Using
     Finally
@@ -271,7 +280,8 @@ Public Class MobileTests
 
                                   Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootShowNonPresent"))
                                   Assert.Equal(1, Registry.LocalMachine.OpenSubKey(cEnvironment).GetValue("DEVMGR_SHOW_NONPRESENT_DEVICES"))
-                                  Assert.True(mWaitFor(Function() mCalls(iBin).Contains("cmd.exe /C devmgmt.msc")))
+                                  ' The device manager's shell has the variable that shows them.
+                                  Assert.True(mWaitFor(Function() mCalls(iBin).Contains("DEVMGR_SHOW_NONPRESENT_DEVICES=1 cmd.exe /C devmgmt.msc")))
 
                                   ' WMDC is started once with /show; while it runs a second start leaves it.
                                   Assert.Equal("Command is executed", lHost.mClick("wBtnHostTroubleshootStartWmdc"))

@@ -16,7 +16,8 @@ Public Class ProductTests
     Directory.CreateDirectory(Path.GetDirectoryName(lData2))
     File.WriteAllText(Path.Combine(lRoot, "Admin1", "BRIGHT.ini"), String.Join(vbCrLf, "[App1.mde]", "AppsVersie=5.1", "DataPadNaam=" & lData1,
       "[Data1.mdb]", "DataVersie=12", "[App2.mde]", "AppsVersie=5.2", "DataPadNaam=" & lData1))
-    File.WriteAllText(Path.Combine(lRoot, "Admin2", "BRIGHT.ini"), String.Join(vbCrLf, "[Data2.mdb]", "DataVersie=3", "[App3.mde]", "AppsVersie=1", "DataPadNaam=" & lData2))
+    ' App4 names no database: it has no node, and the others still show.
+    File.WriteAllText(Path.Combine(lRoot, "Admin2", "BRIGHT.ini"), String.Join(vbCrLf, "[Data2.mdb]", "DataVersie=3", "[App4.mde]", "AppsVersie=1", "[App3.mde]", "AppsVersie=1", "DataPadNaam=" & lData2))
     Dim lFolder As New FenvaLio.NLibrary.NControllers.Folder(Nothing)
     Try
       lFolder.mSetBright(lRoot)

@@ -16,6 +16,7 @@ Public Class ServiceTests
   Private ReadOnly _answerer As New MessageBoxAnswerer()
 
   Public Sub Dispose() Implements IDisposable.Dispose
+    Call New NControllers.Folder(Nothing).mSetBright(Nothing)
     _answerer.Dispose()
     _variables.Dispose()
     _store.Dispose()
@@ -70,15 +71,18 @@ Public Class ServiceTests
       Assert.Equal({"Alpha", "Zeta"}, lNames())
       lList.SelectedIndex = 0
       Assert.Equal("STOPPED", lState())
-      Assert.Equal({True, False, True}, {"Start", "Stop", "Uninstall"}.Select(Function(b) mFind(Of Button)(lForm, "wBtnServiceOverview" & b).Enabled).ToArray())
+      ' The buttons follow the state, also after each of them ran.
+      Dim lEnabled As Func(Of Boolean()) = Function() {"Start", "Stop", "Uninstall"}.Select(Function(b) mFind(Of Button)(lForm, "wBtnServiceOverview" & b).Enabled).ToArray()
+      Assert.Equal({True, False, True}, lEnabled())
       Assert.Equal("", mClick(lForm, "wBtnServiceOverviewStart"))
       Assert.Equal("RUNNING", lState())
+      Assert.Equal({False, True, True}, lEnabled())
       Assert.Equal("", mClick(lForm, "wBtnServiceOverviewStop"))
       Assert.Equal("STOPPED", lState())
+      Assert.Equal({True, False, True}, lEnabled())
       Assert.Equal("", mClick(lForm, "wBtnServiceOverviewUninstall"))
       Assert.Equal({"Zeta"}, lNames())
-      ' Uninstall is enabled again after it ran, with nothing selected.
-      Assert.Equal("No item selected", mClick(lForm, "wBtnServiceOverviewUninstall"))
+      Assert.Equal({False, False, False}, lEnabled())
 
       Assert.Equal("Path is required", mClick(lForm, "wBtnServiceInstallExecute"))
       mFind(Of TextBox)(lForm, "wTxtServiceInstallPath").Text = "/opt/new/New.exe"
@@ -148,6 +152,9 @@ Public Class ServiceTests
   <Fact>
   Public Sub J5AdministratorModeWarnsRestartsWithTheArgumentsAndCloses()
     mStore("Name=Appinfo|State=Stopped")
+    ' A BRIGHT folder with a space in its name reaches the restarted program whole.
+    Dim lRoot As String = Path.Combine(_folder, "BRIGHT Root")
+    Call New NControllers.Folder(Nothing).mSetBright(lRoot)
     Using lForm As New Support()
       lForm.Show()
       Assert.True(mWaitForIdle(lForm))
@@ -165,9 +172,11 @@ Public Class ServiceTests
 
       Dim lChild As Integer = mFindProcess("/logon:", Process.GetCurrentProcess().Id)
       Assert.NotEqual(0, lChild)
-      Dim lCommand As String = File.ReadAllText("/proc/" & lChild & "/cmdline").Replace(ChrW(0), " ").Trim()
+      Dim lArguments As String() = File.ReadAllText("/proc/" & lChild & "/cmdline").Split(ChrW(0))
+      Dim lCommand As String = String.Join(" ", lArguments).Trim()
       Process.GetProcessById(lChild).Kill()
-      Dim lMatch As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(lCommand, " /root:\S+ " & lExpected)
+      Assert.Contains("/root:" & lRoot, lArguments)
+      Dim lMatch As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(lCommand, " " & lExpected)
       Assert.True(lMatch.Success, lCommand)
       Assert.Contains(lMatch.Groups("key").Value, Enumerable.Range(0, 30).Select(Function(s) lForm.mGetLogonKey(Date.Now.AddSeconds(-s))))
     End Using

@@ -56,11 +56,11 @@ Public Class Backup
     Private Sub hOnBackupUploadBrowse(ByVal iSender As Object, ByVal iEventArgs As EventArgs) Handles wBtnBackupUploadFileBrowse.Click
         Dim lFolder As New NLibrary.NControllers.Folder(pForm)
 
-        wOfdBackupUploadFile.InitialDirectory = If(wTxtBackupUploadFileValue.Text IsNot Nothing, wTxtBackupUploadFileValue.Text, lFolder.mGetBright)
+        ' The folder of the first file chosen, else the BRIGHT folder.
+        wOfdBackupUploadFile.InitialDirectory = If(wTxtBackupUploadFileValue.Text <> "", IO.Path.GetDirectoryName(wTxtBackupUploadFileValue.Text.Split(";"c)(0)), lFolder.mGetBright)
         wOfdBackupUploadFile.Multiselect = True
-        wOfdBackupUploadFile.ShowDialog()
-        ' Cancelling leaves FileNames empty and clears the box. The ";" separator is what the
-        ' upload splits on.
+        ' Cancelling keeps the files chosen before. The ";" separator is what the upload splits on.
+        If wOfdBackupUploadFile.ShowDialog() <> DialogResult.OK Then Exit Sub
         wTxtBackupUploadFileValue.Text = Join(wOfdBackupUploadFile.FileNames, ";")
     End Sub
 
@@ -153,6 +153,7 @@ Public Class Backup
 
             'Upload output archive.
             lFtp.mUpload("/In/" & lOutputArchiveName, lOutputArchivePath)
+            If lFtp.pLastException IsNot Nothing Then Throw lFtp.pLastException
             wPgbBackupUploadState.Value = 100
             lStep += 1
             wLblBackupUploadSpeed.Text = lStep & "/" & lSteps
@@ -260,6 +261,7 @@ Public Class Backup
             Dim lArchivePath As String = IO.Path.Combine(wTxtBackupDownloadFolderValue.Text, lBackup.pItem.pName)
 
             lFtp.mDownload(lBackup.pItem.pPath, lArchivePath)
+            If lFtp.pLastException IsNot Nothing Then Throw lFtp.pLastException
 
             Dim lArchiveFileInfo As New IO.FileInfo(lArchivePath)
             ' Extracts next to the archive into a folder named after it without ".7z", so "X.7z"

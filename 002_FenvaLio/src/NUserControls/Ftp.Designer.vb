@@ -217,7 +217,6 @@ Partial Class Ftp
         Me.wTxtFtpAccountUsernameValue.Font = New System.Drawing.Font("Verdana", 10.0!)
         Me.wTxtFtpAccountUsernameValue.Location = New System.Drawing.Point(100, 50)
         Me.wTxtFtpAccountUsernameValue.Name = "wTxtFtpAccountUsernameValue"
-        Me.wTxtFtpAccountUsernameValue.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.wTxtFtpAccountUsernameValue.Size = New System.Drawing.Size(348, 24)
         Me.wTxtFtpAccountUsernameValue.TabIndex = 2
         '

@@ -167,7 +167,7 @@ Partial Public Class Ftp
     Private Sub hOnFtpUploadBrowse(ByVal iSender As System.Object, ByVal iEventArgs As System.EventArgs) Handles wBtnFtpUploadPathBrowse.Click
         wOfdFtpUploadPath.InitialDirectory = wTxtFtpUploadPathValue.Text
         wOfdFtpUploadPath.Multiselect = False
-        wOfdFtpUploadPath.ShowDialog()
+        If wOfdFtpUploadPath.ShowDialog() <> DialogResult.OK Then Exit Sub
         wTxtFtpUploadPathValue.Text = wOfdFtpUploadPath.FileName
     End Sub
 
@@ -176,13 +176,13 @@ Partial Public Class Ftp
             wTxtFtpUploadPathValue.ForeColor = Color.DarkRed
             Exit Sub
         End If
-        Dim lFileInfo As FileInfo = New FileInfo(wTxtFtpUploadPathValue.Text)
-        If Not lFileInfo.Exists Then
+        ' File.Exists is False for a text that is no path (quoted, or with a character paths can't hold).
+        If Not File.Exists(wTxtFtpUploadPathValue.Text) Then
             wTxtFtpUploadPathValue.ForeColor = Color.DarkRed
         Else
             wTxtFtpUploadPathValue.ForeColor = Color.Black
             ' A valid path overwrites any name typed by hand.
-            wTxtFtpUploadNameValue.Text = lFileInfo.Name
+            wTxtFtpUploadNameValue.Text = New FileInfo(wTxtFtpUploadPathValue.Text).Name
         End If
     End Sub
 
@@ -261,9 +261,9 @@ Partial Public Class Ftp
             For Each lItem As NModels.ListItem In lItems
                 ' Files land directly in the target folder under their own name.
                 _ftp.mDownload(lItem.pPath, Path.Combine(wTxtFtpDownloadToValue.Text, lItem.pName))
+                ' Checked after each file, as the next download clears it: the first failure stops the batch.
+                If _ftp.pLastException IsNot Nothing Then Throw _ftp.pLastException()
             Next
-            ' Checked once, after every file in the batch has been requested.
-            If _ftp.pLastException IsNot Nothing Then Throw _ftp.pLastException()
             MsgBox("File download is completed.", MsgBoxStyle.Information)
 
         Catch lEx As Exception

@@ -852,13 +852,14 @@ Public Class Install
                                                                  .WindowStyle = ProcessWindowStyle.Hidden,
                                                                  .Verb = "runas"}
 
-            Dim lProcess = Process.Start(lInfo)
+            Using lProcess = Process.Start(lInfo)
 
-            lProcess.WaitForExit()
+                lProcess.WaitForExit()
 
-            If (lProcess.ExitCode <> 0) Then
-                Throw New Exception("Failed with exit code " & lProcess.ExitCode & ".")
-            End If
+                If (lProcess.ExitCode <> 0) Then
+                    Throw New Exception("Failed with exit code " & lProcess.ExitCode & ".")
+                End If
+            End Using
 
             lResult = True
 

@@ -84,7 +84,7 @@ Public Class Mobile
             wOfdCabFile.InitialDirectory = wTxtDeviceInstallationFileValue.Text
             wOfdCabFile.Multiselect = False
             wOfdCabFile.Filter = "(*.cab)|*.cab"
-            wOfdCabFile.ShowDialog()
+            If wOfdCabFile.ShowDialog() <> DialogResult.OK Then Exit Try
 
             wTxtDeviceInstallationFileValue.Text = wOfdCabFile.FileName
         Catch ex As Exception
@@ -427,7 +427,8 @@ Public Class Mobile
                 lEnvironment.SetValue("DEVMGR_SHOW_NONPRESENT_DEVICES", 1, RegistryValueKind.DWord)
             End Using
 
-            System.Diagnostics.Process.Start("cmd.exe", "/C ""set DEVMGR_SHOW_NONPRESENT_DEVICES=1""")
+            ' Set for this program, so that the shell below and the device manager it starts inherit it.
+            Environment.SetEnvironmentVariable("DEVMGR_SHOW_NONPRESENT_DEVICES", "1")
             ' The snap-in is launched through cmd.exe so the shell resolves the .msc file.
             System.Diagnostics.Process.Start("cmd.exe", "/C ""devmgmt.msc""")
 
@@ -549,16 +550,16 @@ Public Class Mobile
             Dim lCountChange As Integer = 0
 
             ' Only the username is compared with "LocalSystem", not the domain. A change that
-            ' returns False counts as neither changed nor kept.
-            If lService2003.pUser.pUsername <> lAccountSystem.pUsername Then
+            ' returns False counts as neither changed nor kept, and a service the host lacks as neither.
+            If lService2003 IsNot Nothing AndAlso lService2003.pUser.pUsername <> lAccountSystem.pUsername Then
                 lCountChange += If(_controllerService.mChangeAccount(lService2003, lAccountSystem), 1, 0)
-            Else
+            ElseIf lService2003 IsNot Nothing Then
                 lCountKeep += 1
             End If
 
-            If lServiceOther.pUser.pUsername <> lAccountSystem.pUsername Then
+            If lServiceOther IsNot Nothing AndAlso lServiceOther.pUser.pUsername <> lAccountSystem.pUsername Then
                 lCountChange += If(_controllerService.mChangeAccount(lServiceOther, lAccountSystem), 1, 0)
-            Else
+            ElseIf lServiceOther IsNot Nothing Then
                 lCountKeep += 1
             End If
 
@@ -591,12 +592,14 @@ Public Class Mobile
             Dim lService2003 As NLibrary.NModels.Service = _controllerService.mGet("WcesComm")
             Dim lServiceOther As NLibrary.NModels.Service = _controllerService.mGet("RapiMgr")
 
-            If Not _controllerService.mStop(lService2003) AndAlso Not _controllerService.mStop(lServiceOther) Then
+            ' Both are stopped and started again (And, not AndAlso), RapiMgr first; it fails only when
+            ' both fail, as a host may have only one of them.
+            If Not _controllerService.mStop(lService2003) And Not _controllerService.mStop(lServiceOther) Then
                 MsgBox("Failed to stop the service.", MsgBoxStyle.Critical)
                 Exit Try
             End If
 
-            If Not _controllerService.mStart(lServiceOther) Then
+            If Not _controllerService.mStart(lServiceOther) And Not _controllerService.mStart(lService2003) Then
                 MsgBox("Failed to start the service.", MsgBoxStyle.Critical)
                 Exit Try
             End If
@@ -626,6 +629,7 @@ Public Class Mobile
                     lKey2003.SetValue("SvcHostSplitDisable", 1, RegistryValueKind.DWord)
                     lKeyCount += 1
                 End If
+                lKey2003.Close()
             End If
 
             Dim lKeyOther As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\WcesComm", True)
@@ -636,6 +640,7 @@ Public Class Mobile
                     lKeyOther.SetValue("SvcHostSplitDisable", 1, RegistryValueKind.DWord)
                     lKeyCount += 1
                 End If
+                lKeyOther.Close()
             End If
 
             ' Host info is refreshed so the HostSplitDisable label reflects the keys just written.
@@ -812,6 +817,7 @@ Public Class Mobile
                 If lValue IsNot Nothing AndAlso lValue = 1 Then
                     lKeyCount += 1
                 End If
+                lKey2003.Close()
             End If
 
             Dim lKeyOther As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\WcesComm")
@@ -821,6 +827,7 @@ Public Class Mobile
                 If lValue IsNot Nothing AndAlso lValue = 1 Then
                     lKeyCount += 1
                 End If
+                lKeyOther.Close()
             End If
 
             ' Both service keys must be set for a black label. "2x set" shows black, while "1x

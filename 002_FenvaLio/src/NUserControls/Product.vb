@@ -107,7 +107,7 @@ Public Class Product
 
         If Not _databases.ContainsKey(iPath) Then
 
-            Dim lDataVersion As String = BRIGHT_Framework_Lib_Ini.Ini.mGet(IO.Path.Combine(IO.Path.GetDirectoryName(iPath), "BRIGHT.ini"), IO.Path.GetFileName(iPath), "AppsVersie", Nothing)
+            Dim lDataVersion As String = BRIGHT_Framework_Lib_Ini.Ini.mGet(IO.Path.Combine(IO.Path.GetDirectoryName(iPath), "BRIGHT.ini"), IO.Path.GetFileName(iPath), "DataVersie", Nothing)
 
             Dim lDatabase As SDatabase = New SDatabase
             lDatabase.Path = iPath
@@ -141,13 +141,14 @@ Public Class Product
             lApplication.Name = New IO.DirectoryInfo(iPath).Name
             lApplication.Version = lAppVersion
             lApplication.Exists = IO.File.Exists(iPath)
-            lApplication.Database = Me.mGetDatabase(lDataPathName)
+            ' An application without DataPadNaam has no database, and so no node.
+            If lDataPathName IsNot Nothing Then lApplication.Database = Me.mGetDatabase(lDataPathName)
 
             _applications.Add(iPath, lApplication)
 
             ' Runs only on first creation, so an application is never listed twice under its
             ' database.
-            lApplication.Database.Applications.Add(lApplication)
+            If lApplication.Database IsNot Nothing Then lApplication.Database.Applications.Add(lApplication)
 
         End If
 

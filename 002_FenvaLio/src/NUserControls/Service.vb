@@ -41,8 +41,8 @@ Public Class Service
 
                 MsgBox("No item selected", MsgBoxStyle.Critical)
 
-                ' Exit Try skips the Catch, so no log entry is written, but the button is still
-                ' re-enabled below.
+                ' Exit Try skips the Catch, so no log entry is written, and the button stays disabled
+                ' as the list leaves all three while nothing is selected.
                 Exit Try
             End If
 
@@ -50,16 +50,17 @@ Public Class Service
             ' the same Catch as a thrown error.
             If Not oController.mStart(oSelected) Then Throw New Exception("Failed to start the service")
 
+            ' The refresh enables the buttons by the new state.
             Call mLoadServiceOverview(False)
 
         Catch oEx As Exception
+
+            wBtnServiceOverviewStart.Enabled = True
 
             Call BRIGHT_Framework_Lib_Log.Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.Failed, oEx)
 
             MsgBox("Failed to start the service.", MsgBoxStyle.Critical)
         End Try
-
-        wBtnServiceOverviewStart.Enabled = True
 
     End Sub
 
@@ -85,12 +86,12 @@ Public Class Service
 
         Catch oEx As Exception
 
+            wBtnServiceOverviewStop.Enabled = True
+
             Call BRIGHT_Framework_Lib_Log.Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.Failed, oEx)
 
             MsgBox("Failed to stop the service.", MsgBoxStyle.Critical)
         End Try
-
-        wBtnServiceOverviewStop.Enabled = True
 
     End Sub
 
@@ -118,12 +119,12 @@ Public Class Service
 
         Catch oEx As Exception
 
+            wBtnServiceOverviewUninstall.Enabled = True
+
             Call BRIGHT_Framework_Lib_Log.Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.Failed, oEx)
 
             MsgBox("Failed to uninstall the service.", MsgBoxStyle.Critical)
         End Try
-
-        wBtnServiceOverviewUninstall.Enabled = True
 
     End Sub
 
@@ -137,12 +138,13 @@ Public Class Service
 
         Try
 
-            Dim oFileDialog As FileDialog = New OpenFileDialog
-            ' The part before the bar is the label shown in the dialog; the part after it is the
-            ' file pattern.
-            oFileDialog.Filter = "*.exe|*.exe"
+            Using oFileDialog As FileDialog = New OpenFileDialog
+                ' The part before the bar is the label shown in the dialog; the part after it is the
+                ' file pattern.
+                oFileDialog.Filter = "*.exe|*.exe"
 
-            If oFileDialog.ShowDialog = Windows.Forms.DialogResult.OK Then wTxtServiceInstallPath.Text = oFileDialog.FileName
+                If oFileDialog.ShowDialog = Windows.Forms.DialogResult.OK Then wTxtServiceInstallPath.Text = oFileDialog.FileName
+            End Using
 
         Catch oEx As Exception
 

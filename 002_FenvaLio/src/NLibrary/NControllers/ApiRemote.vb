@@ -327,15 +327,19 @@ Namespace NLibrary.NControllers
 
 #Region "properties"
     Private WithEvents _rapi As RAPI
+    Private ReadOnly _rapiLock As New Object
     ''' <summary>
     ''' Each read creates the RAPI object if needed and connects or disconnects it to match
     ''' DevicePresent.
     ''' </summary>
     Public ReadOnly Property pRapi As RAPI
       Get
-        If (_rapi Is Nothing) Then _rapi = New RAPI
-        If _rapi.DevicePresent AndAlso Not (_rapi.Connected) Then _rapi.Connect()
-        If Not (_rapi.DevicePresent) AndAlso (_rapi.Connected) Then _rapi.Disconnect()
+        ' One thread at a time: the monitor thread reads it as the UI thread does.
+        SyncLock _rapiLock
+          If (_rapi Is Nothing) Then _rapi = New RAPI
+          If _rapi.DevicePresent AndAlso Not (_rapi.Connected) Then _rapi.Connect()
+          If Not (_rapi.DevicePresent) AndAlso (_rapi.Connected) Then _rapi.Disconnect()
+        End SyncLock
 
         Return _rapi
       End Get

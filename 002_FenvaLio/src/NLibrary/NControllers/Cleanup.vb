@@ -84,6 +84,7 @@ Namespace NLibrary.NControllers
         End If
 
       Catch ex As Exception
+        BRIGHT_Framework_Lib_Log.Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, ex)
       End Try
 
     End Function

@@ -37,18 +37,21 @@ Namespace NLibrary.NControllers
 
             IO.File.Copy(fPathSource, fPathDestination, True)
 
-            Dim PFC As New PrivateFontCollection()
-            PFC.AddFontFile(iFile)
-            Dim fFontFamily = PFC.Families(0)
-            Dim l_oRegKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts")
-            l_oRegKey.SetValue(fFontFamily.Name, IO.Path.GetFileName(iFile))
+            Using PFC As New PrivateFontCollection()
+                PFC.AddFontFile(iFile)
+                Dim fFontFamily = PFC.Families(0)
+                Using l_oRegKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts")
+                    l_oRegKey.SetValue(fFontFamily.Name, IO.Path.GetFileName(iFile))
+                End Using
+            End Using
         End Sub
 
         Public Sub mAddB(iFile As String)
-            AddFontResource(iFile)
+            ' The call gives the number of fonts added: 0 is a failure, whose reason is the last error.
+            Dim fAdded = AddFontResource(iFile)
             Dim fError = Marshal.GetLastWin32Error()
 
-            If fError <> 0 Then
+            If fAdded = 0 Then
                 Throw New Exception(New Win32Exception(fError).Message)
             End If
         End Sub

@@ -45,16 +45,18 @@ Namespace NLibrary.NControllers
             Catch ex As Exception
             End Try
 
-            For Each fClient In _client
-                Try
-                    fClient.Key.Close()
-                Catch ex As Exception
-                End Try
-                Try
-                    fClient.Value.Abort()
-                Catch ex As Exception
-                End Try
-            Next
+            SyncLock _client
+                For Each fClient In _client
+                    Try
+                        fClient.Key.Close()
+                    Catch ex As Exception
+                    End Try
+                    Try
+                        fClient.Value.Abort()
+                    Catch ex As Exception
+                    End Try
+                Next
+            End SyncLock
         End Sub
 
         Private Sub mSetState(iState As EState)
@@ -71,8 +73,11 @@ Namespace NLibrary.NControllers
                     RaiseEvent ClientConnected(fClient)
 
                     Dim fThread = New Threading.Thread(Sub() mClientRead(fClient))
-                    fThread.Start()
-                    _client.Add(fClient, fThread)
+                    ' Added under the lock before its thread can end and take it out again.
+                    SyncLock _client
+                        fThread.Start()
+                        _client.Add(fClient, fThread)
+                    End SyncLock
                 End While
             Catch ex As Exception
                 Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.FAILED, ex)
@@ -100,6 +105,10 @@ Namespace NLibrary.NControllers
             Catch ex As Exception
 
             End Try
+            ' A client that has ended is dropped.
+            SyncLock _client
+                _client.Remove(iClient)
+            End SyncLock
         End Sub
 
     End Class

@@ -35,7 +35,7 @@ Namespace NLibrary.NControllers
         Dim vResult As IList(Of NModels.Process) = New List(Of NModels.Process)
 
         ' Any exception inside the loop ends the scan, and the processes added so far are still
-        ' returned.
+        ' returned; a process that ended after it was listed is left out.
         Try
             Dim vManagementClass As ManagementClass = New ManagementClass("Win32_Process")
             For Each vManagmentObject As ManagementObject In vManagementClass.GetInstances()
@@ -49,7 +49,12 @@ Namespace NLibrary.NControllers
                     End If
                 End If
 
-                Dim vSystemProcess As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessById(CInt(vManagmentObject.GetPropertyValue("ProcessId")))
+                Dim vSystemProcess As System.Diagnostics.Process
+                Try
+                    vSystemProcess = System.Diagnostics.Process.GetProcessById(CInt(vManagmentObject.GetPropertyValue("ProcessId")))
+                Catch vException As ArgumentException
+                    Continue For
+                End Try
                 Dim vProcess As New NModels.Process With {
                     .pSystem = vSystemProcess,
                     .pId = CUInt(vManagmentObject.GetPropertyValue("ProcessId")),
@@ -83,7 +88,13 @@ Namespace NLibrary.NControllers
             Dim vManagementObjectSearcher As ManagementObjectSearcher = New ManagementObjectSearcher(vQuery)
             Dim vManagementObjectCollection As ManagementObjectCollection = vManagementObjectSearcher.Get()
             For Each vManagementObject As ManagementObject In vManagementObjectCollection
-                Dim vSystemProcess As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessById(CInt(vManagementObject.GetPropertyValue("ProcessId")))
+                Dim vSystemProcess As System.Diagnostics.Process
+                Try
+                    vSystemProcess = System.Diagnostics.Process.GetProcessById(CInt(vManagementObject.GetPropertyValue("ProcessId")))
+                Catch vException As ArgumentException
+                    ' It ended after it was listed.
+                    Continue For
+                End Try
                 Dim vProcess As New NModels.Process With {
                     .pSystem = vSystemProcess,
                     .pId = CUInt(vManagementObject.GetPropertyValue("ProcessId")),
@@ -102,6 +113,7 @@ Namespace NLibrary.NControllers
                 vResult = vProcess
             Next
         Catch vException As Exception
+            Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, vException)
         End Try
 
         Return vResult
@@ -127,8 +139,12 @@ Namespace NLibrary.NControllers
             ' administrator, so no prompt appears then.
             If iAdministratorYN AndAlso Not vUser.mIsAdministrator() Then vProcessStartInfo.Verb = "runas"
             Dim vProcess As System.Diagnostics.Process = System.Diagnostics.Process.Start(vProcessStartInfo)
-            ' Waits up to 5000 ms for the new program to accept input before its details are read.
-            vProcess.WaitForInputIdle(5000)
+            ' Waits up to 5000 ms for the new program to accept input before its details are read; a
+            ' program without a message loop (a console program) has nothing to wait for.
+            Try
+                vProcess.WaitForInputIdle(5000)
+            Catch vException As InvalidOperationException
+            End Try
 
             vResult = New NModels.Process With {
                 .pSystem = vProcess,
@@ -145,7 +161,7 @@ Namespace NLibrary.NControllers
             ' retry passes False, so it runs at most once and without elevation.
             If vException.NativeErrorCode = 1223 Then
                 If iAdministratorYN Then
-                    mStart(iPath, iArguments, iWorkingDirectory, False)
+                    vResult = mStart(iPath, iArguments, iWorkingDirectory, False)
                 End If
             End If
         Catch vException As Exception
@@ -159,7 +175,10 @@ Namespace NLibrary.NControllers
         Try
             ' Starts from pPath alone, without arguments, and updates the given model in place.
             Dim vSystemProcess As System.Diagnostics.Process = System.Diagnostics.Process.Start(iProcess.pPath)
-            vSystemProcess.WaitForInputIdle(5000)
+            Try
+                vSystemProcess.WaitForInputIdle(5000)
+            Catch vException As InvalidOperationException
+            End Try
 
             iProcess.pId = CUInt(vSystemProcess.Id)
             iProcess.pName = vSystemProcess.ProcessName

@@ -25,21 +25,22 @@ Namespace NLibrary.NControllers
             ' otherwise; IIf returns Object, hence ToString. Query errors, such as a namespace
             ' absent on the machine, are not caught and reach the caller.
             Dim lAllFirewalls As IList(Of String) = New List(Of String)
-            Dim lScope As New ManagementObjectSearcher("root\SecurityCenter" &
+            Using lScope As New ManagementObjectSearcher("root\SecurityCenter" &
                                                        IIf(My.Computer.Info.OSFullName.Contains("XP"),
                                                            "",
                                                            "2").ToString(),
-                                                       "SELECT * FROM FirewallProduct")
-            Dim lResults As ManagementObjectCollection = lScope.Get()
-            ' Adds one entry per reported product in the order WMI returns them. Duplicates are
-            ' kept, and no products yields an empty list.
-            For Each lResult As ManagementObject In lResults
-                Dim lProperty As PropertyData = (From q In lResult.Properties.Cast(Of PropertyData)()
-                                                 Where q.Name = "displayName"
-                                                 Select q).FirstOrDefault()
-                ' Value is an Object and is converted to String as it is added.
-                lAllFirewalls.Add(lProperty.Value)
-            Next
+                                                       "SELECT * FROM FirewallProduct"),
+                  lResults As ManagementObjectCollection = lScope.Get()
+                ' Adds one entry per reported product in the order WMI returns them. Duplicates are
+                ' kept, and no products yields an empty list.
+                For Each lResult As ManagementObject In lResults
+                    Dim lProperty As PropertyData = (From q In lResult.Properties.Cast(Of PropertyData)()
+                                                     Where q.Name = "displayName"
+                                                     Select q).FirstOrDefault()
+                    ' Value is an Object and is converted to String as it is added.
+                    lAllFirewalls.Add(lProperty.Value)
+                Next
+            End Using
             Return lAllFirewalls
         End Function
 
@@ -51,18 +52,19 @@ Namespace NLibrary.NControllers
             ' Same namespace choice and error behaviour as mGetAllFirewall, but queries
             ' AntiVirusProduct.
             Dim lAllFirewalls As IList(Of String) = New List(Of String)
-            Dim lScope As New ManagementObjectSearcher("root\SecurityCenter" &
+            Using lScope As New ManagementObjectSearcher("root\SecurityCenter" &
                                                        IIf(My.Computer.Info.OSFullName.Contains("XP"),
                                                            "",
                                                            "2").ToString(),
-                                                       "SELECT * FROM AntiVirusProduct")
-            Dim lResults As ManagementObjectCollection = lScope.Get()
-            For Each lResult As ManagementObject In lResults
-                Dim lProperty As PropertyData = (From q In lResult.Properties.Cast(Of PropertyData)()
-                                                 Where q.Name = "displayName"
-                                                 Select q).FirstOrDefault()
-                lAllFirewalls.Add(lProperty.Value)
-            Next
+                                                       "SELECT * FROM AntiVirusProduct"),
+                  lResults As ManagementObjectCollection = lScope.Get()
+                For Each lResult As ManagementObject In lResults
+                    Dim lProperty As PropertyData = (From q In lResult.Properties.Cast(Of PropertyData)()
+                                                     Where q.Name = "displayName"
+                                                     Select q).FirstOrDefault()
+                    lAllFirewalls.Add(lProperty.Value)
+                Next
+            End Using
             Return lAllFirewalls
         End Function
 
@@ -74,18 +76,19 @@ Namespace NLibrary.NControllers
             ' Same namespace choice and error behaviour as mGetAllFirewall, but queries
             ' AntiSpywareProduct.
             Dim lAllFirewalls As IList(Of String) = New List(Of String)
-            Dim lScope As New ManagementObjectSearcher("root\SecurityCenter" &
+            Using lScope As New ManagementObjectSearcher("root\SecurityCenter" &
                                                        IIf(My.Computer.Info.OSFullName.Contains("XP"),
                                                            "",
                                                            "2").ToString(),
-                                                       "SELECT * FROM AntiSpywareProduct")
-            Dim lResults As ManagementObjectCollection = lScope.Get()
-            For Each lResult As ManagementObject In lResults
-                Dim lProperty As PropertyData = (From q In lResult.Properties.Cast(Of PropertyData)()
-                                                 Where q.Name = "displayName"
-                                                 Select q).FirstOrDefault()
-                lAllFirewalls.Add(lProperty.Value)
-            Next
+                                                       "SELECT * FROM AntiSpywareProduct"),
+                  lResults As ManagementObjectCollection = lScope.Get()
+                For Each lResult As ManagementObject In lResults
+                    Dim lProperty As PropertyData = (From q In lResult.Properties.Cast(Of PropertyData)()
+                                                     Where q.Name = "displayName"
+                                                     Select q).FirstOrDefault()
+                    lAllFirewalls.Add(lProperty.Value)
+                Next
+            End Using
             Return lAllFirewalls
         End Function
 

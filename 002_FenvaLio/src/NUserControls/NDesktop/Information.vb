@@ -65,15 +65,16 @@ Public Class Information
             ' loading.
             Me.mSetLabel(Me.wLblSystemInfoOsValue, "Loading..")
 
-            Dim vQuery As New ManagementObjectSearcher("SELECT * FROM Win32_OperatingSystem")
-            Dim vCollection As ManagementObjectCollection = vQuery.Get()
-            ' This check stops ElementAt(0) from failing on an empty result. The Catch reports the
-            ' failure instead.
-            If vCollection.Count = 0 Then Throw New Exception("No OS found")
+            Using vQuery As New ManagementObjectSearcher("SELECT * FROM Win32_OperatingSystem"),
+                  vCollection As ManagementObjectCollection = vQuery.Get()
+                ' This check stops ElementAt(0) from failing on an empty result. The Catch reports the
+                ' failure instead.
+                If vCollection.Count = 0 Then Throw New Exception("No OS found")
 
-            Dim vOs As String = CStr(vCollection.Cast(Of ManagementObject).ElementAt(0).GetPropertyValue("Caption"))
+                Dim vOs As String = CStr(vCollection.Cast(Of ManagementObject).ElementAt(0).GetPropertyValue("Caption"))
 
-            Me.mSetLabel(Me.wLblSystemInfoOsValue, vOs)
+                Me.mSetLabel(Me.wLblSystemInfoOsValue, vOs)
+            End Using
 
         Catch ex As Exception
             Me.mSetLabel(Me.wLblSystemInfoOsValue, "Failed")
@@ -99,16 +100,17 @@ Public Class Information
         Try
             Me.mSetLabel(Me.wLblSystemInfoProcessorValue, "Loading..")
 
-            Dim vQuery As New ManagementObjectSearcher("SELECT * FROM Win32_Processor")
-            Dim vCollection As ManagementObjectCollection = vQuery.Get()
-            If vCollection.Count = 0 Then Throw New Exception("No OS found")
+            Using vQuery As New ManagementObjectSearcher("SELECT * FROM Win32_Processor"),
+                  vCollection As ManagementObjectCollection = vQuery.Get()
+                If vCollection.Count = 0 Then Throw New Exception("No OS found")
 
-            Dim vObject As ManagementObject = vCollection.Cast(Of ManagementObject).ElementAt(0)
-            ' Only the first processor object is read. Example: 4 cores at 2592 MHz shows "4 x
-            ' 2592".
-            Dim vProcessor As String = vObject.GetPropertyValue("NumberOfCores") & " x " & vObject.GetPropertyValue("MaxClockSpeed")
+                Dim vObject As ManagementObject = vCollection.Cast(Of ManagementObject).ElementAt(0)
+                ' Only the first processor object is read. Example: 4 cores at 2592 MHz shows "4 x
+                ' 2592".
+                Dim vProcessor As String = vObject.GetPropertyValue("NumberOfCores") & " x " & vObject.GetPropertyValue("MaxClockSpeed")
 
-            Me.mSetLabel(Me.wLblSystemInfoProcessorValue, vProcessor)
+                Me.mSetLabel(Me.wLblSystemInfoProcessorValue, vProcessor)
+            End Using
 
         Catch ex As Exception
             Me.mSetLabel(Me.wLblSystemInfoProcessorValue, "Failed")
@@ -173,15 +175,17 @@ Public Class Information
 
             ' If the key is missing, OpenSubKey returns Nothing. The resulting exception is
             ' caught, and the label shows "Failed..".
-            Dim vNetVersionList() As String = Microsoft.Win32. _
+            Using vKey As Microsoft.Win32.RegistryKey = Microsoft.Win32. _
                 Registry.LocalMachine.OpenSubKey( _
-                    "SOFTWARE\Microsoft\NET Framework Setup\NDP").GetSubKeyNames()
+                    "SOFTWARE\Microsoft\NET Framework Setup\NDP")
+                Dim vNetVersionList() As String = vKey.GetSubKeyNames()
 
-            ' Only subkeys starting with a lowercase "v" are kept, e.g. "v3.5" and "v4". If none
-            ' match, the label shows an empty string.
-            vNetVersionList = (From iVersion As String In vNetVersionList Where iVersion.StartsWith("v") Select iVersion).ToArray
-            Dim vVersion As String = String.Join(",", vNetVersionList)
-            Me.mSetLabel(Me.wLblSystemInfoNetFrameworkValue, vVersion)
+                ' Only subkeys starting with a lowercase "v" are kept, e.g. "v3.5" and "v4". If none
+                ' match, the label shows an empty string.
+                vNetVersionList = (From iVersion As String In vNetVersionList Where iVersion.StartsWith("v") Select iVersion).ToArray
+                Dim vVersion As String = String.Join(",", vNetVersionList)
+                Me.mSetLabel(Me.wLblSystemInfoNetFrameworkValue, vVersion)
+            End Using
 
         Catch ex As Exception
             Me.mSetLabel(Me.wLblSystemInfoNetFrameworkValue, "Failed..")
