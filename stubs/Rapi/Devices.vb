@@ -109,7 +109,7 @@ Namespace System.Devices
   End Class
 
   ''' <summary>A key of the device registry: a [HKLM\...] section of device.ini; a key exists when it or a key beneath it is listed.</summary>
-  Public Class DeviceRegistryKey
+  Public Class DeviceRegistryKey : Implements IDisposable
 
     Private ReadOnly _sections As Dictionary(Of String, Dictionary(Of String, String))
     Private ReadOnly _name As String
@@ -142,6 +142,10 @@ Namespace System.Devices
     Public Function GetValueNames() As String()
       Return pValues.Keys.ToArray
     End Function
+
+    ''' <summary>Closes the key; a section of device.ini holds no handle.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 
   End Class
 

@@ -231,7 +231,9 @@ Namespace NLibrary.NControllers
       Try
         ' A missing Today key throws to keep the Windows CE default. Its presence marks Windows
         ' Mobile.
-        If (iDevice.DeviceRegistryLocalMachine.OpenSubKey("\Software\Microsoft\Today") Is Nothing) Then Throw New Exception("No 'today' found.")
+        Using lKey As DeviceRegistryKey = iDevice.DeviceRegistryLocalMachine.OpenSubKey("\Software\Microsoft\Today")
+          If (lKey Is Nothing) Then Throw New Exception("No 'today' found.")
+        End Using
         mGetDeviceOsType = ERemoteOS.WINDOWS_MOBILE
       Catch ex As Exception
       End Try
@@ -270,14 +272,16 @@ Namespace NLibrary.NControllers
       Try
         ' A missing key throws and leaves UNKNOWN. Values other than the three known names also
         ' stay UNKNOWN.
-        Select Case iDevice.DeviceRegistryLocalMachine.OpenSubKey("\Drivers\USB\FunctionDrivers").GetValue("DefaultClientDriver", "").ToString.ToLower
-          Case "serial_class"
-            mGetDeviceUSB = ERemoteUSB.SERIAL_CLASS
-          Case "rndis"
-            mGetDeviceUSB = ERemoteUSB.RNDIS
-          Case "mass_storage_class"
-            mGetDeviceUSB = ERemoteUSB.MASS_STORAGE_CLASS
-        End Select
+        Using lKey As DeviceRegistryKey = iDevice.DeviceRegistryLocalMachine.OpenSubKey("\Drivers\USB\FunctionDrivers")
+          Select Case lKey.GetValue("DefaultClientDriver", "").ToString.ToLower
+            Case "serial_class"
+              mGetDeviceUSB = ERemoteUSB.SERIAL_CLASS
+            Case "rndis"
+              mGetDeviceUSB = ERemoteUSB.RNDIS
+            Case "mass_storage_class"
+              mGetDeviceUSB = ERemoteUSB.MASS_STORAGE_CLASS
+          End Select
+        End Using
       Catch ex As Exception
       End Try
 
@@ -299,7 +303,9 @@ Namespace NLibrary.NControllers
       Try
         ' Returns the value names under the key, not their values. It is Nothing when the key is
         ' absent.
-        mGetDeviceFrameworkVersions = iDevice.DeviceRegistryLocalMachine.OpenSubKey("\SOFTWARE\Microsoft\.NETCompactFramework").GetValueNames
+        Using lKey As DeviceRegistryKey = iDevice.DeviceRegistryLocalMachine.OpenSubKey("\SOFTWARE\Microsoft\.NETCompactFramework")
+          mGetDeviceFrameworkVersions = lKey.GetValueNames
+        End Using
       Catch ex As Exception
       End Try
 
