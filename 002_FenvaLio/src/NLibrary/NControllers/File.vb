@@ -69,12 +69,7 @@ Namespace NLibrary.NControllers
                                 .Arguments = $"x -aoa {If(iPassword IsNot Nothing, mQuoteArgument($"-p{iPassword}"), "")} ""{iSource}"" -o""{iDestination}"""
                             }
             Dim fProcess = Diagnostics.Process.Start(fStartInfo)
-            ' Both streams are read to their end, so that a full pipe never blocks 7-Zip; a failure (exit
-            ' code not 0, e.g. a wrong password or a damaged archive) is thrown with 7-Zip's error text.
-            Dim fError = fProcess.StandardError.ReadToEndAsync()
-            fProcess.StandardOutput.ReadToEnd()
-            fProcess.WaitForExit()
-            If fProcess.ExitCode <> 0 Then Throw New Exception($"7-Zip failed with exit code {fProcess.ExitCode}: {fError.Result}")
+            mWaitFor7Zip(fProcess)
         End Sub
 
         Public Sub mCompress(iSource As String, iDestination As String, Optional iPassword As String = Nothing)
@@ -86,11 +81,18 @@ Namespace NLibrary.NControllers
                                 .Arguments = $"a -mx4 -t7z {If(iPassword IsNot Nothing, mQuoteArgument($"-p{iPassword}"), "")} ""{iDestination}"" ""{iSource}"""
                             }
             Dim fProcess = Diagnostics.Process.Start(fStartInfo)
-            ' As in mDecompress: both streams read to their end, a failure thrown.
-            Dim fError = fProcess.StandardError.ReadToEndAsync()
-            fProcess.StandardOutput.ReadToEnd()
-            fProcess.WaitForExit()
-            If fProcess.ExitCode <> 0 Then Throw New Exception($"7-Zip failed with exit code {fProcess.ExitCode}: {fError.Result}")
+            mWaitFor7Zip(fProcess)
+        End Sub
+
+        ''' <summary>
+        ''' Waits for 7-Zip. Both streams are read to their end, so that a full pipe never blocks it; a failure (exit
+        ''' code not 0, e.g. a wrong password or a damaged archive) is thrown with 7-Zip's error text.
+        ''' </summary>
+        Private Shared Sub mWaitFor7Zip(iProcess As Diagnostics.Process)
+            Dim fError = iProcess.StandardError.ReadToEndAsync()
+            iProcess.StandardOutput.ReadToEnd()
+            iProcess.WaitForExit()
+            If iProcess.ExitCode <> 0 Then Throw New Exception($"7-Zip failed with exit code {iProcess.ExitCode}: {fError.Result}")
         End Sub
 
         Private Shared Function mQuoteArgument(iValue As String) As String
