@@ -86,11 +86,11 @@ Public Class Ftp
         Dim result As Integer = 0
         Dim data As Byte() = mExecute(NEnums.EMethod.LIST, iFtpFile)
         If data IsNot Nothing Then
-            Dim tmp As String = Encoding.UTF8.GetString(data)
+            Dim listing As String = Encoding.UTF8.GetString(data)
             ' Reads the size from columns 31–39 of the LIST output, the same fixed layout
             ' mGetFiles parses. Non-numeric text there makes CType throw. Returns 0 when the
             ' listing fails.
-            result = CType(tmp.Substring(31, 9), Integer)
+            result = CType(listing.Substring(31, 9), Integer)
         End If
         Return result
     End Function
@@ -103,10 +103,10 @@ Public Class Ftp
         Dim result As New List(Of NModels.ListItem)
         Dim data As Byte() = mExecute(NEnums.EMethod.LIST, iFolder)
         If data IsNot Nothing Then
-            Dim tmp As String = Encoding.UTF8.GetString(data)
+            Dim listing As String = Encoding.UTF8.GetString(data)
             ' Lines are split on LF, and any CR is stripped below, so both LF and CRLF listings
             ' parse.
-            For Each line As String In tmp.Split(CChar(vbLf))
+            For Each line As String In listing.Split(CChar(vbLf))
                 line = line.Replace(vbLf, "")
                 line = line.Replace(vbCr, "")
                 line = line.Trim
@@ -130,8 +130,7 @@ Public Class Ftp
                     If line.Substring(17, 2) = "PM" AndAlso hour < 12 Then hour += 12
                     If line.Substring(17, 2) = "AM" AndAlso hour = 12 Then hour = 0
                     Dim minute As Integer = CType(line.Substring(15, 2), Integer)
-                    Dim second As Integer = 0
-                    itm.pDateTime = New DateTime(year, month, day, hour, minute, second)
+                    itm.pDateTime = New DateTime(year, month, day, hour, minute, 0)
                     ' Recursion lists pPath (folder plus name), so subfolder items follow their
                     ' parent in one flat list.
                     If iIncludeSub = True AndAlso itm.pType = NEnums.EListItemType.FOLDER Then
@@ -163,10 +162,8 @@ Public Class Ftp
     ''' </summary>
     ''' <param name="iFtpFile">Ftp download file path</param>
     Public Function mDownload(iFtpFile As String) As Byte()
-        Dim data As Byte() = Nothing
         ' Returns Nothing when the download failed. The reason is in pLastException.
-        data = mExecute(NEnums.EMethod.DOWNLOAD, iFtpFile)
-        Return data
+        Return mExecute(NEnums.EMethod.DOWNLOAD, iFtpFile)
     End Function
     ''' <summary>
     ''' Method for upload a file into a ftp server
@@ -195,7 +192,6 @@ Public Class Ftp
     Public Function mUpload(iFtpFile As String, iLocalFile As Byte()) As Boolean
         Dim result As Boolean = False
         Dim data As Byte() = mExecute(NEnums.EMethod.UPLOAD, iFtpFile, iLocalFile)
-        Dim text As String = If(data IsNot Nothing, Encoding.UTF8.GetString(data), String.Empty)
         ' mExecute returns Nothing on any failure, so a non-Nothing result means the STOR
         ' completed.
         If data IsNot Nothing Then result = True
@@ -215,36 +211,36 @@ Public Class Ftp
             ftpRequest.ContentLength = iStream.Length
             Using requestStream As Stream = ftpRequest.GetRequestStream
                 Dim buffer As Byte()
-                Dim totalWritten As Integer = 0
+                Dim percentage As Integer = 0
                 ' Gives bytes per percent, e.g. 250,000 bytes gives 2,500. A zero-length stream
                 ' gives 0.
-                Dim totalSteps As Integer = CInt(1 / (100 / iStream.Length))
-                Dim totalStep As Integer = totalSteps
+                Dim bytesPerPercent As Integer = CInt(1 / (100 / iStream.Length))
+                Dim nextStep As Integer = bytesPerPercent
                 Dim speedCounters As New Dictionary(Of String, Integer)
-                Dim speedTmp As Integer = 0
+                Dim speed As Integer = 0
                 RaiseEvent eUploadStateChange(0, 0, url, False)
                 ReDim buffer(1024)
                 Dim read As Integer = iStream.Read(buffer, 0, 1024)
                 Dim totalRead As Long = 0
                 While read > 0
                     ' One bucket a second, as in mExecute: the speed is the average of the finished seconds.
-                    Dim fileID As String = String.Format("{0:yyyyMMddHHmmss}", Date.Now)
-                    If speedCounters.ContainsKey(fileID) = False Then speedCounters.Add(fileID, 0)
+                    Dim secondKey As String = String.Format("{0:yyyyMMddHHmmss}", Date.Now)
+                    If speedCounters.ContainsKey(secondKey) = False Then speedCounters.Add(secondKey, 0)
                     requestStream.Write(buffer, 0, read)
-                    speedCounters(fileID) += 1
-                    If totalRead >= totalStep Then
-                        totalStep += totalSteps
-                        totalWritten += 1
-                        Dim currentSpeed As Integer() = (From pair As KeyValuePair(Of String, Integer) In speedCounters Where pair.Key <> fileID Select pair.Value).ToArray
-                        If currentSpeed.Length > 0 Then speedTmp = CInt(currentSpeed.Average)
-                        RaiseEvent eUploadStateChange(totalWritten, speedTmp, url, False)
+                    speedCounters(secondKey) += 1
+                    If totalRead >= nextStep Then
+                        nextStep += bytesPerPercent
+                        percentage += 1
+                        Dim currentSpeed As Integer() = (From pair As KeyValuePair(Of String, Integer) In speedCounters Where pair.Key <> secondKey Select pair.Value).ToArray
+                        If currentSpeed.Length > 0 Then speed = CInt(currentSpeed.Average)
+                        RaiseEvent eUploadStateChange(percentage, speed, url, False)
                     End If
                     read = iStream.Read(buffer, 0, 1024)
                     totalRead += read
                 End While
                 ' The final event always reports 100 and ready, whatever intermediate events were
                 ' raised.
-                RaiseEvent eUploadStateChange(100, speedTmp, url, True)
+                RaiseEvent eUploadStateChange(100, speed, url, True)
             End Using
             result = True
         Catch ex As System.Net.WebException When TypeOf ex.Response Is FtpWebResponse AndAlso CType(ex.Response, FtpWebResponse).StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable
@@ -384,7 +380,7 @@ Public Class Ftp
             Dim url As String = mGetUrl(iPath)
             Dim fileLength As Integer = 0
             ' The size is fetched by a separate LIST before the transfer, only to scale progress.
-            ' If it returns 0, totalSteps becomes 0 and only the 0 and 100 events are raised.
+            ' If it returns 0, bytesPerPercent becomes 0 and only the 0 and 100 events are raised.
             If iMethod = NEnums.EMethod.DOWNLOAD Then fileLength = mGetSize(iPath)
             Dim ftpRequest As FtpWebRequest = mGetFtpRequest(iMethod, url)
             If iMethod = NEnums.EMethod.UPLOAD Then ftpRequest.ContentLength = iBytes.Length
@@ -394,33 +390,33 @@ Public Class Ftp
             If iBytes IsNot Nothing Then
                 'Upload
                 Using requestStream As Stream = ftpRequest.GetRequestStream
-                    Dim index As Integer = 0
+                    Dim percentage As Integer = 0
                     ' This is bytes per percent: 1/(100/L) = L/100. For example, 250,000 bytes
                     ' gives 2,500, so an event fires at bytes 2,500, 5,000 and so on.
-                    Dim totalSteps As Integer = CInt(1 / (100 / iBytes.Length))
-                    Dim totalStep As Integer = totalSteps
+                    Dim bytesPerPercent As Integer = CInt(1 / (100 / iBytes.Length))
+                    Dim nextStep As Integer = bytesPerPercent
                     Dim speedCounters As New Dictionary(Of String, Integer)
-                    Dim speedTmp As Integer = 0
+                    Dim speed As Integer = 0
                     If iMethod = NEnums.EMethod.UPLOAD Then RaiseEvent eUploadStateChange(0, 0, url, False)
                     For i As Integer = 0 To iBytes.Length - 1
                         ' Counts are kept in one-second buckets keyed by the timestamp. Speed is
                         ' the average of the finished seconds, leaving out the current partial
                         ' one. The counts are bytes, so the value is bytes per second.
-                        Dim fileID As String = String.Format("{0:yyyyMMddHHmmss}", Date.Now)
-                        If speedCounters.ContainsKey(fileID) = False Then speedCounters.Add(fileID, 0)
+                        Dim secondKey As String = String.Format("{0:yyyyMMddHHmmss}", Date.Now)
+                        If speedCounters.ContainsKey(secondKey) = False Then speedCounters.Add(secondKey, 0)
                         requestStream.WriteByte(iBytes(i))
-                        speedCounters(fileID) += 1
+                        speedCounters(secondKey) += 1
                         ' The test is for equality, so each step fires exactly once as the index
                         ' passes it.
-                        If totalStep = i Then
-                            totalStep += totalSteps
-                            index += 1
-                            Dim currentSpeed As Integer() = (From pair As KeyValuePair(Of String, Integer) In speedCounters Where pair.Key <> fileID Select pair.Value).ToArray
-                            If currentSpeed.Length > 0 Then speedTmp = CInt(currentSpeed.Average)
-                            If iMethod = NEnums.EMethod.UPLOAD Then RaiseEvent eUploadStateChange(index, speedTmp, url, False)
+                        If nextStep = i Then
+                            nextStep += bytesPerPercent
+                            percentage += 1
+                            Dim currentSpeed As Integer() = (From pair As KeyValuePair(Of String, Integer) In speedCounters Where pair.Key <> secondKey Select pair.Value).ToArray
+                            If currentSpeed.Length > 0 Then speed = CInt(currentSpeed.Average)
+                            If iMethod = NEnums.EMethod.UPLOAD Then RaiseEvent eUploadStateChange(percentage, speed, url, False)
                         End If
                     Next
-                    If iMethod = NEnums.EMethod.UPLOAD Then RaiseEvent eUploadStateChange(100, speedTmp, url, True)
+                    If iMethod = NEnums.EMethod.UPLOAD Then RaiseEvent eUploadStateChange(100, speed, url, True)
                 End Using
             End If
             'Download
@@ -432,30 +428,30 @@ Public Class Ftp
                 End If
                 Using stream As Stream = response.GetResponseStream
                     Dim temp As New List(Of Byte)
-                    Dim readBytes As Integer = 0
-                    Dim totalSteps As Integer = CInt(1 / (100 / fileLength))
-                    Dim totalStep As Integer = totalSteps
+                    Dim percentage As Integer = 0
+                    Dim bytesPerPercent As Integer = CInt(1 / (100 / fileLength))
+                    Dim nextStep As Integer = bytesPerPercent
                     Dim speedCounters As New Dictionary(Of String, Integer)
-                    Dim speedTmp As Integer = 0
+                    Dim speed As Integer = 0
                     If iMethod = NEnums.EMethod.DOWNLOAD Then RaiseEvent eDownloadStateChange(0, 0, url, False)
                     While True
-                        Dim fileID As String = String.Format("{0:yyyyMMddHHmmss}", Date.Now)
-                        If speedCounters.ContainsKey(fileID) = False Then speedCounters.Add(fileID, 0)
+                        Dim secondKey As String = String.Format("{0:yyyyMMddHHmmss}", Date.Now)
+                        If speedCounters.ContainsKey(secondKey) = False Then speedCounters.Add(secondKey, 0)
                         ' The transfer reads and stores one byte at a time. The whole file is held
                         ' in memory before it is returned.
                         Dim i As Integer = stream.ReadByte
                         If i = -1 Then Exit While
-                        speedCounters(fileID) += 1
+                        speedCounters(secondKey) += 1
                         temp.Add(CType(i, Byte))
-                        If totalStep = temp.Count Then
-                            totalStep += totalSteps
-                            readBytes += 1
-                            Dim currentSpeed As Integer() = (From pair As KeyValuePair(Of String, Integer) In speedCounters Where pair.Key <> fileID Select pair.Value).ToArray
-                            If currentSpeed.Length > 0 Then speedTmp = CInt(currentSpeed.Average)
-                            If iMethod = NEnums.EMethod.DOWNLOAD Then RaiseEvent eDownloadStateChange(readBytes, speedTmp, url, False)
+                        If nextStep = temp.Count Then
+                            nextStep += bytesPerPercent
+                            percentage += 1
+                            Dim currentSpeed As Integer() = (From pair As KeyValuePair(Of String, Integer) In speedCounters Where pair.Key <> secondKey Select pair.Value).ToArray
+                            If currentSpeed.Length > 0 Then speed = CInt(currentSpeed.Average)
+                            If iMethod = NEnums.EMethod.DOWNLOAD Then RaiseEvent eDownloadStateChange(percentage, speed, url, False)
                         End If
                     End While
-                    If iMethod = NEnums.EMethod.DOWNLOAD Then RaiseEvent eDownloadStateChange(100, speedTmp, url, True)
+                    If iMethod = NEnums.EMethod.DOWNLOAD Then RaiseEvent eDownloadStateChange(100, speed, url, True)
                     result = temp.ToArray
                 End Using
             End Using
