@@ -46,7 +46,7 @@ Public Class Support
 
   Private _updateCheck As Thread
   Private _updateStarterYN As Boolean
-  Private _updateAppliationYN As Boolean
+  Private _updateApplicationYN As Boolean
 
   Private _fixRegistry As Boolean
 
@@ -188,11 +188,10 @@ Public Class Support
 
   Public Sub mRefreshUpdate()
     If InvokeRequired Then
-      Dim lDelegate As MethodInvoker = New MethodInvoker(AddressOf mRefreshUpdate)
-      Invoke(lDelegate)
+      Invoke(New MethodInvoker(AddressOf mRefreshUpdate))
     Else
       Dim lColor As Color
-      If _updateStarterYN OrElse _updateAppliationYN Then
+      If _updateStarterYN OrElse _updateApplicationYN Then
         lColor = Color.Blue
       Else
         lColor = Color.Gray
@@ -476,7 +475,7 @@ Public Class Support
 
   Private Sub mUpdateVersion()
     _updateStarterYN = False
-    _updateAppliationYN = False
+    _updateApplicationYN = False
 
     mRefreshUpdate()
 
@@ -514,7 +513,7 @@ Public Class Support
         lVersionOld = IO.File.ReadAllText(loMd5Full)
       End If
       If Not String.Equals(lVersionNew, lVersionOld) Then
-        _updateAppliationYN = True
+        _updateApplicationYN = True
       End If
     Catch lException As Exception
       Log.mWrite(PC.EState.Failure, lException)
@@ -535,11 +534,8 @@ Public Class Support
   End Function
 
   Private Function mIsCleanupRequired() As Boolean
-    Dim lCount As Integer = 0
-
     Dim lCleanup As New Cleanup(Me)
-    Return lCount <> 0 OrElse
-           lCleanup.mCleanupSupport(True) OrElse
+    Return lCleanup.mCleanupSupport(True) OrElse
            lCleanup.mCleanupDownload(True) OrElse
            lCleanup.mCleanupUpdate(True) OrElse
            lCleanup.mCleanupFont(True)

@@ -88,7 +88,7 @@ Namespace NLibrary.NControllers
                 'Looping through all profiles is not required, instead we add it globally on the current profile.
                 'Furthermore, looping through all profiles also messes with Disable in 'Windows Security => Firewall'
                 'because it hides it from Windows Security. Adding it to each profile will show up correctly.
-                Dim targetPort = CType(mGetInstance("INetOpenPort"), INetFwOpenPort)
+                Dim targetPort = CType(mGetInstance("INetFwOpenPort"), INetFwOpenPort)
                 targetPort.Port = iPortNumber
                 targetPort.Name = iPortName
                 targetPort.Enabled = True
@@ -126,9 +126,9 @@ Namespace NLibrary.NControllers
             Select Case iType
                 Case "INetFwMgr"
                     fResult = CreateObject("HNetCfg.FwMgr")
-                Case "INetAuthApp"
+                Case "INetFwAuthorizedApplication"
                     fResult = CreateObject("HNetCfg.FwAuthorizedApplication")
-                Case "INetOpenPort"
+                Case "INetFwOpenPort"
                     fResult = CreateObject("HNetCfg.FWOpenPort")
             End Select
 

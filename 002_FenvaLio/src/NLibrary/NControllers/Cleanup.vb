@@ -17,7 +17,7 @@ Namespace NLibrary.NControllers
       Try
 
         Dim mFolder As New Folder(pForm)
-        Dim mApplication As String = mFolder.mGetBright
+        Dim mBright As String = mFolder.mGetBright
         Dim mDirectory As String = mFolder.mGetSupport
 
         Dim mInfoFolder As New DirectoryInfo(mDirectory)
@@ -27,7 +27,7 @@ Namespace NLibrary.NControllers
 
         ' Leaves the folder untouched unless BRIGHT-Support.exe sits in it, matched without regard
         ' to case.
-        If Not (mFiles.Where(Function(mFile) String.Equals(mFile.Name, "BRIGHT-Support.exe", StringComparison.InvariantCultureIgnoreCase)).Select(Function(mFile) mFile).Any) Then Exit Function
+        If Not (mFiles.Where(Function(mFile) String.Equals(mFile.Name, "BRIGHT-Support.exe", StringComparison.InvariantCultureIgnoreCase)).Any) Then Exit Function
 
         Dim mWhiteListFile As IList(Of String) = New List(Of String)
         mWhiteListFile.Add("bright-support.exe")
@@ -65,8 +65,8 @@ Namespace NLibrary.NControllers
               Dim mArchive As String = mFolder.mGetArchive
               ' Each run archives into a fresh folder stamped to the second, followed by " -
               ' BRIGHT-Support".
-              Dim mTime As String = String.Format("{0:yyyyMMdd-HHmmss} - BRIGHT-Support", Date.Now)
-              Dim mPath As String = IO.Path.Combine(mArchive, mTime)
+              Dim mArchiveName As String = String.Format("{0:yyyyMMdd-HHmmss} - BRIGHT-Support", Date.Now)
+              Dim mPath As String = IO.Path.Combine(mArchive, mArchiveName)
 
               ' Files go before folders. An exception midway leaves earlier items moved and
               ' returns False.
@@ -94,12 +94,12 @@ Namespace NLibrary.NControllers
 
       Try
         Dim mFolder As New Folder(pForm)
-        Dim mApplication As String = mFolder.mGetBright
+        Dim mBright As String = mFolder.mGetBright
 
         ' Or rather than OrElse, so both spellings are checked and, when archiving, the user is
         ' prompted for each.
-        mCleanupDownload = mCleanupDownload Or mCleanup(IO.Path.Combine(mApplication, "BRIGHT-Download"), iCheckOnly)
-        mCleanupDownload = mCleanupDownload Or mCleanup(IO.Path.Combine(mApplication, "BRIGHT-Downloads"), iCheckOnly)
+        mCleanupDownload = mCleanupDownload Or mCleanup(IO.Path.Combine(mBright, "BRIGHT-Download"), iCheckOnly)
+        mCleanupDownload = mCleanupDownload Or mCleanup(IO.Path.Combine(mBright, "BRIGHT-Downloads"), iCheckOnly)
       Catch ex As Exception
       End Try
 
@@ -110,9 +110,9 @@ Namespace NLibrary.NControllers
 
       Try
         Dim mFolder As New Folder(pForm)
-        Dim mApplication As String = mFolder.mGetBright
+        Dim mBright As String = mFolder.mGetBright
 
-        mCleanupUpdate = mCleanupUpdate Or mCleanup(IO.Path.Combine(mApplication, "BRIGHT-Update"), iCheckOnly)
+        mCleanupUpdate = mCleanupUpdate Or mCleanup(IO.Path.Combine(mBright, "BRIGHT-Update"), iCheckOnly)
       Catch ex As Exception
       End Try
 
@@ -123,10 +123,10 @@ Namespace NLibrary.NControllers
 
       Try
         Dim mFolder As New Folder(pForm)
-        Dim mApplication As String = mFolder.mGetBright
+        Dim mBright As String = mFolder.mGetBright
 
-        mCleanupFont = mCleanupFont Or mCleanup(IO.Path.Combine(mApplication, "BRIGHT-Font"), iCheckOnly)
-        mCleanupFont = mCleanupFont Or mCleanup(IO.Path.Combine(mApplication, "BRIGHT-Fonts"), iCheckOnly)
+        mCleanupFont = mCleanupFont Or mCleanup(IO.Path.Combine(mBright, "BRIGHT-Font"), iCheckOnly)
+        mCleanupFont = mCleanupFont Or mCleanup(IO.Path.Combine(mBright, "BRIGHT-Fonts"), iCheckOnly)
 
       Catch ex As Exception
       End Try
@@ -148,8 +148,8 @@ Namespace NLibrary.NControllers
             Dim mInfoDirectory As New DirectoryInfo(iFolder)
 
             Dim mArchive As String = mFolder.mGetArchive
-            Dim mTime As String = String.Format("{0:yyyyMMdd-HHmmss} - {1}", Date.Now, mInfoDirectory.Name)
-            Dim mPath As String = IO.Path.Combine(mArchive, mTime)
+            Dim mArchiveName As String = String.Format("{0:yyyyMMdd-HHmmss} - {1}", Date.Now, mInfoDirectory.Name)
+            Dim mPath As String = IO.Path.Combine(mArchive, mArchiveName)
 
             ' Passing iFolder as the base puts its contents directly under the stamped folder,
             ' without repeating its name.

@@ -53,8 +53,8 @@ Namespace NLibrary.NControllers
                 System.IO.Directory.CreateDirectory(fFolderParent)
             End If
 
-            Dim fEntity As New Support(pForm)
-            Dim fState = fEntity.mGetService().mDownloadFile(iPathLocal, iPathOnline, 5 * 1024 * 1024, AddressOf hDownloadFileCallback)
+            Dim fSupport As New Support(pForm)
+            Dim fState = fSupport.mGetService().mDownloadFile(iPathLocal, iPathOnline, 5 * 1024 * 1024, AddressOf hDownloadFileCallback)
             If {BRIGHT_Framework_Lib_Services.NServices.NBSSupport.NEnums.EDownloadState.SKIPPED, BRIGHT_Framework_Lib_Services.NServices.NBSSupport.NEnums.EDownloadState.SUCCESS}.Contains(fState) = False Then
                 Throw New Exception($"Invalid download state '{fState.ToString()}'.")
             End If

@@ -26,7 +26,6 @@ Namespace NLibrary.NControllers
             '1. Copy file to 'Windows/Fonts'-directory.
             '2. Add entry to Windows-Registry.
 
-            Dim fPathSource = iFile
             Dim fFilename = IO.Path.GetFileName(iFile)
             Dim fPathDestination = IO.Path.Combine(IO.Path.Combine(Environment.GetEnvironmentVariable("SystemRoot"), "Fonts"), fFilename)
 
@@ -35,13 +34,13 @@ Namespace NLibrary.NControllers
                 Exit Sub
             End If
 
-            IO.File.Copy(fPathSource, fPathDestination, True)
+            IO.File.Copy(iFile, fPathDestination, True)
 
             Using PFC As New PrivateFontCollection()
                 PFC.AddFontFile(iFile)
                 Dim fFontFamily = PFC.Families(0)
-                Using l_oRegKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts")
-                    l_oRegKey.SetValue(fFontFamily.Name, IO.Path.GetFileName(iFile))
+                Using fKey As RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts")
+                    fKey.SetValue(fFontFamily.Name, IO.Path.GetFileName(iFile))
                 End Using
             End Using
         End Sub
@@ -57,18 +56,18 @@ Namespace NLibrary.NControllers
         End Sub
 
         Public Sub mAddC(iFile As String)
-            Dim fToolPath As New Tool(pForm)
-            Dim fTool As String = Nothing
+            Dim fTool As New Tool(pForm)
+            Dim fToolPath As String = Nothing
             If Me.mIs64Bit() Then
-                fTool = fToolPath.mGetPath(NLibrary.NEnums.ETool.DESKTOP_FONTREG_X64)
+                fToolPath = fTool.mGetPath(NLibrary.NEnums.ETool.DESKTOP_FONTREG_X64)
             Else
-                fTool = fToolPath.mGetPath(NLibrary.NEnums.ETool.DESKTOP_FONTREG_X86)
+                fToolPath = fTool.mGetPath(NLibrary.NEnums.ETool.DESKTOP_FONTREG_X86)
             End If
 
             Dim fProcess = Diagnostics.Process.Start(New ProcessStartInfo(
                 ) With {
                     .WorkingDirectory = IO.Path.GetDirectoryName(iFile),
-                    .FileName = fTool,
+                    .FileName = fToolPath,
                     .Arguments = $"/copy ""{iFile}""",
                     .UseShellExecute = True,
                     .CreateNoWindow = True,
@@ -79,7 +78,7 @@ Namespace NLibrary.NControllers
             fProcess.WaitForExit()
 
             If fProcess.ExitCode <> 0 Then
-                Throw New Exception($"Failed with exit code {CType(fProcess.ExitCode, String)}.")
+                Throw New Exception($"Failed with exit code {fProcess.ExitCode}.")
             End If
         End Sub
 
@@ -92,8 +91,7 @@ Namespace NLibrary.NControllers
         End Sub
 
         Private Function mIs64Bit() As Boolean
-            Dim fOS As New OS(pForm)
-            Return fOS.mIs64Bit()
+            Return New OS(pForm).mIs64Bit()
         End Function
 #End Region
     End Class

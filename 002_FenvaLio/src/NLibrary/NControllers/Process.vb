@@ -38,8 +38,8 @@ Namespace NLibrary.NControllers
         ' returned; a process that ended after it was listed is left out.
         Try
             Dim vManagementClass As ManagementClass = New ManagementClass("Win32_Process")
-            For Each vManagmentObject As ManagementObject In vManagementClass.GetInstances()
-                Dim vName As String = CStr(vManagmentObject.GetPropertyValue("Name"))
+            For Each vManagementObject As ManagementObject In vManagementClass.GetInstances()
+                Dim vName As String = CStr(vManagementObject.GetPropertyValue("Name"))
 
                 If iSearchName IsNot Nothing Then
                     ' The match is a case-insensitive substring, so "note" finds "notepad.exe";
@@ -51,17 +51,17 @@ Namespace NLibrary.NControllers
 
                 Dim vSystemProcess As System.Diagnostics.Process
                 Try
-                    vSystemProcess = System.Diagnostics.Process.GetProcessById(CInt(vManagmentObject.GetPropertyValue("ProcessId")))
+                    vSystemProcess = System.Diagnostics.Process.GetProcessById(CInt(vManagementObject.GetPropertyValue("ProcessId")))
                 Catch vException As ArgumentException
                     Continue For
                 End Try
                 Dim vProcess As New NModels.Process With {
                     .pSystem = vSystemProcess,
-                    .pId = CUInt(vManagmentObject.GetPropertyValue("ProcessId")),
-                    .pName = CStr(vManagmentObject.GetPropertyValue("Name")),
-                    .pPath = CStr(vManagmentObject.GetPropertyValue("ExecutablePath")),
-                    .pCommandLine = CStr(vManagmentObject.GetPropertyValue("CommandLine")),
-                    .pUser = mGetUser(vManagmentObject)
+                    .pId = CUInt(vManagementObject.GetPropertyValue("ProcessId")),
+                    .pName = CStr(vManagementObject.GetPropertyValue("Name")),
+                    .pPath = CStr(vManagementObject.GetPropertyValue("ExecutablePath")),
+                    .pCommandLine = CStr(vManagementObject.GetPropertyValue("CommandLine")),
+                    .pUser = mGetUser(vManagementObject)
                 }
 
                 vResult.Add(vProcess)
@@ -203,9 +203,8 @@ Namespace NLibrary.NControllers
             ' Without a stored window handle, this looks for a window titled with the process
             ' handle written as decimal text; a null class name matches any class.
             If vHandleWindow = IntPtr.Zero Then
-                Dim vNulString As String = Nothing
                 Dim vHandleProcess As String = CStr(CType(iProcess.pHandleProcess, Integer))
-                vHandleWindow = FindWindow(vNulString, vHandleProcess)
+                vHandleWindow = FindWindow(Nothing, vHandleProcess)
             End If
 
             SetForegroundWindow(vHandleWindow)
@@ -222,8 +221,8 @@ Namespace NLibrary.NControllers
             Dim vManagementObjectSearcher As ManagementObjectSearcher = New ManagementObjectSearcher(vQuery)
             ' Nothing here means the process has already exited; the next call then fails, logs,
             ' and yields an empty User.
-            Dim vManagmentObject As ManagementObject = CType(vManagementObjectSearcher.Get().Cast(Of Object)().Select(Function(p) p).FirstOrDefault(), ManagementObject)
-            vResult = mGetUser(vManagmentObject)
+            Dim vManagementObject As ManagementObject = CType(vManagementObjectSearcher.Get().Cast(Of Object)().FirstOrDefault(), ManagementObject)
+            vResult = mGetUser(vManagementObject)
         Catch vException As Exception
             Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, vException)
         End Try

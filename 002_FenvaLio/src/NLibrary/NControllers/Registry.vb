@@ -40,7 +40,7 @@ Namespace NLibrary.NControllers
                 ' reports identities as NTAccount, and the match compares those names.
                 Dim lSecurityId As New SecurityIdentifier(WellKnownSidType.WorldSid,
                                                           Nothing)
-                Dim lCurrentUser As NTAccount = lSecurityId.Translate(GetType(NTAccount))
+                Dim lEveryone As NTAccount = lSecurityId.Translate(GetType(NTAccount))
                 Dim lRegistryRoot As RegistryKey = Nothing
                 ' The first hive whose Name equals the root text wins. With no match lRegistryRoot
                 ' stays Nothing, the open below throws, and the result stays Failed.
@@ -88,17 +88,17 @@ Namespace NLibrary.NControllers
                                                         ' All five properties must match; a rule for
                                                         ' Everyone with other rights or flags does not
                                                         ' count, and a further rule is added beside it.
-                                                        Return q.IdentityReference.Value = lCurrentUser.ToString() AndAlso
+                                                        Return q.IdentityReference.Value = lEveryone.ToString() AndAlso
                                                                 q.RegistryRights = RegistryRights.FullControl AndAlso
                                                                 q.InheritanceFlags =
                                                                     (InheritanceFlags.ContainerInherit Or InheritanceFlags.ObjectInherit) AndAlso
                                                                 q.PropagationFlags = PropagationFlags.None AndAlso
                                                                 q.AccessControlType = AccessControlType.Allow
                                                     End Function)
-                    Dim lRule As RegistryAccessRule = lExistingRules.Select(Function(q) q).FirstOrDefault()
+                    Dim lRule As RegistryAccessRule = lExistingRules.FirstOrDefault()
                     If (lRule Is Nothing) Then
                         lRule =
-                            New RegistryAccessRule(lCurrentUser.ToString(),
+                            New RegistryAccessRule(lEveryone.ToString(),
                                                    RegistryRights.FullControl,
                                                    InheritanceFlags.ContainerInherit Or InheritanceFlags.ObjectInherit,
                                                    PropagationFlags.None,
@@ -133,7 +133,7 @@ Namespace NLibrary.NControllers
                     Dim lArgumentKey As String = String.Join("\", lRegistryParts.Skip(1).ToArray)
                     Dim lSecurityId As New SecurityIdentifier(WellKnownSidType.WorldSid,
                                                               Nothing)
-                    Dim lCurrentUser As NTAccount = lSecurityId.Translate(GetType(NTAccount))
+                    Dim lEveryone As NTAccount = lSecurityId.Translate(GetType(NTAccount))
                     Dim lRegistryRoot As RegistryKey = Nothing
                     ' need to installed via installer with adminstrator rights therefore local machine
                     lRegistryRoot = Microsoft.Win32.Registry.LocalMachine
@@ -160,17 +160,17 @@ Namespace NLibrary.NControllers
                                                GetType(NTAccount)).
                                                 Cast(Of RegistryAccessRule)().
                                                 Where(Function(q)
-                                                          Return q.IdentityReference.Value = lCurrentUser.ToString() AndAlso
+                                                          Return q.IdentityReference.Value = lEveryone.ToString() AndAlso
                                                                   q.RegistryRights = RegistryRights.FullControl AndAlso
                                                                   q.InheritanceFlags =
                                                                       (InheritanceFlags.ContainerInherit Or InheritanceFlags.ObjectInherit) AndAlso
                                                                   q.PropagationFlags = PropagationFlags.None AndAlso
                                                                   q.AccessControlType = AccessControlType.Allow
                                                         End Function)
-                        Dim lRule As RegistryAccessRule = lExistingRules.Select(Function(q) q).FirstOrDefault()
+                        Dim lRule As RegistryAccessRule = lExistingRules.FirstOrDefault()
                         If (lRule Is Nothing) Then
                             lRule =
-                                New RegistryAccessRule(lCurrentUser.ToString(),
+                                New RegistryAccessRule(lEveryone.ToString(),
                                                        RegistryRights.FullControl,
                                                        InheritanceFlags.ContainerInherit Or InheritanceFlags.ObjectInherit,
                                                        PropagationFlags.None,

@@ -51,7 +51,7 @@ Namespace NLibrary.NControllers
         Public Function mGetAllAntivirus() As IList(Of String)
             ' Same namespace choice and error behaviour as mGetAllFirewall, but queries
             ' AntiVirusProduct.
-            Dim lAllFirewalls As IList(Of String) = New List(Of String)
+            Dim lAllAntivirus As IList(Of String) = New List(Of String)
             Using lScope As New ManagementObjectSearcher("root\SecurityCenter" &
                                                        IIf(My.Computer.Info.OSFullName.Contains("XP"),
                                                            "",
@@ -62,20 +62,20 @@ Namespace NLibrary.NControllers
                     Dim lProperty As PropertyData = (From q In lResult.Properties.Cast(Of PropertyData)()
                                                      Where q.Name = "displayName"
                                                      Select q).FirstOrDefault()
-                    lAllFirewalls.Add(lProperty.Value)
+                    lAllAntivirus.Add(lProperty.Value)
                 Next
             End Using
-            Return lAllFirewalls
+            Return lAllAntivirus
         End Function
 
         ''' <summary>
         '''     Gets the name of all anti-spyware products.
         ''' </summary>
         ''' <returns>All anti-spyware products.</returns>
-        Public Function mGetAllAnitySpyware() As IList(Of String)
+        Public Function mGetAllAntiSpyware() As IList(Of String)
             ' Same namespace choice and error behaviour as mGetAllFirewall, but queries
             ' AntiSpywareProduct.
-            Dim lAllFirewalls As IList(Of String) = New List(Of String)
+            Dim lAllAntiSpyware As IList(Of String) = New List(Of String)
             Using lScope As New ManagementObjectSearcher("root\SecurityCenter" &
                                                        IIf(My.Computer.Info.OSFullName.Contains("XP"),
                                                            "",
@@ -86,10 +86,10 @@ Namespace NLibrary.NControllers
                     Dim lProperty As PropertyData = (From q In lResult.Properties.Cast(Of PropertyData)()
                                                      Where q.Name = "displayName"
                                                      Select q).FirstOrDefault()
-                    lAllFirewalls.Add(lProperty.Value)
+                    lAllAntiSpyware.Add(lProperty.Value)
                 Next
             End Using
-            Return lAllFirewalls
+            Return lAllAntiSpyware
         End Function
 
 #End Region

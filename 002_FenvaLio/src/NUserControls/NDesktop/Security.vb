@@ -79,10 +79,10 @@ Public Class Security
             mSetPanel(wPnlSystemSecurityAntivirusValue, New Label With {
                 .Text = "Loading.."
             })
-            Dim lAllFirewall As IList(Of String) = _controllerSecurity.mGetAllAntivirus
-            lAllFirewall = (From lFirewall In lAllFirewall Order By lFirewall Select lFirewall).ToList
+            Dim lAllAntivirus As IList(Of String) = _controllerSecurity.mGetAllAntivirus
+            lAllAntivirus = (From lAntivirus In lAllAntivirus Order By lAntivirus Select lAntivirus).ToList
             Dim lControls As IList(Of Control) = New List(Of Control)
-            For Each lAntivirus As String In lAllFirewall.Reverse
+            For Each lAntivirus As String In lAllAntivirus.Reverse
                 If (Not String.IsNullOrEmpty(lAntivirus)) Then
                     Dim lControl As New Label
                     lControl.Height = 15
@@ -106,10 +106,10 @@ Public Class Security
             mSetPanel(wPnlSystemSecurityAntispywareValue, New Label With {
                 .Text = "Loading.."
             })
-            Dim lAllFirewall As IList(Of String) = _controllerSecurity.mGetAllAnitySpyware
-            lAllFirewall = (From lFirewall In lAllFirewall Order By lFirewall Select lFirewall).ToList
+            Dim lAllAntispyware As IList(Of String) = _controllerSecurity.mGetAllAntiSpyware
+            lAllAntispyware = (From lAntispyware In lAllAntispyware Order By lAntispyware Select lAntispyware).ToList
             Dim lControls As IList(Of Control) = New List(Of Control)
-            For Each lAntispyware As String In lAllFirewall.Reverse
+            For Each lAntispyware As String In lAllAntispyware.Reverse
                 If (Not String.IsNullOrEmpty(lAntispyware)) Then
                     Dim lControl As New Label
                     lControl.Height = 15
