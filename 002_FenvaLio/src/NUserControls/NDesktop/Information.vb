@@ -37,7 +37,7 @@ Public Class Information
     Protected Overrides Sub hOnControlClosing(ByVal iSender As Object, ByVal iEventArgs As EventArgs)
         MyBase.hOnControlClosing(iSender, iEventArgs)
         ' The controller is Nothing if loading returned early in design mode.
-        If _controllerApiUpdate Is Nothing = False Then _controllerApiUpdate.mCancel()
+        If _controllerApiUpdate IsNot Nothing Then _controllerApiUpdate.mCancel()
     End Sub
 
 #End Region
@@ -55,7 +55,7 @@ Public Class Information
           New ThreadStart(AddressOf mUpdateArchitecture), _
           New ThreadStart(AddressOf mUpdateProcessor), _
           New ThreadStart(AddressOf mUpdateMemory), _
-          New ThreadStart(AddressOf mUpdateDispace), _
+          New ThreadStart(AddressOf mUpdateDiskspace), _
           New ThreadStart(AddressOf mUpdateUpdates), _
           New ThreadStart(AddressOf mUpdateFramework)})
     End Sub
@@ -135,7 +135,7 @@ Public Class Information
             Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.Exclamation, ex)
         End Try
     End Sub
-    Private Sub mUpdateDispace()
+    Private Sub mUpdateDiskspace()
         Try
             Me.mSetLabel(Me.wLblSystemInfoDiskspaceValue, "Loading..")
 
@@ -157,8 +157,8 @@ Public Class Information
 
             ' Hidden updates are left out of both counts, so the installed count never exceeds the
             ' total. Example: 10 visible updates with 7 installed gives "7/10 installed".
-            Dim vInstalled As Integer = vResult.Updates.Where(Function(iQuery) iQuery.IsInstalled AndAlso Not iQuery.IsHidden).Select(Function(iQuery) iQuery).Count()
-            Dim vTotal As Integer = vResult.Updates.Where(Function(iQuery) Not iQuery.IsHidden).Select(Function(iQuery) iQuery).Count()
+            Dim vInstalled As Integer = vResult.Updates.Where(Function(iQuery) iQuery.IsInstalled AndAlso Not iQuery.IsHidden).Count()
+            Dim vTotal As Integer = vResult.Updates.Where(Function(iQuery) Not iQuery.IsHidden).Count()
 
             Dim vText As String = String.Format("{0}/{1} installed", vInstalled, vTotal)
             Me.mSetLabel(Me.wLblSystemInfoUpdatesValue, vText)
