@@ -30,14 +30,14 @@ Public Class About
         MyBase.hOnControlLoad(iSender, iEventArgs)
 
         Try
-            mUpdatePostion()
+            mUpdatePosition()
             mSetLabels()
             AddHandler ParentForm.Shown, AddressOf hOnControlShown
 
         Catch ex As Exception
             ' A failure here is logged, not raised, and the steps after the failing one are
             ' skipped.
-            mWrite(EState.ERROR_, ex)
+            mWrite(EState.ERROR, ex)
         End Try
 
     End Sub
@@ -66,7 +66,7 @@ Public Class About
 
     End Sub
 
-    Private Sub mUpdatePostion()
+    Private Sub mUpdatePosition()
     End Sub
 
     Private Sub wLblBrightLocationValue_Click(sender As Object, e As EventArgs) Handles wLblBrightLocationValue.Click

@@ -142,7 +142,7 @@ Public Class Download
     End Sub
 
     Private Sub mUpdatePosition()
-        If pForm Is Nothing = False Then
+        If pForm IsNot Nothing Then
             Me.Left = pForm.Right - 300
             Me.Top = 0
             Me.Height = pForm.Height
@@ -163,7 +163,7 @@ Public Class Download
                 ' Download
                 _controller.mDownload(iJob.PathOnline, iJob.PathLocal)
                 ' Decompress
-                If iJob.PathExtract Is Nothing = False Then _controller.mDecompress(iJob.PathLocal, iJob.PathExtract, Nothing)
+                If iJob.PathExtract IsNot Nothing Then _controller.mDecompress(iJob.PathLocal, iJob.PathExtract, Nothing)
                 iJob.State = EState.FINISHED
                 mSetState(iJob, 100, "Finished..", Color.DarkGreen)
             Catch ex As Exception : Log.mWrite(NEnums.EState.EXCEPTION, ex)
@@ -200,7 +200,7 @@ Public Class Download
         ' The callback runs on the UI thread on every state change, including start and throttled
         ' progress. It is skipped while the form is closing. Its exceptions are logged and do not
         ' mark the job failed.
-        If iJob.Callback Is Nothing = False AndAlso pForm.pIsClosing = False Then
+        If iJob.Callback IsNot Nothing AndAlso pForm.pIsClosing = False Then
             Try : iJob.Callback(Me, iJob)
             Catch ex As Exception : Log.mWrite(NEnums.EState.EXCEPTION, ex)
             End Try

@@ -69,7 +69,7 @@ Partial Public Class Ftp
     Private Sub hOnFtpAccountEnter(iSender As Object, iEventArgs As KeyPressEventArgs) Handles wTxtFtpAccountUsernameValue.KeyPress, wTxtFtpAccountPasswordValue.KeyPress
         ' Enter moves focus to the first empty field in the order url, username, password. It only
         ' logs in when all three are filled.
-        If iEventArgs.KeyChar = ChrW(13) Then
+        If iEventArgs.KeyChar = ControlChars.Cr Then
             If wCbbFtpAccountUrlValue.SelectedItem Is Nothing Then
                 wCbbFtpAccountUrlValue.Focus()
             ElseIf String.IsNullOrEmpty(wTxtFtpAccountUsernameValue.Text) Then

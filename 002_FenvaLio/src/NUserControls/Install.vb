@@ -81,7 +81,6 @@ Public Class Install
             End If
 
             Dim lControllerFolder As NControllers.Folder = New NControllers.Folder(Me.pForm)
-            Dim lControllerFile As NControllers.File = New NControllers.File(Me.pForm)
 
             Dim lFiles As IList(Of String) = Me.mGetOfficeFiles()
             Dim lSegment As Decimal = 100 / lFiles.Count
@@ -177,7 +176,6 @@ Public Class Install
             End If
 
             Dim lControllerFolder As NControllers.Folder = New NControllers.Folder(Me.pForm)
-            Dim lControllerFile As NControllers.File = New NControllers.File(Me.pForm)
 
             Dim lClientFile As String = Nothing
             Dim lServerFile As String = Nothing
@@ -251,13 +249,11 @@ Public Class Install
         Me.wBtnInstallFontNavigationDownload.Enabled = False
         Try
             Dim lControllerFolder As NControllers.Folder = New NControllers.Folder(Me.pForm)
-            Dim lControllerFile As NControllers.File = New NControllers.File(Me.pForm)
 
             Dim lClientFile As String = "/BS-Installatie-Tools/BRIGHT-Tools/Fonts/Fonts.zip"
             Dim lServerFile As String = Path.Combine(lControllerFolder.mGetDownload(), "Fonts.zip")
             Dim lExtractFolder As String = Path.Combine(lControllerFolder.mGetExtract(), "Fonts")
 
-            Dim lFileName As String = lClientFile.Substring(lClientFile.LastIndexOf("/") + 1)
             Me.pForm.pDownload.mAdd(lClientFile, lServerFile, lExtractFolder, AddressOf Me.hOnInstallFontDownloaded)
         Catch ex As Exception
             Log.mWrite(EState.ERROR, ex)
@@ -296,11 +292,11 @@ Public Class Install
                 End If
             Next
 
-            Dim lMessageCaption As MsgBoxStyle = MsgBoxStyle.Information
+            Dim lMessageStyle As MsgBoxStyle = MsgBoxStyle.Information
             Dim lMessageText As String = ""
 
             If (lFailed.Any) Then
-                lMessageCaption = MsgBoxStyle.Exclamation
+                lMessageStyle = MsgBoxStyle.Exclamation
                 lMessageText += If(lMessageText.Any, vbNewLine + vbNewLine, "")
                 lMessageText += "Items failed:" + vbNewLine
                 lMessageText += String.Join(vbNewLine, lFailed.ToArray)
@@ -313,7 +309,7 @@ Public Class Install
             End If
 
             Me.pForm.mSetState(100, "Complete..", False, False)
-            MsgBox(lMessageText, lMessageCaption)
+            MsgBox(lMessageText, lMessageStyle)
 
         Catch ex As Exception
             Log.mWrite(EState.ERROR, ex)
@@ -333,7 +329,6 @@ Public Class Install
         Me.wBtnInstallOcxNavigationDownload.Enabled = False
         Try
             Dim lControllerFolder As NControllers.Folder = New NControllers.Folder(Me.pForm)
-            Dim lControllerFile As NControllers.File = New NControllers.File(Me.pForm)
 
             Dim lClientFile As String = "/BS-Installatie-Tools/BRIGHT-OCX/BRIGHT-OCX-W7.zip"
             Dim lServerFile As String = Path.Combine(lControllerFolder.mGetDownload(), "BRIGHT-OCX-W7.zip")
@@ -391,11 +386,11 @@ Public Class Install
 
             Next
 
-            Dim lMessageCaption As MsgBoxStyle = MsgBoxStyle.Information
+            Dim lMessageStyle As MsgBoxStyle = MsgBoxStyle.Information
             Dim lMessageText As String = ""
 
             If (lFailed.Any) Then
-                lMessageCaption = MsgBoxStyle.Exclamation
+                lMessageStyle = MsgBoxStyle.Exclamation
                 lMessageText += If(lMessageText.Any, vbNewLine + vbNewLine, "")
                 lMessageText += "Items failed:" + vbNewLine
                 lMessageText += String.Join(vbNewLine, lFailed.ToArray)
@@ -408,7 +403,7 @@ Public Class Install
             End If
 
             Me.pForm.mSetState(100, "Complete..", False, False)
-            MsgBox(lMessageText, lMessageCaption)
+            MsgBox(lMessageText, lMessageStyle)
 
         Catch ex As Exception
             Log.mWrite(EState.ERROR, ex)
@@ -429,7 +424,6 @@ Public Class Install
         Me.wBtnInstallBrightNetNavigationDownload.Enabled = False
         Try
             Dim lControllerFolder As NControllers.Folder = New NControllers.Folder(Me.pForm)
-            Dim lControllerFile As NControllers.File = New NControllers.File(Me.pForm)
 
             Dim lClientFile As String = "/BRIGHT-Net/Downloads/BRIGHT-Net-Server.zip"
             Dim lServerFile As String = Path.Combine(lControllerFolder.mGetDownload(), "BRIGHT-Net-Server.zip")

@@ -41,8 +41,8 @@ Public Class Login
 
     Private Sub hOnLoginEnter(ByVal iSender As System.Object, ByVal iEventArgs As System.Windows.Forms.KeyPressEventArgs) Handles wTxtLoginPassword.KeyPress
 
-        ' ChrW(13) is Enter, so pressing it takes the same path as the button.
-        If iEventArgs.KeyChar = ChrW(13) Then
+        ' Enter takes the same path as the button.
+        If iEventArgs.KeyChar = ControlChars.Cr Then
 
             Call Me.hOnLoginExecute(iSender, iEventArgs)
 

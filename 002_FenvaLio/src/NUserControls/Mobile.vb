@@ -253,9 +253,9 @@ Public Class Mobile
             _remote.mExecute(lPathRemote, lArguments)
 
             lWarmbootState = True
-        Catch axException As Exception
-            Log.mWrite(NEnums.EState.Failure, axException)
-            lWarmbootExceptionList.Add(axException)
+        Catch ex As Exception
+            Log.mWrite(NEnums.EState.Failure, ex)
+            lWarmbootExceptionList.Add(ex)
         End Try
 
         Try
@@ -272,9 +272,9 @@ Public Class Mobile
             _remote.mExecute(lPathRemote, lArguments)
 
             lWarmbootState = True
-        Catch axException As Exception
-            Log.mWrite(NEnums.EState.Failure, axException)
-            lWarmbootExceptionList.Add(axException)
+        Catch ex As Exception
+            Log.mWrite(NEnums.EState.Failure, ex)
+            lWarmbootExceptionList.Add(ex)
         End Try
 
         If Not lWarmbootState Then
@@ -451,11 +451,11 @@ Public Class Mobile
 
             ' Every partner profile under the current user is removed. lCount records how many
             ' were deleted for the message.
-            Using lEnvironment As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows CE Services\Partners", True)
+            Using lPartners As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows CE Services\Partners", True)
                 ' The subkey names are copied to an array first, so deleting subtrees inside the
                 ' loop works through a fixed list of partner profiles.
-                For Each lSubKey As String In lEnvironment.GetSubKeyNames.ToArray
-                    lEnvironment.DeleteSubKeyTree(lSubKey)
+                For Each lSubKey As String In lPartners.GetSubKeyNames.ToArray
+                    lPartners.DeleteSubKeyTree(lSubKey)
                     lCount += 1
                 Next
             End Using
@@ -472,15 +472,15 @@ Public Class Mobile
 
             ' These connection settings are written as DWORD values under LocalMachine. The
             ' display mode below goes under the same path in CurrentUser.
-            Using lEnvironment As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(lPath, True)
-                lEnvironment.SetValue("ConnectTypesAllowed", 10, RegistryValueKind.DWord)
-                lEnvironment.SetValue("Dual-Home", 1, RegistryValueKind.DWord)
-                lEnvironment.SetValue("DisableCredentialSave", 0, RegistryValueKind.DWord)
-                lEnvironment.SetValue("GuestOnly", 1, RegistryValueKind.DWord)
+            Using lServices As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(lPath, True)
+                lServices.SetValue("ConnectTypesAllowed", 10, RegistryValueKind.DWord)
+                lServices.SetValue("Dual-Home", 1, RegistryValueKind.DWord)
+                lServices.SetValue("DisableCredentialSave", 0, RegistryValueKind.DWord)
+                lServices.SetValue("GuestOnly", 1, RegistryValueKind.DWord)
             End Using
 
-            Using lEnvironment As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(lPath, True)
-                lEnvironment.SetValue("Sync window display mode", 1, RegistryValueKind.DWord)
+            Using lServices As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(lPath, True)
+                lServices.SetValue("Sync window display mode", 1, RegistryValueKind.DWord)
             End Using
 
             lStateList.Add("Wmdc settings reset completed", True)
@@ -619,28 +619,28 @@ Public Class Mobile
         Try
             Dim lKeyCount As Integer = 0
 
-            Dim lKey2003 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\RapiMgr", True)
-            If lKey2003 IsNot Nothing Then
-                Dim lValue As Object = lKey2003.GetValue("SvcHostSplitDisable")
-
-                ' A missing value or any value other than 1 is overwritten with DWORD 1. Only keys
-                ' actually written are counted, and a service key that doesn't exist is skipped.
-                If lValue Is Nothing OrElse lValue <> 1 Then
-                    lKey2003.SetValue("SvcHostSplitDisable", 1, RegistryValueKind.DWord)
-                    lKeyCount += 1
-                End If
-                lKey2003.Close()
-            End If
-
-            Dim lKeyOther As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\WcesComm", True)
+            Dim lKeyOther As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\RapiMgr", True)
             If lKeyOther IsNot Nothing Then
                 Dim lValue As Object = lKeyOther.GetValue("SvcHostSplitDisable")
 
+                ' A missing value or any value other than 1 is overwritten with DWORD 1. Only keys
+                ' actually written are counted, and a service key that doesn't exist is skipped.
                 If lValue Is Nothing OrElse lValue <> 1 Then
                     lKeyOther.SetValue("SvcHostSplitDisable", 1, RegistryValueKind.DWord)
                     lKeyCount += 1
                 End If
                 lKeyOther.Close()
+            End If
+
+            Dim lKey2003 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\WcesComm", True)
+            If lKey2003 IsNot Nothing Then
+                Dim lValue As Object = lKey2003.GetValue("SvcHostSplitDisable")
+
+                If lValue Is Nothing OrElse lValue <> 1 Then
+                    lKey2003.SetValue("SvcHostSplitDisable", 1, RegistryValueKind.DWord)
+                    lKeyCount += 1
+                End If
+                lKey2003.Close()
             End If
 
             ' Host info is refreshed so the HostSplitDisable label reflects the keys just written.
@@ -733,7 +733,7 @@ Public Class Mobile
                     ' The first device type whose root matches the device's root folder is
                     ' selected. A later match replaces it only when it equals the previously
                     ' selected type. A _lastDevice of 0 never overrides the first match.
-                    If lDevice Is Nothing OrElse (_lastDevice <> 0 AndAlso _lastDevice = lDeviceType) Then lDevice = lDeviceListItem
+                    If lDevice Is Nothing OrElse (_lastDevice <> ERemoteDevice.UNKNOWN AndAlso _lastDevice = lDeviceType) Then lDevice = lDeviceListItem
                 End If
             Next
 
@@ -809,25 +809,25 @@ Public Class Mobile
 
             Dim lKeyCount As Integer = 0
 
-            Dim lKey2003 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\RapiMgr")
-            If lKey2003 IsNot Nothing Then
-                Dim lValue As Object = lKey2003.GetValue("SvcHostSplitDisable")
+            Dim lKeyOther As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\RapiMgr")
+            If lKeyOther IsNot Nothing Then
+                Dim lValue As Object = lKeyOther.GetValue("SvcHostSplitDisable")
 
                 ' Only a value that exists and equals 1 counts as set.
                 If lValue IsNot Nothing AndAlso lValue = 1 Then
                     lKeyCount += 1
                 End If
-                lKey2003.Close()
+                lKeyOther.Close()
             End If
 
-            Dim lKeyOther As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\WcesComm")
-            If lKeyOther IsNot Nothing Then
-                Dim lValue As Object = lKeyOther.GetValue("SvcHostSplitDisable")
+            Dim lKey2003 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\WcesComm")
+            If lKey2003 IsNot Nothing Then
+                Dim lValue As Object = lKey2003.GetValue("SvcHostSplitDisable")
 
                 If lValue IsNot Nothing AndAlso lValue = 1 Then
                     lKeyCount += 1
                 End If
-                lKeyOther.Close()
+                lKey2003.Close()
             End If
 
             ' Both service keys must be set for a black label. "2x set" shows black, while "1x

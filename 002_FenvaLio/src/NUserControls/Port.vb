@@ -90,12 +90,7 @@ Public Class Port
 
     End Sub
 
-    ''' <summary>
-    ''' Handles DataReceived, not ClientConnected; it shares the name above and is told apart only
-    ''' by its extra text parameter, so renaming or changing either signature can break the
-    ''' overload.
-    ''' </summary>
-    Private Sub hOnPortServerClientConnected(iTcpClient As TcpClient, iText As String) Handles _server.DataReceived
+    Private Sub hOnPortServerDataReceived(iTcpClient As TcpClient, iText As String) Handles _server.DataReceived
         'Get ip address
         Dim tIpEndPoint As IPEndPoint = CType(iTcpClient.Client.RemoteEndPoint, IPEndPoint)
         Dim tIPAddress As IPAddress = tIpEndPoint.Address

@@ -30,7 +30,7 @@ Public Class Remote
 
             _controller = New NLibrary.NControllers.Support(Me.pForm)
 
-            Me.mUpdatePostion()
+            Me.mUpdatePosition()
 
 
             Me.mUpdateTeamviewer()
@@ -84,7 +84,6 @@ Public Class Remote
             ' Lets the label and progress bar paint before the blocking call.
             Application.DoEvents()
 
-            Dim lTeamViewerExecute As String = IO.Path.Combine(Environment.CurrentDirectory, "TeamViewer.exe")
 
             _controller.mExecute()
 
@@ -123,7 +122,7 @@ Public Class Remote
 #Region "Private"
 
 
-    Private Sub mUpdatePostion()
+    Private Sub mUpdatePosition()
 
         ' Centres horizontally, e.g. a width of 240 and a logo of 240 give 0.
         wPbxRemoteLogo.Left = (Me.Width - wPbxRemoteLogo.Width) / 2
@@ -150,7 +149,7 @@ Public Class Remote
 
     Private WithEvents _controller As NLibrary.NControllers.Support
 
-    Private _lastExected As Date = Date.MinValue
+    Private _lastExecuted As Date = Date.MinValue
 
 #End Region
 

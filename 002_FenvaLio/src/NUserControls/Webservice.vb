@@ -26,7 +26,7 @@ Public Class Webservice
             ' swallowed below. Thread.Abort is available on .NET Framework.
             Call _thread.Abort()
         Catch iThreadAbortException As ThreadAbortException
-        Catch iExcpetion As Exception
+        Catch iException As Exception
         End Try
     End Sub
 
@@ -122,7 +122,7 @@ Public Class Webservice
 
             ' Stop is enabled only once the thread has actually started.
             wBtnWebserviceTestNavigationStop.Enabled = True
-        Catch iExcpetion As Exception
+        Catch iException As Exception
             wBtnWebserviceTestNavigationStart.Enabled = True
         End Try
     End Sub
