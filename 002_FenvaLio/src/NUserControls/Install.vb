@@ -667,7 +667,7 @@ Public Class Install
 
             Dim lSource As IList(Of String) = Me.mGetOfficeFiles()
             Dim lDestination As IList(Of String) = lSource.Select(Function(q As String) Path.Combine(lDownloadFolder, q.Substring(q.LastIndexOf("/") + 1))).ToList()
-            Dim lMissing As IList(Of String) = lDestination.Where(Function(q As String) Not File.Exists(q)).Select(Function(q) q).ToList()
+            Dim lMissing As IList(Of String) = lDestination.Where(Function(q As String) Not File.Exists(q)).ToList()
 
             Me.wBtnInstallOfficeNavigationInstall.Enabled = (lSource.Any AndAlso lMissing.Count = 0)
 
@@ -714,7 +714,7 @@ Public Class Install
             Dim lFontsFolder As String = Path.Combine(lControllerFolder.mGetExtract(), "Fonts")
             Dim lDirectory As DirectoryInfo = New DirectoryInfo(lFontsFolder)
             If (Not lDirectory.Exists) Then Exit Sub
-            For Each lFileInfo As IO.FileInfo In lDirectory.GetFiles("*.ttf", SearchOption.TopDirectoryOnly).OrderBy(Function(q) q.Name).Select(Function(q) q).ToList
+            For Each lFileInfo As IO.FileInfo In lDirectory.GetFiles("*.ttf", SearchOption.TopDirectoryOnly).OrderBy(Function(q) q.Name).ToList
 
                 ' Add to list
                 Me.wLstInstallFontFile.Items.Add(New SFile(lFileInfo))
@@ -734,7 +734,7 @@ Public Class Install
             Dim lControllerFolder As NControllers.Folder = New NControllers.Folder(Me.pForm)
             Dim lDirectory As DirectoryInfo = New DirectoryInfo(lControllerFolder.mGetOcx())
             If (Not lDirectory.Exists) Then Exit Sub
-            For Each lFileInfo As FileInfo In lDirectory.GetFiles("*.bat", SearchOption.TopDirectoryOnly).OrderBy(Function(q) q.Name).Select(Function(q) q).ToList
+            For Each lFileInfo As FileInfo In lDirectory.GetFiles("*.bat", SearchOption.TopDirectoryOnly).OrderBy(Function(q) q.Name).ToList
 
                 ' Add to list
                 Me.wLstInstallOcxFile.Items.Add(New SFile(lFileInfo))

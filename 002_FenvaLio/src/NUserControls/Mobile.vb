@@ -493,7 +493,7 @@ Public Class Mobile
         ' The message icon depends on how many steps succeeded. With both steps done it is
         ' Information, with one of two (lCountSuccess = 1, Count = 2) it is Exclamation, and with
         ' none it is Critical.
-        Dim lCountSuccess As Integer = lStateList.Where(Function(q) q.Value).Select(Function(q) q).Count
+        Dim lCountSuccess As Integer = lStateList.Where(Function(q) q.Value).Count
         Dim lMsg As String = ""
 
         For Each lState In lStateList
@@ -739,7 +739,7 @@ Public Class Mobile
 
             ' Matching types have Order 1, so they sort above the "*** name ***" entries. The sort
             ' is stable, so enum order is kept inside each group.
-            wCbbDeviceSettingsTypeValue.Items.AddRange(lDeviceList.OrderByDescending(Function(q) q.Order).Select(Function(q) q).ToArray)
+            wCbbDeviceSettingsTypeValue.Items.AddRange(lDeviceList.OrderByDescending(Function(q) q.Order).ToArray)
 
             ' Setting the selection raises SelectedIndexChanged, so hOnDeviceSettingsType
             ' recomputes the installation folder from the chosen type.
