@@ -391,9 +391,10 @@ Public Class Ftp
                 'Upload
                 Using requestStream As Stream = ftpRequest.GetRequestStream
                     Dim percentage As Integer = 0
-                    ' This is bytes per percent: 1/(100/L) = L/100. For example, 250,000 bytes
-                    ' gives 2,500, so an event fires at bytes 2,500, 5,000 and so on.
-                    Dim bytesPerPercent As Integer = CInt(1 / (100 / iBytes.Length))
+                    ' This is bytes per percent: L/100, rounded up so that no more than 100 steps
+                    ' fire. For example, 250,000 bytes gives 2,500, so an event fires at bytes
+                    ' 2,500, 5,000 and so on.
+                    Dim bytesPerPercent As Integer = CInt(Math.Ceiling(iBytes.Length / 100))
                     Dim nextStep As Integer = bytesPerPercent
                     Dim speedCounters As New Dictionary(Of String, Integer)
                     Dim speed As Integer = 0
@@ -429,7 +430,7 @@ Public Class Ftp
                 Using stream As Stream = response.GetResponseStream
                     Dim temp As New List(Of Byte)
                     Dim percentage As Integer = 0
-                    Dim bytesPerPercent As Integer = CInt(1 / (100 / fileLength))
+                    Dim bytesPerPercent As Integer = CInt(Math.Ceiling(fileLength / 100))
                     Dim nextStep As Integer = bytesPerPercent
                     Dim speedCounters As New Dictionary(Of String, Integer)
                     Dim speed As Integer = 0

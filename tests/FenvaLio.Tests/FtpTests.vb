@@ -68,6 +68,10 @@ Public Class FtpTabTests
       Assert.Equal({"File upload is completed."}, mRun(AddressOf lTab.wBtnFtpUploadExecute.PerformClick))
       Assert.Equal("uploaded", File.ReadAllText(Path.Combine(_server.pFolder, "In", "up.txt")))
       Assert.Equal(100, lTab.wPgbFtpUploadState.Value)
+      ' A size that is no multiple of 100 ends at 100 percent too, here 145 bytes.
+      File.WriteAllText(lUpload, New String("u"c, 145))
+      Assert.Equal({"File upload is completed."}, mRun(AddressOf lTab.wBtnFtpUploadExecute.PerformClick))
+      Assert.Equal(145, New FileInfo(Path.Combine(_server.pFolder, "In", "up.txt")).Length)
 
       ' J40: queue by double click and Add, Delete takes one off, the queue empties on download.
       lTab.wTrvFtpFolders.SelectedNode = lTab.wTrvFtpFolders.Nodes(1)
@@ -83,6 +87,11 @@ Public Class FtpTabTests
       Assert.Empty(lTab.wLstFtpDownloadItems.Items)
       Assert.Equal("read me", File.ReadAllText(Path.Combine(_local, "To", "readme.txt")))
       Assert.Equal("hello a", File.ReadAllText(Path.Combine(_local, "To", "a.txt")))
+      ' The same for a download, here 202 bytes.
+      File.WriteAllText(Path.Combine(_server.pFolder, "In", "a.txt"), New String("a"c, 202))
+      lTab.wBtnFtpDownloadAdd.PerformClick()
+      Assert.Equal({"File download is completed."}, mRun(AddressOf lTab.wBtnFtpDownloadExecute.PerformClick))
+      Assert.Equal(202, New FileInfo(Path.Combine(_local, "To", "a.txt")).Length)
 
       ' A file gone from the server fails the batch, though the file after it would come; the local copy stays.
       lTab.wTrvFtpFolders.SelectedNode = lTab.wTrvFtpFolders.Nodes(1)
